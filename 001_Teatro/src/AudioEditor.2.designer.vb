@@ -1,0 +1,53 @@
+Partial Class AudioEditor
+    Inherits System.Windows.Forms.Form
+
+    Friend WithEvents btnForward As System.Windows.Forms.Button
+    Friend WithEvents btnRewind As System.Windows.Forms.Button
+    Friend WithEvents tmrWaveformCursor As System.Windows.Forms.Timer
+    Friend WithEvents grpRangeStart As GroupBox
+    Friend WithEvents btnResetRangeStart As Button
+    Friend WithEvents grpRangeEnd As GroupBox
+    Friend WithEvents btnResetRangeEnd As Button
+    Friend WithEvents grpPlayButtons As GroupBox
+    Friend WithEvents btnPlayfromRangeStart As Button
+    Friend WithEvents btnPlayfromRangeEnd As Button
+    Friend WithEvents lblRangeStart As Label
+    Friend WithEvents lblRangeEnd As Label
+    Friend WithEvents lblPlaybackPosition As Label
+    Friend WithEvents chkRange As CheckBox
+    Friend WithEvents chkLoop As CheckBox
+    Friend WithEvents ImageList1 As ImageList
+    Friend WithEvents btnRangeStartZoomIn As Button
+    Friend WithEvents btnRangeStartZoomOut As Button
+    Friend WithEvents btnRangeEndZoomIn As Button
+    Friend WithEvents btnRangeEndZoomOut As Button
+    Friend WithEvents StatusStrip1 As StatusStrip
+    Friend WithEvents stbStatus As ToolStripStatusLabel
+    Friend WithEvents MenuStrip1 As MenuStrip
+    Friend WithEvents mnuFile As ToolStripMenuItem
+    Friend WithEvents mnuOpenSound As ToolStripMenuItem
+    Friend WithEvents mnuSaveSound As ToolStripMenuItem
+    Friend WithEvents mnuSaveSoundAs As ToolStripMenuItem
+    Friend WithEvents tbarVerticalZoom As TrackBar
+    Friend WithEvents mnuCloseSound As ToolStripMenuItem
+    Friend WithEvents mnuFromSelectedChannel As ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator2 As ToolStripSeparator
+    Public WithEvents pboxWaveform As PictureBox
+    Friend WithEvents stbProgressbar As ToolStripProgressBar
+    Friend WithEvents btnRangeStartCapture As Button
+    Friend WithEvents btnRangeEndCapture As Button
+    Friend WithEvents mnuView As ToolStripMenuItem
+    Friend WithEvents mnuZoomToFullWaveform As ToolStripMenuItem
+    Friend WithEvents mnuZoomToSelection As ToolStripMenuItem
+    Friend WithEvents mnuZoomIn As ToolStripMenuItem
+    Friend WithEvents mnuZoomOut As ToolStripMenuItem
+    Friend WithEvents chkAutoscroll As CheckBox
+    Friend WithEvents ToolStripSeparator3 As ToolStripSeparator
+    Friend WithEvents mnuResetVerticalZoom As ToolStripMenuItem
+    Friend WithEvents mnuEdit As ToolStripMenuItem
+    Friend WithEvents mnuUndoRedo As ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator4 As ToolStripSeparator
+    Friend WithEvents mnuInsertSilence As ToolStripMenuItem
+    Friend WithEvents mnuDeleteSelection As ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator6 As ToolStripSeparator
+End Class

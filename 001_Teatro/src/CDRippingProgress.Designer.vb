@@ -1,0 +1,72 @@
+<Global.Microsoft.VisualBasic.CompilerServices.DesignerGenerated()> _
+Partial Class CDRippingProgress
+    Inherits System.Windows.Forms.Form
+
+    'Form overrides dispose to clean up the component list.
+    <System.Diagnostics.DebuggerNonUserCode()> _
+    Protected Overrides Sub Dispose(ByVal disposing As Boolean)
+        Try
+            If disposing AndAlso components IsNot Nothing Then
+                components.Dispose()
+            End If
+        Finally
+            MyBase.Dispose(disposing)
+        End Try
+    End Sub
+
+    'Required by the Windows Form Designer
+    Private components As System.ComponentModel.IContainer
+
+    'NOTE: The following procedure is required by the Windows Form Designer
+    'It can be modified using the Windows Form Designer.  
+    'Do not modify it using the code editor.
+    <System.Diagnostics.DebuggerStepThrough()> _
+    Private Sub InitializeComponent()
+        Dim resources As System.ComponentModel.ComponentResourceManager = New System.ComponentModel.ComponentResourceManager(GetType(CDRippingProgress))
+        Me.pbar1 = New System.Windows.Forms.ProgressBar()
+        Me.btnCancel = New System.Windows.Forms.Button()
+        Me.lblReadingCDTrack = New System.Windows.Forms.Label()
+        Me.SuspendLayout()
+        '
+        'pbar1
+        '
+        Me.pbar1.BackColor = System.Drawing.Color.GhostWhite
+        resources.ApplyResources(Me.pbar1, "pbar1")
+        Me.pbar1.Name = "pbar1"
+        '
+        'btnCancel
+        '
+        resources.ApplyResources(Me.btnCancel, "btnCancel")
+        Me.btnCancel.Name = "btnCancel"
+        Me.btnCancel.TabStop = False
+        Me.btnCancel.UseVisualStyleBackColor = True
+        '
+        'lblReadingCDTrack
+        '
+        resources.ApplyResources(Me.lblReadingCDTrack, "lblReadingCDTrack")
+        Me.lblReadingCDTrack.Name = "lblReadingCDTrack"
+        '
+        'CDRippingProgress
+        '
+        Me.AutoScaleMode = System.Windows.Forms.AutoScaleMode.None
+        Me.BackColor = System.Drawing.Color.FromArgb(CType(CType(212, Byte), Integer), CType(CType(219, Byte), Integer), CType(CType(228, Byte), Integer))
+        resources.ApplyResources(Me, "$this")
+        Me.ControlBox = False
+        Me.Controls.Add(Me.lblReadingCDTrack)
+        Me.Controls.Add(Me.btnCancel)
+        Me.Controls.Add(Me.pbar1)
+        Me.FormBorderStyle = System.Windows.Forms.FormBorderStyle.FixedToolWindow
+        Me.MaximizeBox = False
+        Me.MinimizeBox = False
+        Me.Name = "CDRippingProgress"
+        Me.ShowIcon = False
+        Me.ShowInTaskbar = False
+        Me.SizeGripStyle = System.Windows.Forms.SizeGripStyle.Hide
+        Me.TopMost = True
+        Me.ResumeLayout(False)
+
+    End Sub
+    Friend WithEvents btnCancel As System.Windows.Forms.Button
+    Friend WithEvents pbar1 As System.Windows.Forms.ProgressBar
+    Friend WithEvents lblReadingCDTrack As System.Windows.Forms.Label
+End Class

@@ -1,0 +1,75 @@
+Partial Class MainForm
+    Inherits System.Windows.Forms.Form
+
+    Friend WithEvents ContextMenuEQLoMidFrequency2 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ContextMenuEQLoMidFrequency3 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator34 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents ContextMenuEQLoMidBandwidth As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ContextMenuEQLoMidBandwidth1 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ContextMenuEQLoMidBandwidth2 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ContextMenuEQLoMidBandwidth3 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ContextMenuEQLow As System.Windows.Forms.ContextMenuStrip
+    Friend WithEvents ContextMenuEQLowFrequency As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ContextMenuEQLowFrequency1 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ContextMenuEQLowFrequency2 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ContextMenuEQLowFrequency3 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator35 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents ContextMenuEQLowBandwidth As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ContextMenuEQLowBandwidth1 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ContextMenuEQLowBandwidth2 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ContextMenuEQLowBandwidth3 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents grpLogo As System.Windows.Forms.GroupBox
+    Friend WithEvents lblAudioPlaybackSystem As System.Windows.Forms.Label
+    Friend WithEvents lblTeatro As System.Windows.Forms.Label
+    Friend WithEvents lblBribeRix As System.Windows.Forms.Label
+    Friend WithEvents mnuAudioEditorExternal As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator31 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents mnuRangeEditor As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator28 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents ToolStripSeparator37 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents mnuSoundPreview As System.Windows.Forms.ToolStripMenuItem
+
+    Friend WithEvents splSoundlist As System.Windows.Forms.SplitContainer
+    Friend WithEvents lvwSoundInfo As System.Windows.Forms.ListView
+    Friend WithEvents colTag As System.Windows.Forms.ColumnHeader
+    Friend WithEvents colInfo As System.Windows.Forms.ColumnHeader
+    Friend WithEvents mnuShowSoundInfo As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator27 As System.Windows.Forms.ToolStripSeparator
+
+    Friend WithEvents ToolStripSeparator38 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents ctxShowSoundInfo As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mnuAudioEditorInternal As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents pboxPan As System.Windows.Forms.PictureBox
+    Friend WithEvents pboxVarispeed As System.Windows.Forms.PictureBox
+    Friend WithEvents pnlVUPanel As System.Windows.Forms.Panel
+    Friend WithEvents lblVULeft As System.Windows.Forms.Label
+    Friend WithEvents lblVURight As System.Windows.Forms.Label
+    Friend WithEvents pboxFaderKnob As System.Windows.Forms.PictureBox
+    Friend WithEvents pboxFaderTrack As System.Windows.Forms.PictureBox
+    Friend WithEvents pboxEQHiMidGain As System.Windows.Forms.PictureBox
+    Friend WithEvents pboxEQLowGain As System.Windows.Forms.PictureBox
+    Friend WithEvents pboxEQLoMidGain As System.Windows.Forms.PictureBox
+    Friend WithEvents pboxEQHighGain As System.Windows.Forms.PictureBox
+    Friend WithEvents btnVSTEffect2Remove As System.Windows.Forms.Button
+    Friend WithEvents btnVSTEffect1Remove As System.Windows.Forms.Button
+    Friend WithEvents btnVSTEffect2Edit As System.Windows.Forms.Button
+    Friend WithEvents btnVSTEffect1Edit As System.Windows.Forms.Button
+    Friend WithEvents btnVSTEffect2Load As System.Windows.Forms.Button
+    Friend WithEvents btnVSTEffect1Load As System.Windows.Forms.Button
+    Friend WithEvents ToolStripSeparator19 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents mnuPrintTracksheet As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator39 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents mnuPresetChannelButton As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mnuGlobalFontSettings As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mnuGridFont As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mnuRowColor As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator36 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents mnuColumnHeaderFont As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mnuColumnHeaderBackColor As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mnuAlternatingRowColor As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ContextMenuColumnStyle As System.Windows.Forms.ContextMenuStrip
+    Friend WithEvents ctxChangeColumnFont As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ctxChangeColumnBackColor As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator40 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents ctxResetColumnStyle As System.Windows.Forms.ToolStripMenuItem
+End Class

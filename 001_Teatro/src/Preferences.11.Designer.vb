@@ -1,0 +1,5 @@
+Partial Class Preferences
+    Inherits System.Windows.Forms.Form
+
+
+End Class

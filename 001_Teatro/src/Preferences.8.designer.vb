@@ -1,0 +1,4 @@
+Partial Class Preferences
+    Inherits System.Windows.Forms.Form
+
+End Class

@@ -1,0 +1,4 @@
+Partial Class Touchscreen
+    Inherits System.Windows.Forms.Form
+
+End Class
