@@ -632,7 +632,7 @@ Partial Public Class AudioEditor
 
         ElseIf nUniqueID = UID_CueInPoint Then
             ' CueIn/ResumePoint marker is being moved in Picture A
-            Preset_TempBuffer.set_CueInPoint(SelectedAudioEditorChannel, e.nPosInMs)
+            Preset_TempBuffer.CueInPoint(SelectedAudioEditorChannel) = e.nPosInMs
 
         ElseIf nUniqueID = UID_PlaybackCursor Then
             ' Playhead is being moved in Picture A
@@ -705,9 +705,9 @@ Partial Public Class AudioEditor
                     ' stored auto cue are both reset to "-".
                     If CueList.SfCueListGrid(i, 7).Text <> "-" Then
                         CueList.SfCueListGrid(i, 7).Text = "-"
-                        Preset_TempBuffer.set_ChannelCueList_AutoCue(SelectedChannel, i, "-")
+                        Preset_TempBuffer.ChannelCueList_AutoCue(SelectedChannel, i) = "-"
                     End If
-                    Preset_TempBuffer.set_ChannelCueList_Time(SelectedAudioEditorChannel, i, e.nPosInMs)
+                    Preset_TempBuffer.ChannelCueList_Time(SelectedAudioEditorChannel, i) = e.nPosInMs
                     ' The channel cue point is removed and added again so it takes the newly
                     ' stored time.
                     CueList.Remove_CuePointFromChannel(SelectedAudioEditorChannel, i)

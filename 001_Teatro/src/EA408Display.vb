@@ -83,7 +83,7 @@ Module EA408Display
                 End If
             Case 115
                 ' Moves the selected channel back to its cue-in point from the preset buffer.
-                ADJS_SetPlaybackPosition(SelectedChannel, Preset_TempBuffer.CueInPoint(SelectedChannel))
+                ADJS_SetPlaybackPositionMSec(SelectedChannel, Preset_TempBuffer.CueInPoint(SelectedChannel))
             Case 105  'preset minus
                 Previous_Preset()
             Case 113  'preset plus
@@ -583,7 +583,7 @@ ErrorHandler:
         Dim zz As String
         Dim i As Int16
         For i = 1 To 8
-            If Preset_TempBuffer.IsLoaded(i) Then    'Sound loaded?
+            If Preset_TempBuffer.IsCaption(i) Then    'Caption?
                 zz = Preset_TempBuffer.ChannelFileList_FilePath(i, Preset_TempBuffer.PathlistIndex(i))
             Else
                 If ADJS_SoundIsLoaded(i) = True Then
@@ -1144,7 +1144,7 @@ ErrorHandler:
                         Case Else
                             ' A stored value below 1 matches neither branch and is left unchanged.
                             If CInt(Preset_TempBuffer.PlayGroup(channel)) > 1 Then
-                                SetPlayGroup(channel, CStr(CInt(Preset_TempBuffer.PlayGroup(channel)) - 1))
+                                SetPlayGroup(channel, CStr(CInt(Preset_TempBuffer.PlayGroup(channel)) - 1), True)
                                 ' These pass whatever Preset_TempBuffer holds once SetPlayGroup
                                 ' has run, so they must stay after it.
                                 Set_PlayGroup(channel, Preset_TempBuffer.PlayGroup(channel))
@@ -1167,7 +1167,7 @@ ErrorHandler:
                             ' Stepping up goes from "-" to 1, up to 32, then back to "-". A stored
                             ' value above 32 is left unchanged.
                             If CInt(Preset_TempBuffer.PlayGroup(channel)) < 32 Then
-                                SetPlayGroup(channel, CStr(CInt(Preset_TempBuffer.PlayGroup(channel)) + 1))
+                                SetPlayGroup(channel, CStr(CInt(Preset_TempBuffer.PlayGroup(channel)) + 1), True)
                                 Set_PlayGroup(channel, Preset_TempBuffer.PlayGroup(channel))
                                 T3_Set_PlayGroup(channel, Preset_TempBuffer.PlayGroup(channel))
                             Else
@@ -1188,7 +1188,7 @@ ErrorHandler:
                             T3_Set_StopGroup(channel, "32")
                         Case Else
                             If CInt(Preset_TempBuffer.StopGroup(channel)) > 1 Then
-                                SetStopGroup(channel, CStr(CInt(Preset_TempBuffer.StopGroup(channel)) - 1))
+                                SetStopGroup(channel, CStr(CInt(Preset_TempBuffer.StopGroup(channel)) - 1), True)
                                 Set_StopGroup(channel, Preset_TempBuffer.StopGroup(channel))
                                 T3_Set_StopGroup(channel, Preset_TempBuffer.StopGroup(channel))
                             Else
@@ -1207,7 +1207,7 @@ ErrorHandler:
                             T3_Set_StopGroup(channel, "1")
                         Case Else
                             If CInt(Preset_TempBuffer.StopGroup(channel)) < 32 Then
-                                SetStopGroup(channel, CStr(CInt(Preset_TempBuffer.StopGroup(channel)) + 1))
+                                SetStopGroup(channel, CStr(CInt(Preset_TempBuffer.StopGroup(channel)) + 1), True)
                                 Set_StopGroup(channel, Preset_TempBuffer.StopGroup(channel))
                                 T3_Set_StopGroup(channel, Preset_TempBuffer.StopGroup(channel))
                             Else

@@ -170,7 +170,7 @@ Module FENNEVIA
         If Preset_TempBuffer.LoadedSoundFile(channel) = "-" Then Exit Sub
         If Preset_TempBuffer.LoadedSoundFile(channel) = "" Then Exit Sub
 
-        If Preset_TempBuffer.IsEmptySlot(SelectedChannel) = True Then Exit Sub
+        If Preset_TempBuffer.IsCaption(SelectedChannel) = True Then Exit Sub
         Dim LoadedFileInfo As IO.FileInfo = My.Computer.FileSystem.GetFileInfo(Preset_TempBuffer.LoadedSoundFile(channel))
         Dim FileCreationDate As String = LoadedFileInfo.CreationTime.ToString("dd.MM.yyyy")
         ' A nonzero result clears the list, so no stale details from an earlier sound stay
@@ -329,7 +329,7 @@ Finish:
         ADJS_ReportAudioErrors(ADJS_ErrorCode, "ADJS_Resume Sound", channel)
     End Sub
 
-    Public Sub ADJS_StopSound(channel As Short, clear_buffer As Boolean)
+    Public Sub ADJS_StopSound(channel As Short, Optional clear_buffer As Boolean = False)
         ' With clear_buffer set on a playing channel, StopSound is never called here. The current
         ' volume is saved in ADJS_ChannelVolume, the channel is muted to -100, a wait time is
         ' stored and the channel is flagged in ADJS_ChannelMarkedForStop. The actual stop and the

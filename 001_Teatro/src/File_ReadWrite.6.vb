@@ -21,6 +21,9 @@ Imports Syncfusion.Windows.Forms.Grid
 
 Partial Module File_ReadWrite
 
+    ' "-" is the value of a channel without play or stop group.
+    Private Const PLAYER_CONTROL_NONE As String = "-"
+
 #Region "Load"
 
 #Region "Playlist"

@@ -490,4 +490,25 @@ Partial Module GPIO
         Return (portvalue And (1 << line)) > 0
     End Function
 
+    ''' <summary>
+    ''' Reads the level of one line (1 to 24) from its port, as GetPIOPorts does for a whole port.
+    ''' A closed device or a device outside 1 to 3 reads False.
+    ''' </summary>
+    Public Function GetSingleGPILine(device As Short, line As Integer) As Boolean
+        Dim port As Integer = (line - 1) \ 8 + 1
+        Select Case device
+            Case 1 : If PIOIsOpen1 Then Return IsPIOBitSet(Preferences.ADX1.DigitalIn(port), (line - 1) Mod 8)
+            Case 2 : If PIOIsOpen2 Then Return IsPIOBitSet(Preferences.ADX2.DigitalIn(port), (line - 1) Mod 8)
+            Case 3 : If PIOIsOpen3 Then Return IsPIOBitSet(Preferences.ADX3.DigitalIn(port), (line - 1) Mod 8)
+        End Select
+        Return False
+    End Function
+
+    ''' <summary>
+    ''' An output line is read back from its port the same way as an input line.
+    ''' </summary>
+    Public Function GetSingleGPOLine(device As Short, line As Integer) As Boolean
+        Return GetSingleGPILine(device, line)
+    End Function
+
 End Module

@@ -233,6 +233,80 @@ Partial Module GPIO
     End Sub
 
     ''' <summary>
+    ''' Sets the three ports of a device to the directions shown on the first row of each port (1, 9
+    ''' and 17) of its grid.
+    ''' </summary>
+    Public Sub InitializePortDirections(device As Short)
+        Dim grid As Syncfusion.Windows.Forms.Grid.GridControl = Choose(device, Preferences.SfPIOGrid1, Preferences.SfPIOGrid2, Preferences.SfPIOGrid3)
+        If grid Is Nothing Then Exit Sub
+        For port As Integer = 1 To 3
+            SetIODirection(device, port, grid((port - 1) * 8 + 1, SfPIOGrid_DirectionColumn).Text)
+        Next
+    End Sub
+
+    ''' <summary>
+    ''' Marks every line of a device inactive and drives its OUT lines to the idle level (off, or on
+    ''' when inverted).
+    ''' </summary>
+    Public Sub ResetLines(device As Short)
+        For line As Integer = 1 To 24
+            Select Case device
+                Case 1 : GPOIsActiveDevice1(line) = False
+                Case 2 : GPOIsActiveDevice2(line) = False
+                Case 3 : GPOIsActiveDevice3(line) = False
+            End Select
+            SfPIOGrid_SetInverseStatus(device, line)
+        Next
+    End Sub
+
+    ''' <summary>
+    ''' Takes the interval and duration times of the eight lines of a port (1 to 3) from its grid
+    ''' rows again, after a change of direction has rewritten them.
+    ''' </summary>
+    Public Sub ResetPortTimes(device As Short, port As Integer)
+        For line As Integer = (port - 1) * 8 + 1 To port * 8
+            SfPIOGrid_SetIntervalTimes(device, line)
+            SfPIOGrid_SetDurationTimes(device, line)
+        Next
+    End Sub
+
+    ''' <summary>
+    ''' Stores, for lines firstline to lastline of a device, the values a new port direction gives
+    ''' their grid rows: interval and duration "Hold" for OUT and "-" otherwise, and function "-"
+    ''' when the direction is "-". scope is "Preset", "Playlist" or "Global" (the registry).
+    ''' </summary>
+    Public Sub SetDefaultDirectionParams(scope As String, device As Short, firstline As Integer, lastline As Integer, direction As String)
+        Dim value As String = If(direction = "OUT", "Hold", "-")
+        Dim key As String = "HKEY_CURRENT_USER\Software\TELLAVO Software\Teatro 5\GPIO"
+        For line As Short = firstline To lastline
+            Select Case scope & device
+                Case "Preset1"
+                    Preset_TempBuffer.PIOIntervalDevice1Line(line) = value : Preset_TempBuffer.PIODurationDevice1Line(line) = value
+                    If direction = "-" Then Preset_TempBuffer.PIOFunctionDevice1Line(line) = "-"
+                Case "Preset2"
+                    Preset_TempBuffer.PIOIntervalDevice2Line(line) = value : Preset_TempBuffer.PIODurationDevice2Line(line) = value
+                    If direction = "-" Then Preset_TempBuffer.PIOFunctionDevice2Line(line) = "-"
+                Case "Preset3"
+                    Preset_TempBuffer.PIOIntervalDevice3Line(line) = value : Preset_TempBuffer.PIODurationDevice3Line(line) = value
+                    If direction = "-" Then Preset_TempBuffer.PIOFunctionDevice3Line(line) = "-"
+                Case "Playlist1"
+                    PIOIntervalDevice1Line(line) = value : PIODurationDevice1Line(line) = value
+                    If direction = "-" Then PIOFunctionDevice1Line(line) = "-"
+                Case "Playlist2"
+                    PIOIntervalDevice2Line(line) = value : PIODurationDevice2Line(line) = value
+                    If direction = "-" Then PIOFunctionDevice2Line(line) = "-"
+                Case "Playlist3"
+                    PIOIntervalDevice3Line(line) = value : PIODurationDevice3Line(line) = value
+                    If direction = "-" Then PIOFunctionDevice3Line(line) = "-"
+                Case "Global1", "Global2", "Global3"
+                    My.Computer.Registry.SetValue(key, "PIOIntervalDevice" & device & "Line" & line, value)
+                    My.Computer.Registry.SetValue(key, "PIODurationDevice" & device & "Line" & line, value)
+                    If direction = "-" Then My.Computer.Registry.SetValue(key, "PIOFunctionDevice" & device & "Line" & line, "-")
+            End Select
+        Next
+    End Sub
+
+    ''' <summary>
     ''' Returns one device's playlist values to defaults: inactive, invert off, and "-" for every
     ''' direction, function, interval and duration. The other two devices are left unchanged.
     ''' </summary>

@@ -137,4 +137,17 @@ Partial Module GPIO
 
     End Sub
 
+    ''' <summary>
+    ''' Drives, on all three devices, every line whose function is "Start/Stop Channel n" for this
+    ''' channel, as a cue would. Channels not enabled for GPIO drive nothing.
+    ''' </summary>
+    Public Sub SetPIOLine(ByVal channel As Short, ByVal state As Boolean)
+        If Not Presets.Preset_TempBuffer.GPIOEnabled(channel) Then Exit Sub
+        For line As Byte = 1 To 24
+            If Preferences.SfPIOGrid1(line, SfPIOGrid_FunctionColumn).Text = "Start/Stop Channel " & channel Then CueListSetPIOLine(1, line, state)
+            If Preferences.SfPIOGrid2(line, SfPIOGrid_FunctionColumn).Text = "Start/Stop Channel " & channel Then CueListSetPIOLine(2, line, state)
+            If Preferences.SfPIOGrid3(line, SfPIOGrid_FunctionColumn).Text = "Start/Stop Channel " & channel Then CueListSetPIOLine(3, line, state)
+        Next
+    End Sub
+
 End Module

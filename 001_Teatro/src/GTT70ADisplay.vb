@@ -1097,7 +1097,7 @@ Module GTT70ADisplay
         End If
         PrintUnicodeText(GTT70ActiveChannel.ToString)
 
-        If Preset_TempBuffer.ChannelIsExpanded(GTT70ActiveChannel) = True Then
+        If Preset_TempBuffer.IsCaption(GTT70ActiveChannel) = True Then
             Draw_Channel_Name_Editscreen(GTT70ActiveChannel, Preset_TempBuffer.ChannelFileList_FilePath(GTT70ActiveChannel, Preset_TempBuffer.PathlistIndex(GTT70ActiveChannel)))
         Else
             Draw_Channel_Name_Editscreen(GTT70ActiveChannel, ExtractFilename(Preset_TempBuffer.LoadedSoundFile(GTT70ActiveChannel), False))
@@ -1311,7 +1311,7 @@ Module GTT70ADisplay
             SetTextInsertionPoint(10, 2)
         End If
         PrintUnicodeText(GTT70ActiveChannel.ToString)
-        If Preset_TempBuffer.ChannelIsExpanded(GTT70ActiveChannel) = True Then
+        If Preset_TempBuffer.IsCaption(GTT70ActiveChannel) = True Then
             Draw_Channel_Name_Editscreen(GTT70ActiveChannel, Preset_TempBuffer.ChannelFileList_FilePath(GTT70ActiveChannel, Preset_TempBuffer.PathlistIndex(GTT70ActiveChannel)))
         Else
             Draw_Channel_Name_Editscreen(GTT70ActiveChannel, ExtractFilename(Preset_TempBuffer.LoadedSoundFile(GTT70ActiveChannel), False))
@@ -2223,12 +2223,12 @@ Module GTT70ADisplay
         Select Case GTT70ActiveChannelPage
             Case 1
                 If channel > 32 Then Exit Sub
-                ' Locked channels show the bare name, without play or stop group prefixes.
-                If Preset_TempBuffer.Locked(channel) = False Then name = AddPSGroupsToName(channel, name)
+                ' Caption channels show the bare name, without play or stop group prefixes.
+                If Preset_TempBuffer.IsCaption(channel) = False Then name = AddPSGroupsToName(channel, name)
                 UpdateLabel(channel, name)
             Case 2
                 If channel < 33 Then Exit Sub
-                If Preset_TempBuffer.Locked(channel) = False Then name = AddPSGroupsToName(channel, name)
+                If Preset_TempBuffer.IsCaption(channel) = False Then name = AddPSGroupsToName(channel, name)
                 ' On page 2, channel 40 goes to name label 8.
                 UpdateLabel(channel - 32, name)
         End Select
@@ -2249,7 +2249,7 @@ Module GTT70ADisplay
         ' label 3.
         first_channel = (GTT70ActiveChannelPage - 1) * 8
         If channel < first_channel + 1 Or channel > first_channel + 8 Then Exit Sub
-        If Preset_TempBuffer.Locked(channel) = False Then name = AddPSGroupsToName(channel, name)
+        If Preset_TempBuffer.IsCaption(channel) = False Then name = AddPSGroupsToName(channel, name)
         UpdateLabel(channel - first_channel, name)
 
         Application.DoEvents()
@@ -2260,7 +2260,7 @@ Module GTT70ADisplay
 
         ' Only the active channel's name is shown on the edit screen.
         If channel = GTT70ActiveChannel Then
-            If Preset_TempBuffer.Locked(channel) = False Then name = AddPSGroupsToName(channel, name)
+            If Preset_TempBuffer.IsCaption(channel) = False Then name = AddPSGroupsToName(channel, name)
             UpdateLabel(1, name)
         End If
 
@@ -2523,12 +2523,12 @@ Module GTT70ADisplay
             If include_names = True Then
                 ' The name comes from the first source that applies: info text (when enabled and
                 ' not empty, with line breaks turned into spaces), then the current file-list path
-                ' of an expanded channel, then the loaded file name.
+                ' of a caption channel, then the loaded file name.
                 If My.Forms.Preferences.chkTR3UseInfoFieldText.Checked = True And Preset_TempBuffer.Info(n) <> "" Then
                     name = Preset_TempBuffer.Info(n).Replace(vbCrLf, " ")
                     Draw_Channel_Name(n, name)
                 Else
-                    If Preset_TempBuffer.ChannelIsExpanded(n) = True Then
+                    If Preset_TempBuffer.IsCaption(n) = True Then
                         Draw_Channel_Name(n, Preset_TempBuffer.ChannelFileList_FilePath(n, Preset_TempBuffer.PathlistIndex(n)))
                     Else
                         Draw_Channel_Name(n, ExtractFilename(Preset_TempBuffer.LoadedSoundFile(n), False))

@@ -935,7 +935,7 @@ ErrorHandler:
             If Preferences.chkJLCUseInfoText.Checked = True Then
                 SendSoundname(i, Preset_TempBuffer.Info(i))
             Else
-                If Preset_TempBuffer.IsJinglePlayer(i) Then
+                If Preset_TempBuffer.IsCaption(i) Then
                     soundname = Preset_TempBuffer.ChannelFileList_FilePath(i, Preset_TempBuffer.PathlistIndex(i))
                 Else
                     soundname = ExtractFilename(Preset_TempBuffer.LoadedSoundFile(i), False)

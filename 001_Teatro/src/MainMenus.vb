@@ -468,9 +468,9 @@ Module MainMenus
     ' is also reached by falling through after a normal run.
     On Error GoTo ErrorHandler
 
-    ' Entries with Buffer_Color True are those the caption rename works on. They have no file name
+    ' Entries with IsCaption True are those the caption rename works on. They have no file name
     ' to search for.
-    If Preset_TempBuffer.Buffer_Color(SelectedChannel) = True Then Exit Sub
+    If Preset_TempBuffer.IsCaption(SelectedChannel) = True Then Exit Sub
 
     SoundPreviewSearch.Show()
     SoundPreviewSearch.TabControl1.SelectTab("tabSearch")
@@ -577,8 +577,8 @@ ErrorHandler:       'General error handler
   '
 
   Public Sub Menu_OpenSoundInInternalAudioEditor(ByVal sender As Object, ByVal e As System.EventArgs)
-    ' Entries with Buffer_Color True are not opened in the editor.
-    If Preset_TempBuffer.Buffer_Color(SelectedChannel) = False Then
+    ' Entries with IsCaption True are not opened in the editor.
+    If Preset_TempBuffer.IsCaption(SelectedChannel) = False Then
       AudioEditor.ASE_LoadSoundFromSelectedChannel = True
       AudioEditor.ASE_EditorMode = "Audio"
       AudioEditor.Show()
@@ -634,9 +634,9 @@ ErrorHandler:       'General error handler
     If MainForm.lstSounds.SelectedIndex = -1 Then Exit Sub
     Entry = MainForm.lstSounds.SelectedIndex
     channel = SelectedChannel
-    ' Only entries with Buffer_Color True can be renamed here. Any other entry leaves without a
+    ' Only entries with IsCaption True can be renamed here. Any other entry leaves without a
     ' prompt.
-    If Preset_TempBuffer.Buffer_Color(SelectedChannel) = False Then Exit Sub
+    If Preset_TempBuffer.IsCaption(SelectedChannel) = False Then Exit Sub
 
     ' The stored caption carries a two-character prefix. It is stripped so the input box shows
     ' just the name.
@@ -1302,9 +1302,9 @@ ErrorHandler:       'General error handler
       End If
       Exit Sub
     End If
-    ' Entries with Buffer_Color True, and channels with no loaded file, are not sent to the
+    ' Entries with IsCaption True, and channels with no loaded file, are not sent to the
     ' editor.
-    If Preset_TempBuffer.Buffer_Color(SelectedChannel) = True Then Exit Sub
+    If Preset_TempBuffer.IsCaption(SelectedChannel) = True Then Exit Sub
     wavefile = Preset_TempBuffer.LoadedSoundFile(SelectedChannel)
     If wavefile = "" Then Exit Sub
     ' Both the editor path and the sound path are quoted, so paths with spaces reach the editor as

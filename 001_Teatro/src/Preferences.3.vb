@@ -12,6 +12,8 @@ Imports Syncfusion.Drawing
 Partial Public Class Preferences
     Inherits System.Windows.Forms.Form
 
+    Private CollectionLoading As Boolean
+
     ''' <summary>
     ''' Rebuilds the output list from the checked rows of SfOutputDeviceNamesGrid, where column 1 is
     ''' the display checkbox and column 3 the display name. It then maps the 64 preset outputs to

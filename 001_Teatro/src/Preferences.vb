@@ -72,13 +72,13 @@ Partial Public Class Preferences
 		' Refreshes the labels on touchscreen play buttons 1 to 32 from the temporary preset
 		' buffer.
 		For I As Short = 1 To 32
-			Touchscreen.SetPlayButtonSoundname(I, ExtractFilename(Preset_TempBuffer.LoadedSoundFile(I)))
+			Touchscreen.SetPlayButtonSoundname(I, ExtractFilename(Preset_TempBuffer.LoadedSoundFile(I), False))
 		Next
 	End Sub
 
 	Private Sub rbtnTouchscreenNamesOnly_Click(ByVal sender As Object, ByVal e As EventArgs) Handles rbtnTouchscreenNamesOnly.Click
 		For I As Short = 1 To 32
-			Touchscreen.SetPlayButtonSoundname(I, ExtractFilename(Preset_TempBuffer.LoadedSoundFile(I)))
+			Touchscreen.SetPlayButtonSoundname(I, ExtractFilename(Preset_TempBuffer.LoadedSoundFile(I), False))
 		Next
 	End Sub
 

@@ -458,7 +458,7 @@ Module Presets
             If Preset_TempBuffer.ChannelFileListCount(counter) > 0 Then
                 For counter2 As Integer = 0 To Preset_TempBuffer.ChannelFileListCount(counter) - 1
                     ' A path containing ">" is never looked up on disk and is marked FileIsOnline
-                    ' False. The IsOnline flag further down is set True for the same marker.
+                    ' False. The IsCaption flag further down is set True for the same marker.
                     If Preset_TempBuffer.ChannelFileList_FilePath(counter, counter2).Contains(">") Then
                         Preset_TempBuffer.ChannelFileList_FileIsOnline(counter, counter2) = False
                     Else
@@ -570,14 +570,14 @@ Module Presets
             ' Reads the file list entry at this channel's PathlistIndex, taken from SourcePreset
             ' just above, out of the lists copied into the buffer at the start of the recall.
             If Preset_TempBuffer.ChannelFileList_FilePath(counter, Preset_TempBuffer.PathlistIndex(counter)).Contains(">") Then
-                Preset_TempBuffer.IsOnline(counter) = True
+                Preset_TempBuffer.IsCaption(counter) = True
             Else
-                Preset_TempBuffer.IsOnline(counter) = False
+                Preset_TempBuffer.IsCaption(counter) = False
             End If
 
             ' The list entry is selected when a sound file name is set, even for a file that is
             ' missing, or when the path carries the ">" marker.
-            If Preset_TempBuffer.LoadedSoundFile(counter) <> "-" Or Preset_TempBuffer.IsOnline(counter) = True Then
+            If Preset_TempBuffer.LoadedSoundFile(counter) <> "-" Or Preset_TempBuffer.IsCaption(counter) = True Then
                 Select_Hosted_Soundlist_Entry(counter, Preset_TempBuffer.PathlistIndex(counter))
                 T3_SelectSoundlistEntry(counter, Preset_TempBuffer.PathlistIndex(counter))
             End If
@@ -980,7 +980,7 @@ Module Presets
                 Preset(presetnumber).SoundDeviceName(counter) = Preset_TempBuffer.SoundDeviceName(counter)
                 Preset(presetnumber).SurroundSpeaker(counter) = Preset_TempBuffer.SurroundSpeaker(counter)
                 Preset(presetnumber).PathlistIndex(counter) = Preset_TempBuffer.PathlistIndex(counter)
-                Preset(presetnumber).IsOnline(counter) = Preset_TempBuffer.IsOnline(counter)
+                Preset(presetnumber).IsCaption(counter) = Preset_TempBuffer.IsCaption(counter)
                 Preset(presetnumber).Info(counter) = Preset_TempBuffer.Info(counter)
                 Preset(presetnumber).RangeStart(counter) = Preset_TempBuffer.RangeStart(counter)
                 Preset(presetnumber).RangeEnd(counter) = Preset_TempBuffer.RangeEnd(counter)
@@ -1351,7 +1351,7 @@ Module Presets
         ' Compares the stored preset against Preset_TempBuffer, the live state, and stops at the
         ' first difference. The order is: per-channel settings and VST for all 64 channels, then
         ' the 20 cue slots of each channel, then the preset-wide GPIO, then the file lists. Name,
-        ' IsOnline and FileIsOnline are not compared.
+        ' IsCaption and FileIsOnline are not compared.
         PresetCheckOutput("Checking Preset " & CStr(presetnumber))
 
         For counter As Short = 1 To 64
@@ -1834,7 +1834,7 @@ PresetHasChanged:
             Preset(targetpreset).SoundDeviceName(counter) = Preset(sourcepreset).SoundDeviceName(counter)
             Preset(targetpreset).SurroundSpeaker(counter) = Preset(sourcepreset).SurroundSpeaker(counter)
             Preset(targetpreset).PathlistIndex(counter) = Preset(sourcepreset).PathlistIndex(counter)
-            Preset(targetpreset).IsOnline(counter) = Preset(sourcepreset).IsOnline(counter)
+            Preset(targetpreset).IsCaption(counter) = Preset(sourcepreset).IsCaption(counter)
             Preset(targetpreset).Info(counter) = Preset(sourcepreset).Info(counter)
             Preset(targetpreset).RangeStart(counter) = Preset(sourcepreset).RangeStart(counter)
             Preset(targetpreset).RangeEnd(counter) = Preset(sourcepreset).RangeEnd(counter)
@@ -2215,7 +2215,7 @@ PresetHasChanged:
         Target.SoundDeviceName(targetchannel) = Source.SoundDeviceName(sourcechannel)
         Target.SurroundSpeaker(targetchannel) = Source.SurroundSpeaker(sourcechannel)
         Target.PathlistIndex(targetchannel) = Source.PathlistIndex(sourcechannel)
-        Target.IsOnline(targetchannel) = Source.IsOnline(sourcechannel)
+        Target.IsCaption(targetchannel) = Source.IsCaption(sourcechannel)
         Target.Info(targetchannel) = Source.Info(sourcechannel)
         Target.RangeStart(targetchannel) = Source.RangeStart(sourcechannel)
         Target.RangeEnd(targetchannel) = Source.RangeEnd(sourcechannel)

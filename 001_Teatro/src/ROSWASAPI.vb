@@ -25,11 +25,11 @@ Module ROSWASAPI
         Dim Reg_Save_Path As String = "HKEY_CURRENT_USER\Software\TELLAVO Software\Teatro 5\WASAPI Sound Device Assignment"
         Dim HashOfSoundDevices As Integer = 0
 
-        MainForm.ADJS.WASAPI.DeviceGetCount(Audio_Sound_Device_Type_Playback, ROSWASAPI_SoundDeviceCount)
+        MainForm.ADJS.WASAPI.DeviceGetCount(AudioDjStudio.enumWasapiDeviceTypes.Eadwasdt_playback, ROSWASAPI_SoundDeviceCount)
 
         For dev = 0 To (ROSWASAPI_SoundDeviceCount - 1)
             ReDim Preserve ROSWASAPI_SoundDeviceName(dev)
-            ROSWASAPI_SoundDeviceName(dev) = MainForm.ADJS.WASAPI.DeviceGetDesc(dev, Audio_Sound_Device_Type_Playback)
+            ROSWASAPI_SoundDeviceName(dev) = MainForm.ADJS.WASAPI.DeviceGetDesc(dev, AudioDjStudio.enumWasapiDeviceTypes.Eadwasdt_playback)
             ' The hash is a plain sum of per-name values, so it ignores order: the same devices in
             ' a new order give the same hash and trigger no reset.
             HashOfSoundDevices = HashOfSoundDevices + StringValue(ROSWASAPI_SoundDeviceName(dev))

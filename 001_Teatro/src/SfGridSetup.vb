@@ -25,6 +25,7 @@ Module SfGridSetup
     Public SfGrid_HostedSoundlist_Font_Missing As Font
     Public SfGrid_HostedSoundlist_Font_Caption As Font
     Public SfGrid_FixedColumns As Integer = 0
+    Public SfGridChannelCountdownModeOnPlay As Integer
     Public SfGrid_Level_Timer As New System.Windows.Forms.Timer
 
     Public TC_Input_Target_Channel As Integer

@@ -849,7 +849,7 @@ Module SfGridWrite
                 ' The grid receives the display name, while the buffer stores the channel pair
                 ' name.
                 Set_Output(channel, ZENNENO_SoundDeviceDisplayName(0))
-                Preset_TempBuffer.set_SoundDeviceName(channel, ZENNENO_ChannelPairName(0))
+                Preset_TempBuffer.SoundDeviceName(channel) = ZENNENO_ChannelPairName(0)
             Next
 
         Catch
@@ -875,7 +875,7 @@ Module SfGridWrite
             For channel As Short = 1 To 64
                 ' Row 1 is the default output for all 64 channels, whether or not it is enabled.
                 Set_Output(channel, Preferences.SfOutputDeviceNamesGrid(1, 3).Text)
-                Preset_TempBuffer.set_SoundDeviceName(channel, Preferences.SfOutputDeviceNamesGrid(1, 2).Text)
+                Preset_TempBuffer.SoundDeviceName(channel) = Preferences.SfOutputDeviceNamesGrid(1, 2).Text
             Next
         Catch
             ResetAudioDeviceUserConfiguration()
@@ -897,7 +897,7 @@ Module SfGridWrite
 
             For channel As Short = 1 To 64
                 Set_Output(channel, Preferences.SfOutputDeviceNamesGrid(1, 3).Text)
-                Preset_TempBuffer.set_SoundDeviceName(channel, Preferences.SfOutputDeviceNamesGrid(1, 2).Text)
+                Preset_TempBuffer.SoundDeviceName(channel) = Preferences.SfOutputDeviceNamesGrid(1, 2).Text
             Next
         Catch
             ResetAudioDeviceUserConfiguration()
@@ -1017,53 +1017,53 @@ Module SfGridWrite
                     ' Values come from Preset_TempBuffer of the source channel, so the buffer must
                     ' already hold the source's new value. Each case updates the audio engine
                     ' first, then the grid cell, and for some settings the T3 interface.
-                    Audio.SetRestart(channel, Preset_TempBuffer.get_Restart(sourcechannel))
-                    Set_Restart(channel, Preset_TempBuffer.get_Restart(sourcechannel))
-                    T3_Interface.T3_Set_Restart(channel, Preset_TempBuffer.get_Restart(sourcechannel))
+                    Audio.SetRestart(channel, Preset_TempBuffer.Restart(sourcechannel))
+                    Set_Restart(channel, Preset_TempBuffer.Restart(sourcechannel))
+                    T3_Interface.T3_Set_Restart(channel, Preset_TempBuffer.Restart(sourcechannel))
 
                 Case "Loop"
-                    Audio.SetLoop(channel, Preset_TempBuffer.get_Looped(sourcechannel))
-                    Set_Loop(channel, Preset_TempBuffer.get_Looped(sourcechannel))
-                    T3_Interface.T3_Set_Loop(channel, Preset_TempBuffer.get_Looped(sourcechannel))
+                    Audio.SetLoop(channel, Preset_TempBuffer.Looped(sourcechannel))
+                    Set_Loop(channel, Preset_TempBuffer.Looped(sourcechannel))
+                    T3_Interface.T3_Set_Loop(channel, Preset_TempBuffer.Looped(sourcechannel))
 
                 Case "Pause"
-                    Audio.SetPause(channel, Preset_TempBuffer.get_Pause(sourcechannel))
-                    Set_Pause(channel, Preset_TempBuffer.get_Pause(sourcechannel))
-                    T3_Interface.T3_Set_Pause(channel, Preset_TempBuffer.get_Pause(sourcechannel))
+                    Audio.SetPause(channel, Preset_TempBuffer.Pause(sourcechannel))
+                    Set_Pause(channel, Preset_TempBuffer.Pause(sourcechannel))
+                    T3_Interface.T3_Set_Pause(channel, Preset_TempBuffer.Pause(sourcechannel))
 
                 Case "Hold"
-                    Audio.SetHold(channel, Preset_TempBuffer.get_Hold(sourcechannel))
-                    Set_Hold(channel, Preset_TempBuffer.get_Hold(sourcechannel))
-                    T3_Interface.T3_Set_Hold(channel, Preset_TempBuffer.get_Hold(sourcechannel))
+                    Audio.SetHold(channel, Preset_TempBuffer.Hold(sourcechannel))
+                    Set_Hold(channel, Preset_TempBuffer.Hold(sourcechannel))
+                    T3_Interface.T3_Set_Hold(channel, Preset_TempBuffer.Hold(sourcechannel))
 
                 Case "Jump"
-                    Audio.SetJump(channel, Preset_TempBuffer.get_Jump(sourcechannel))
-                    Set_Jump(channel, Preset_TempBuffer.get_Jump(sourcechannel))
-                    T3_Interface.T3_Set_Jump(channel, Preset_TempBuffer.get_Jump(sourcechannel))
+                    Audio.SetJump(channel, Preset_TempBuffer.Jump(sourcechannel))
+                    Set_Jump(channel, Preset_TempBuffer.Jump(sourcechannel))
+                    T3_Interface.T3_Set_Jump(channel, Preset_TempBuffer.Jump(sourcechannel))
 
                 Case "Auto"
-                    Audio.SetAuto(channel, Preset_TempBuffer.get_Auto(sourcechannel))
-                    Set_Auto(channel, Preset_TempBuffer.get_Auto(sourcechannel))
-                    T3_Interface.T3_Set_Autostart(channel, Preset_TempBuffer.get_Auto(sourcechannel))
+                    Audio.SetAuto(channel, Preset_TempBuffer.Auto(sourcechannel))
+                    Set_Auto(channel, Preset_TempBuffer.Auto(sourcechannel))
+                    T3_Interface.T3_Set_Autostart(channel, Preset_TempBuffer.Auto(sourcechannel))
 
                 Case "Fades"
-                    Audio.SetFades(channel, Preset_TempBuffer.get_FadesEnabled(sourcechannel))
-                    Set_Fades(channel, Preset_TempBuffer.get_FadesEnabled(sourcechannel))
+                    Audio.SetFades(channel, Preset_TempBuffer.FadesEnabled(sourcechannel))
+                    Set_Fades(channel, Preset_TempBuffer.FadesEnabled(sourcechannel))
 
                 Case "Range"
-                    Audio.SetRange(channel, Preset_TempBuffer.get_RangeEnabled(sourcechannel))
-                    Set_Range(channel, Preset_TempBuffer.get_RangeEnabled(sourcechannel))
+                    Audio.SetRange(channel, Preset_TempBuffer.RangeEnabled(sourcechannel))
+                    Set_Range(channel, Preset_TempBuffer.RangeEnabled(sourcechannel))
 
                 Case "Info"
                     ' Info only exists in the buffer and the grid, so no audio call is made.
-                    Preset_TempBuffer.set_Info(channel, Preset_TempBuffer.get_Info(sourcechannel))
-                    Set_Info(channel, Preset_TempBuffer.get_Info(sourcechannel))
+                    Preset_TempBuffer.Info(channel) = Preset_TempBuffer.Info(sourcechannel)
+                    Set_Info(channel, Preset_TempBuffer.Info(sourcechannel))
 
                 Case "Output"
                     ' The audio engine receives the stored device name. The grid shows it through
                     ' ConvertDeviceNameToDisplayName.
-                    Audio.ChangeOutputDevice(channel, Preset_TempBuffer.get_SoundDeviceName(sourcechannel), False)
-                    Set_Output(channel, Preset_TempBuffer.get_SoundDeviceName(sourcechannel))
+                    Audio.ChangeOutputDevice(channel, Preset_TempBuffer.SoundDeviceName(sourcechannel), False)
+                    Set_Output(channel, Preset_TempBuffer.SoundDeviceName(sourcechannel))
 
                 Case "Surround"
                     ' Surround is copied only under WDM or WASAPI, and only to channels with more
@@ -1071,8 +1071,8 @@ Module SfGridWrite
                     If ADJS_AudioEngine = "WDM" Or ADJS_AudioEngine = "WASAPI" Then
                         If ADJS_Get_Surround_Speakers_Count(channel) > 2 Then
                             ADJS_Set_Surround_Configuration(channel)
-                            Audio.SetSurroundSpeaker(channel, Preset_TempBuffer.get_SurroundSpeaker(sourcechannel))
-                            Set_SurroundSpeaker(channel, Preset_TempBuffer.get_SurroundSpeaker(sourcechannel))
+                            Audio.SetSurroundSpeaker(channel, Preset_TempBuffer.SurroundSpeaker(sourcechannel))
+                            Set_SurroundSpeaker(channel, Preset_TempBuffer.SurroundSpeaker(sourcechannel))
                             ' The sound is reloaded after the speaker change, and playback
                             ' continues.
                             Audio.ReloadSoundAndContinuePlayback(channel)
@@ -1080,78 +1080,78 @@ Module SfGridWrite
                     End If
 
                 Case "Fade In"
-                    Audio.SetFadeIn(channel, Preset_TempBuffer.get_FadeIn(sourcechannel))
-                    Set_FadeIn(channel, Preset_TempBuffer.get_FadeIn(sourcechannel))
+                    Audio.SetFadeIn(channel, Preset_TempBuffer.FadeIn(sourcechannel))
+                    Set_FadeIn(channel, Preset_TempBuffer.FadeIn(sourcechannel))
 
                 Case "Fade Out"
-                    Audio.SetFadeOut(channel, Preset_TempBuffer.get_FadeOut(sourcechannel))
-                    Set_FadeOut(channel, Preset_TempBuffer.get_FadeOut(sourcechannel))
+                    Audio.SetFadeOut(channel, Preset_TempBuffer.FadeOut(sourcechannel))
+                    Set_FadeOut(channel, Preset_TempBuffer.FadeOut(sourcechannel))
 
                 Case "Fade In Curve"
-                    Audio.SetFadeInCurve(channel, Preset_TempBuffer.get_FadeInCurve(sourcechannel))
-                    Set_FadeInCurve(channel, Preset_TempBuffer.get_FadeInCurve(sourcechannel))
+                    Audio.SetFadeInCurve(channel, Preset_TempBuffer.FadeInCurve(sourcechannel))
+                    Set_FadeInCurve(channel, Preset_TempBuffer.FadeInCurve(sourcechannel))
 
                 Case "Fade Out Curve"
-                    Audio.SetFadeOutCurve(channel, Preset_TempBuffer.get_FadeOutCurve(sourcechannel))
-                    Set_FadeOutCurve(channel, Preset_TempBuffer.get_FadeOutCurve(sourcechannel))
+                    Audio.SetFadeOutCurve(channel, Preset_TempBuffer.FadeOutCurve(sourcechannel))
+                    Set_FadeOutCurve(channel, Preset_TempBuffer.FadeOutCurve(sourcechannel))
 
                 Case "MIDI In"
-                    Audio.SetMidiInNote(channel, Preset_TempBuffer.get_MidiInNote(sourcechannel))
-                    Set_MidiInNote(channel, Preset_TempBuffer.get_MidiInNote(sourcechannel))
+                    Audio.SetMidiInNote(channel, Preset_TempBuffer.MidiInNote(sourcechannel))
+                    Set_MidiInNote(channel, Preset_TempBuffer.MidiInNote(sourcechannel))
 
                 Case "MIDI Out"
-                    Audio.SetMidiOutNote(channel, Preset_TempBuffer.get_MidiOutNote(sourcechannel))
-                    Set_MidiOutNote(channel, Preset_TempBuffer.get_MidiOutNote(sourcechannel))
+                    Audio.SetMidiOutNote(channel, Preset_TempBuffer.MidiOutNote(sourcechannel))
+                    Set_MidiOutNote(channel, Preset_TempBuffer.MidiOutNote(sourcechannel))
 
                 Case "MIDI In Channel"
-                    Audio.SetMidiInChannel(channel, Preset_TempBuffer.get_MidiInChannel(sourcechannel))
-                    Set_MidiInChannel(channel, Preset_TempBuffer.get_MidiInChannel(sourcechannel))
+                    Audio.SetMidiInChannel(channel, Preset_TempBuffer.MidiInChannel(sourcechannel))
+                    Set_MidiInChannel(channel, Preset_TempBuffer.MidiInChannel(sourcechannel))
 
                 Case "MIDI Out Channel"
-                    Audio.SetMidiOutChannel(channel, Preset_TempBuffer.get_MidiOutChannel(sourcechannel))
-                    Set_MidiOutChannel(channel, Preset_TempBuffer.get_MidiOutChannel(sourcechannel))
+                    Audio.SetMidiOutChannel(channel, Preset_TempBuffer.MidiOutChannel(sourcechannel))
+                    Set_MidiOutChannel(channel, Preset_TempBuffer.MidiOutChannel(sourcechannel))
 
                 Case "MIDI"
-                    Audio.SetMidi(channel, Preset_TempBuffer.get_MidiEnabled(sourcechannel))
-                    Set_Midi(channel, Preset_TempBuffer.get_MidiEnabled(sourcechannel))
+                    Audio.SetMidi(channel, Preset_TempBuffer.MidiEnabled(sourcechannel))
+                    Set_Midi(channel, Preset_TempBuffer.MidiEnabled(sourcechannel))
 
                 Case "Play Group"
-                    Audio.SetPlayGroup(channel, Preset_TempBuffer.get_PlayGroup(sourcechannel), True)
-                    Set_PlayGroup(channel, Preset_TempBuffer.get_PlayGroup(sourcechannel))
-                    T3_Interface.T3_Set_PlayGroup(channel, Preset_TempBuffer.get_PlayGroup(sourcechannel))
+                    Audio.SetPlayGroup(channel, Preset_TempBuffer.PlayGroup(sourcechannel), True)
+                    Set_PlayGroup(channel, Preset_TempBuffer.PlayGroup(sourcechannel))
+                    T3_Interface.T3_Set_PlayGroup(channel, Preset_TempBuffer.PlayGroup(sourcechannel))
 
                 Case "Stop Group"
-                    Audio.SetStopGroup(channel, Preset_TempBuffer.get_StopGroup(sourcechannel), True)
-                    Set_StopGroup(channel, Preset_TempBuffer.get_StopGroup(sourcechannel))
-                    T3_Interface.T3_Set_StopGroup(channel, Preset_TempBuffer.get_StopGroup(sourcechannel))
+                    Audio.SetStopGroup(channel, Preset_TempBuffer.StopGroup(sourcechannel), True)
+                    Set_StopGroup(channel, Preset_TempBuffer.StopGroup(sourcechannel))
+                    T3_Interface.T3_Set_StopGroup(channel, Preset_TempBuffer.StopGroup(sourcechannel))
 
                 Case "Volume"
-                    Audio.SetVolume(channel, Preset_TempBuffer.get_Volume(sourcechannel))
-                    Set_Volume(channel, Preset_TempBuffer.get_Volume(sourcechannel))
+                    Audio.SetVolume(channel, Preset_TempBuffer.Volume(sourcechannel))
+                    Set_Volume(channel, Preset_TempBuffer.Volume(sourcechannel))
 
                 Case "Pan"
-                    Audio.SetPan(channel, Preset_TempBuffer.get_Pan(sourcechannel))
-                    Set_Pan(channel, Preset_TempBuffer.get_Pan(sourcechannel))
+                    Audio.SetPan(channel, Preset_TempBuffer.Pan(sourcechannel))
+                    Set_Pan(channel, Preset_TempBuffer.Pan(sourcechannel))
 
                 Case "Varispeed"
-                    Audio.SetVarispeed(channel, Preset_TempBuffer.get_Varispeed(sourcechannel))
-                    Set_VariSpeed(channel, Preset_TempBuffer.get_Varispeed(sourcechannel))
+                    Audio.SetVarispeed(channel, Preset_TempBuffer.Varispeed(sourcechannel))
+                    Set_VariSpeed(channel, Preset_TempBuffer.Varispeed(sourcechannel))
 
                 Case "MTC Start"
-                    Audio.SetMTCStartTime(channel, Preset_TempBuffer.get_MTCStartTime(sourcechannel))
-                    Set_MTCStartTime(channel, Preset_TempBuffer.get_MTCStartTime(sourcechannel))
+                    Audio.SetMTCStartTime(channel, Preset_TempBuffer.MTCStartTime(sourcechannel))
+                    Set_MTCStartTime(channel, Preset_TempBuffer.MTCStartTime(sourcechannel))
 
                 Case "MTC Stop"
-                    Audio.SetMTCStopTime(channel, Preset_TempBuffer.get_MTCStopTime(sourcechannel))
-                    Set_MTCStopTime(channel, Preset_TempBuffer.get_MTCStopTime(sourcechannel))
+                    Audio.SetMTCStopTime(channel, Preset_TempBuffer.MTCStopTime(sourcechannel))
+                    Set_MTCStopTime(channel, Preset_TempBuffer.MTCStopTime(sourcechannel))
 
                 Case "MTC"
-                    Audio.SetMTC(channel, Preset_TempBuffer.get_MTCEnabled(sourcechannel))
-                    Set_MTC(channel, Preset_TempBuffer.get_MTCEnabled(sourcechannel))
+                    Audio.SetMTC(channel, Preset_TempBuffer.MTCEnabled(sourcechannel))
+                    Set_MTC(channel, Preset_TempBuffer.MTCEnabled(sourcechannel))
 
                 Case "GPIO"
-                    Audio.SetGPIO(channel, Preset_TempBuffer.get_GPIOEnabled(sourcechannel))
-                    Set_GPIO(channel, Preset_TempBuffer.get_GPIOEnabled(sourcechannel))
+                    Audio.SetGPIO(channel, Preset_TempBuffer.GPIOEnabled(sourcechannel))
+                    Set_GPIO(channel, Preset_TempBuffer.GPIOEnabled(sourcechannel))
 
             End Select
 
@@ -1251,12 +1251,12 @@ Module SfGridWrite
         ' ASIO and WDM reset the stored device to the first display name. For any other engine,
         ' the buffer keeps its current device, and Set_Output shows that device.
         If ADJS_AudioEngine = "ASIO" Then
-            Preset_TempBuffer.set_SoundDeviceName(channel, ZENNENO_SoundDeviceDisplayName(0))
+            Preset_TempBuffer.SoundDeviceName(channel) = ZENNENO_SoundDeviceDisplayName(0)
         ElseIf ADJS_AudioEngine = "WDM" Then
-            Preset_TempBuffer.set_SoundDeviceName(channel, ROSWDM_SoundDeviceDisplayName(0))
+            Preset_TempBuffer.SoundDeviceName(channel) = ROSWDM_SoundDeviceDisplayName(0)
         End If
 
-        Set_Output(channel, Preset_TempBuffer.get_SoundDeviceName(channel))
+        Set_Output(channel, Preset_TempBuffer.SoundDeviceName(channel))
 
     End Sub
 
@@ -1418,7 +1418,7 @@ Module SfGridWrite
             For i As Integer = 1 To 20
                 ' Checks cuelist slots 1 to 20. The flag only ever goes from False to True, so a
                 ' single active slot is enough.
-                If Preset_TempBuffer.get_ChannelCueList_Active(channelnumber, i) Then
+                If Preset_TempBuffer.ChannelCueList_Active(channelnumber, i) Then
                     extended = True
                 End If
             Next
@@ -1440,7 +1440,7 @@ Module SfGridWrite
                 extended = False
 
                 For i2 As Integer = 1 To 20
-                    If Preset_TempBuffer.get_ChannelCueList_Active(i1, i2) Then
+                    If Preset_TempBuffer.ChannelCueList_Active(i1, i2) Then
                         extended = True
                     End If
                 Next
@@ -1472,28 +1472,28 @@ Module SfGridWrite
 
         ' An empty first path means no file list. In that case the collection stays cleared, and
         ' the cell's choice list is not reassigned.
-        If Preset_TempBuffer.get_ChannelFileList_FilePath(channel, 0) <> "" Then
+        If Preset_TempBuffer.ChannelFileList_FilePath(channel, 0) <> "" Then
             Dim n As Integer = Preset_TempBuffer.ChannelFileListCount(channel) - 1
             For i As Integer = 0 To n
-                If Preset_TempBuffer.get_ChannelFileList_FileIsOnline(channel, i) Then
+                If Preset_TempBuffer.ChannelFileList_FileIsOnline(channel, i) Then
                     ' DisplayFullPath decides between the full path and the file name only. The
                     ' hosted soundlist below always uses file names.
                     If DisplayFullPath Then
-                        SfGridSoundlistCollection.Add(Preset_TempBuffer.get_ChannelFileList_FilePath(channel, i))
+                        SfGridSoundlistCollection.Add(Preset_TempBuffer.ChannelFileList_FilePath(channel, i))
                     Else
-                        SfGridSoundlistCollection.Add(ExtractFilename(Preset_TempBuffer.get_ChannelFileList_FilePath(channel, i), False))
+                        SfGridSoundlistCollection.Add(ExtractFilename(Preset_TempBuffer.ChannelFileList_FilePath(channel, i), False))
                     End If
                 Else
                     ' Offline entries containing ">" are listed verbatim, without the " (?)"
                     ' marker. Every other offline file gets the marker, which Set_Soundname turns
                     ' red.
-                    If Preset_TempBuffer.get_ChannelFileList_FilePath(channel, i).Contains(">") Then
-                        SfGridSoundlistCollection.Add(Preset_TempBuffer.get_ChannelFileList_FilePath(channel, i))
+                    If Preset_TempBuffer.ChannelFileList_FilePath(channel, i).Contains(">") Then
+                        SfGridSoundlistCollection.Add(Preset_TempBuffer.ChannelFileList_FilePath(channel, i))
                     Else
                         If DisplayFullPath Then
-                            SfGridSoundlistCollection.Add(Preset_TempBuffer.get_ChannelFileList_FilePath(channel, i) & " (?)")
+                            SfGridSoundlistCollection.Add(Preset_TempBuffer.ChannelFileList_FilePath(channel, i) & " (?)")
                         Else
-                            SfGridSoundlistCollection.Add(ExtractFilename(Preset_TempBuffer.get_ChannelFileList_FilePath(channel, i), False) & " (?)")
+                            SfGridSoundlistCollection.Add(ExtractFilename(Preset_TempBuffer.ChannelFileList_FilePath(channel, i), False) & " (?)")
                         End If
                     End If
                 End If
@@ -1524,16 +1524,16 @@ L0:
         ' only to the hosted list, and not to the buffer, are lost here.
         SfGrid_SoundlistArray(channel).Items.Clear()
 
-        If Preset_TempBuffer.get_ChannelFileList_FilePath(channel, 0) <> "" Then
+        If Preset_TempBuffer.ChannelFileList_FilePath(channel, 0) <> "" Then
             Dim n As Integer = Preset_TempBuffer.ChannelFileListCount(channel) - 1
             For i As Integer = 0 To n
-                If Preset_TempBuffer.get_ChannelFileList_FileIsOnline(channel, i) Then
-                    SfGrid_SoundlistArray(channel).Items.Add(ExtractFilename(Preset_TempBuffer.get_ChannelFileList_FilePath(channel, i), False))
+                If Preset_TempBuffer.ChannelFileList_FileIsOnline(channel, i) Then
+                    SfGrid_SoundlistArray(channel).Items.Add(ExtractFilename(Preset_TempBuffer.ChannelFileList_FilePath(channel, i), False))
                 Else
-                    If Preset_TempBuffer.get_ChannelFileList_FilePath(channel, i).Contains(">") Then
-                        SfGrid_SoundlistArray(channel).Items.Add(Preset_TempBuffer.get_ChannelFileList_FilePath(channel, i))
+                    If Preset_TempBuffer.ChannelFileList_FilePath(channel, i).Contains(">") Then
+                        SfGrid_SoundlistArray(channel).Items.Add(Preset_TempBuffer.ChannelFileList_FilePath(channel, i))
                     Else
-                        SfGrid_SoundlistArray(channel).Items.Add(ExtractFilename(Preset_TempBuffer.get_ChannelFileList_FilePath(channel, i), False) & " (?)")
+                        SfGrid_SoundlistArray(channel).Items.Add(ExtractFilename(Preset_TempBuffer.ChannelFileList_FilePath(channel, i), False) & " (?)")
                     End If
                 End If
             Next

@@ -1,6 +1,14 @@
 Module VST
 
     ''' <summary>
+    ''' The two effect slots of a channel, as ClassPreset's vst_slot takes them.
+    ''' </summary>
+    Public Enum Enum_VST_Effect As Short
+        vst_effect_1 = 1
+        vst_effect_2 = 2
+    End Enum
+
+    ''' <summary>
     ''' Effect IDs per channel, used for channels 1 to 64. An ID above 0 means a plug-in is loaded
     ''' in that slot, and 0 means the slot is empty.
     ''' </summary>
