@@ -208,8 +208,10 @@ Module DM500
         Dim timeWidth As Integer = 8 - DM500HMS
         Dim name As String = DM500_Convert_Characters(DM500Names(channel))
         If name <> "" And Not name.Contains(">") Then
-            If Preset_TempBuffer.StopGroup(channel) <> "-" Then name = "S" & Preset_TempBuffer.StopGroup(channel) & ":" & name
-            If Preset_TempBuffer.PlayGroup(channel) <> "-" Then name = "P" & Preset_TempBuffer.PlayGroup(channel) & If(name.StartsWith("S"), "/", ":") & name
+            Dim groups As String = ""
+            If Preset_TempBuffer.PlayGroup(channel) <> "-" Then groups = "P" & Preset_TempBuffer.PlayGroup(channel)
+            If Preset_TempBuffer.StopGroup(channel) <> "-" Then groups &= If(groups = "", "", "/") & "S" & Preset_TempBuffer.StopGroup(channel)
+            If groups <> "" Then name = groups & ":" & name
         End If
         Dim nameWidth As Integer = width - 3
         timeShown = nameWidth - timeWidth - 1 >= 4

@@ -218,10 +218,10 @@ Module FENNEVIA
         End If
 
         lvwAddItem(OutputListView, {x(0), Preset_TempBuffer.LoadedSoundFile(channel)})
-        lvwAddItem(OutputListView, {x(1), SoundInfo.nChannels})
+        lvwAddItem(OutputListView, {x(1), CStr(SoundInfo.nChannels)})
         lvwAddItem(OutputListView, {x(2), ReturnFiletype(SoundInfo.nFileType)})
-        lvwAddItem(OutputListView, {x(3), SoundInfo.nFrequency})
-        lvwAddItem(OutputListView, {x(4), SoundInfo.nWAVBitsPerSample})
+        lvwAddItem(OutputListView, {x(3), CStr(SoundInfo.nFrequency)})
+        lvwAddItem(OutputListView, {x(4), CStr(SoundInfo.nWAVBitsPerSample)})
 
         lvwAddItem(OutputListView, {x(5), ADJS_GetSoundLengthStringInclMSec(channel)})
         lvwAddItem(OutputListView, {x(6), FileCreationDate})

@@ -505,10 +505,16 @@ Partial Module GPIO
     End Function
 
     ''' <summary>
-    ''' An output line is read back from its port the same way as an input line.
+    ''' Reads back the level SetSingleGPOLine last gave an output line (1 to 24).
     ''' </summary>
     Public Function GetSingleGPOLine(device As Short, line As Integer) As Boolean
-        Return GetSingleGPILine(device, line)
+        Dim port As Integer = (line - 1) \ 8 + 1
+        Select Case device
+            Case 1 : If PIOIsOpen1 Then Return Preferences.ADX1.DigitalOutLine(port, (line - 1) Mod 8)
+            Case 2 : If PIOIsOpen2 Then Return Preferences.ADX2.DigitalOutLine(port, (line - 1) Mod 8)
+            Case 3 : If PIOIsOpen3 Then Return Preferences.ADX3.DigitalOutLine(port, (line - 1) Mod 8)
+        End Select
+        Return False
     End Function
 
 End Module

@@ -79,7 +79,7 @@ Module PrehKey
 
         ' This usage page must match the one checked in PrehAPI_OnDeviceStatusChanged, or a
         ' disconnect of this device goes unnoticed.
-        prehDevice = prehAPI.OpenDevice(65530)
+        prehDevice = prehAPI.OpenDevice(65530US)
 
         If prehDevice IsNot Nothing Then
             AddHandler prehDevice.OnReceivedPOSkey, AddressOf PrehDevice_OnReceivedPOSkey

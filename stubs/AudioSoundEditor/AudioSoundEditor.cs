@@ -199,10 +199,10 @@ namespace AudioSoundEditor
         public ErrReturnCodes CopyRangeToClipboard(int nStartPosInMs, int nEndPosInMs)
         {
             if (samples == null) return ErrReturnCodes.ERR_NO_SOUND_LOADED;
-            int start = Frame(Math.Min(nStartPosInMs, nEndPosInMs)), end = Frame(Math.Max(nStartPosInMs, nEndPosInMs));
+            int start = Frame(nStartPosInMs), end = Frame(nEndPosInMs);
             var wav = new MemoryStream();
             using (var writer = new WaveFileWriter(new IgnoreDisposeStream(wav), WaveFormat.CreateIeeeFloatWaveFormat(sampleRate, samples.Length)))
-                foreach (int step in WriteSteps(Slice(samples, start, end), writer.WriteSamples, false)) { }
+                foreach (int step in WriteSteps(Slice(samples, Math.Min(start, end), Math.Max(start, end)), writer.WriteSamples, false)) { }
             Clipboard.SetAudio(wav.ToArray());
             return ErrReturnCodes.ERR_NONE;
         }
@@ -317,8 +317,8 @@ namespace AudioSoundEditor
         private IEnumerable<int> ExportSteps(ErrReturnCodes check, WaveFormat format, int nStartPosInMs, int nEndPosInMs, string path)
         {
             if (check != ErrReturnCodes.ERR_NONE) throw new EditorException(check);
-            int start = Frame(Math.Min(nStartPosInMs, nEndPosInMs)), end = Frame(nEndPosInMs < 0 ? -1 : Math.Max(nStartPosInMs, nEndPosInMs));
-            float[][] data = Convert(Slice(samples, start, end), sampleRate, format.SampleRate, format.Channels);
+            int start = Frame(nStartPosInMs), end = Frame(nEndPosInMs);
+            float[][] data = Convert(Slice(samples, Math.Min(start, end), Math.Max(start, end)), sampleRate, format.SampleRate, format.Channels);
             yield return 10;
             Stream file;
             Action<float[], int, int> write;

@@ -2,7 +2,6 @@ using System;
 using System.Runtime.InteropServices;
 using Microsoft.Win32;
 using System.IO.Ports;
-using FaceDetection;
 
 namespace GALLARIA
 {

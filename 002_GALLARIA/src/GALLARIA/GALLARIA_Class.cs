@@ -241,10 +241,10 @@ namespace GALLARIA
                                     d.EnableBarcodeType(101, true);
                                     break;
                                 case "A25":
-                                    d.EnableBarcodeType(103, true);
+                                    d.EnableBarcodeType(102, true);
                                     break;
                                 case "C39":
-                                    d.EnableBarcodeType(102, true);
+                                    d.EnableBarcodeType(103, true);
                                     break;
                                 case "IDM":
                                     d.EnableBarcodeType(104, true);
@@ -1011,10 +1011,10 @@ namespace GALLARIA
                                     device.EnableBarcodeType(101, true);
                                     break;
                                 case "A25":
-                                    device.EnableBarcodeType(103, true);
+                                    device.EnableBarcodeType(102, true);
                                     break;
                                 case "C39":
-                                    device.EnableBarcodeType(102, true);
+                                    device.EnableBarcodeType(103, true);
                                     break;
                                 case "IDM":
                                     device.EnableBarcodeType(104, true);

@@ -9,13 +9,11 @@ using System.Globalization;
 using System.IO;
 using System.IO.Ports;
 using System.Text.RegularExpressions;
-using GALLARIA_Class;
+using static GALLARIA.GALLARIA_Class;
 using GALLARIA.EventArguments;
 using GALLARIA.ParseData;
 using System.Drawing;
 using System.Drawing.Imaging;
-using Emgu.CV;
-using Emgu.CV.Structure;
 namespace GALLARIA
 {
     [Serializable]
@@ -123,7 +121,7 @@ namespace GALLARIA
 
         /// <summary>
         /// Opens the HID device, registers the report callback and, only for the WELVIZO 4000 on
-        /// usage page 0xFFF9, probes a serial scanner on COM12. That scanner is kept only if it
+        /// usage page 0xFFF9, probes a serial scanner on the configured COM port. That scanner is kept only if it
         /// answers the tag query with the expected tag.
         /// </summary>
         internal USB_Device(DeviceInfo Info)
@@ -152,7 +150,7 @@ namespace GALLARIA
             {
                 WriteData(Constants.INTERN.LED_AUTO);
 
-                Scanner = new Serial_Device("COM12");
+                Scanner = new Serial_Device(settings.COMPort);
                 if (Scanner.Open())
                 {
                     // While this flag is set, HoneywellReceived ignores serial data, so the tag
@@ -1187,8 +1185,8 @@ namespace GALLARIA
         public int SetLEDAcceptOnly(int AcceptColor, int AcceptFlash)
         {
             if (!IsLedAllowed()) return ErrorStatus.InvalidDevice;
-            bool ledR = AcceptColor == 1;
-            bool ledG = AcceptColor == 3;
+            bool ledR = AcceptColor == 3;
+            bool ledG = AcceptColor == 1;
             bool ledO = AcceptColor == 2;
 
             bool flashR = AcceptFlash == 1;
@@ -1210,8 +1208,8 @@ namespace GALLARIA
         public int SetLEDs(bool NumLock, bool CapsLock, bool ScrollLock, int AcceptColor, int AcceptFlash)
         {
             if (!IsLedAllowed()) return ErrorStatus.InvalidDevice;
-            bool ledR = AcceptColor == 1;
-            bool ledG = AcceptColor == 3;
+            bool ledR = AcceptColor == 3;
+            bool ledG = AcceptColor == 1;
             bool ledO = AcceptColor == 2;
 
             bool flashR = AcceptFlash == 1;

@@ -1,0 +1,67 @@
+Imports System.Collections.Concurrent
+Imports System.Threading
+Imports System.Windows.Forms
+
+''' <summary>
+''' Runs test code on one long-lived STA thread. The program's default form instances (My.Forms)
+''' are kept per thread, so every test that touches the program's forms and modules must run on
+''' the same thread, as the program itself does on its UI thread.
+''' </summary>
+Friend Module ProgramThread
+
+    Private ReadOnly Work As New BlockingCollection(Of Action)
+    Private Started As Boolean
+    Private Initialized As Boolean
+
+    Private Sub Loop_()
+        For Each a In Work.GetConsumingEnumerable()
+            a()
+        Next
+    End Sub
+
+    ''' <summary>Runs the action on the program thread and rethrows what it throws.</summary>
+    Public Sub Run(action As Action)
+        SyncLock Work
+            If Not Started Then
+                Dim t As New Thread(AddressOf Loop_) With {.IsBackground = True}
+                t.SetApartmentState(ApartmentState.STA)
+                t.Start()
+                Started = True
+            End If
+        End SyncLock
+        Dim failure As Exception = Nothing
+        Using done As New ManualResetEventSlim()
+            Work.Add(Sub()
+                         Try
+                             action()
+                         Catch ex As Exception
+                             failure = ex
+                         Finally
+                             done.Set()
+                         End Try
+                     End Sub)
+            done.Wait()
+        End Using
+        If failure IsNot Nothing Then Throw New Exception(failure.Message, failure)
+    End Sub
+
+    ''' <summary>Lets the program's timers and posted messages run for the given time.</summary>
+    Public Sub Pump(milliseconds As Integer)
+        Dim until = Date.Now.AddMilliseconds(milliseconds)
+        Do
+            Application.DoEvents()
+            Thread.Sleep(5)
+        Loop While Date.Now < until
+    End Sub
+
+    ''' <summary>Starts the program once as MainForm_Load does: the main form, then Initialize_All.</summary>
+    Public Sub Start()
+        Run(Sub()
+                If Initialized Then Return
+                Dim f = Global.Teatro.My.MyProject.Forms.MainForm
+                Teatro.Main.Initialize_All()
+                Initialized = True
+            End Sub)
+    End Sub
+
+End Module
