@@ -136,7 +136,7 @@ Public Class CueList
     Private Sub chkAlwaysOnTop_CheckedChanged(sender As Object, e As EventArgs) Handles chkAlwaysOnTop.CheckedChanged
         Me.TopMost = chkAlwaysOnTop.Checked
         ' The setting is stored as the text "True" or "False".
-        My.Computer.Registry.SetValue("HKEY_CURRENT_USER\Software\TELLAVO Software\Teatro 5\Interface", "CuelistAlwaysOnTop", CStr(chkAlwaysOnTop.Checked))
+        My.Computer.Registry.SetValue("HKEY_CURRENT_USER\Software\BribeRix\Teatro 5\Interface", "CuelistAlwaysOnTop", CStr(chkAlwaysOnTop.Checked))
     End Sub
 
     ' --- Write cuelist data to the grid ---

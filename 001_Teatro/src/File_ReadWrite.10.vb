@@ -76,6 +76,8 @@ Partial Module File_ReadWrite
 	Public Sub Create_CommonDocumentsFolder()
 		SystemMessages.AddSystemMessage("Creating Common Documents Folder...", "System")
 		Dim CommonDocumentsFolder As String = System.Environment.GetFolderPath(Environment.SpecialFolder.CommonDocuments)
+		' Mono has no Public Documents folder and answers "": its folder for all users stands in.
+		If CommonDocumentsFolder = "" Then CommonDocumentsFolder = System.Environment.GetFolderPath(Environment.SpecialFolder.CommonApplicationData)
 		If My.Computer.FileSystem.DirectoryExists(CommonDocumentsFolder) = True Then
 			'Create Teatro common documents path
 			If My.Computer.FileSystem.DirectoryExists(CommonDocumentsFolder & "\TELLAVO Software\Teatro 5") = False Then
@@ -121,6 +123,8 @@ Partial Module File_ReadWrite
 	Public Sub Create_CommonDocumentsDefaultFolders()
 		SystemMessages.AddSystemMessage("Creating Common Documents Default Folders...", "System")
 		Dim CommonDocumentsFolder As String = System.Environment.GetFolderPath(Environment.SpecialFolder.CommonDocuments)
+		' Mono has no Public Documents folder and answers "": its folder for all users stands in.
+		If CommonDocumentsFolder = "" Then CommonDocumentsFolder = System.Environment.GetFolderPath(Environment.SpecialFolder.CommonApplicationData)
 		If My.Computer.FileSystem.DirectoryExists(CommonDocumentsFolder) = True Then
 			'Create Teatro common documents default folders
 			If My.Computer.FileSystem.DirectoryExists(CommonDocumentsFolder & "\TELLAVO Software\Teatro 5") = False Then

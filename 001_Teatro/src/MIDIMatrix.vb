@@ -42,7 +42,7 @@ Public Class MIDIMatrix
     Private Sub chkAlwaysOnTop_CheckedChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles chkAlwaysOnTop.CheckedChanged
         Me.TopMost = chkAlwaysOnTop.Checked
         ' The value is stored as the text "True" or "False".
-        My.Computer.Registry.SetValue("HKEY_CURRENT_USER\Software\SampleVendor\Teatro 5\Interface", "MidiMatrixAlwaysOnTop", CStr(chkAlwaysOnTop.Checked))
+        My.Computer.Registry.SetValue("HKEY_CURRENT_USER\Software\BribeRix\Teatro 5\Interface", "MidiMatrixAlwaysOnTop", CStr(chkAlwaysOnTop.Checked))
     End Sub
 
 #Region "Midi In Matrix"

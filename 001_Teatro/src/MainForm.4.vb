@@ -68,7 +68,7 @@ Partial Public Class MainForm
         '*** Load Last Playlist
         If Preferences.chkLoadLastPlaylist.Checked Then
             ' An empty registry value means no recent playlist is stored, and nothing is opened.
-            Dim RecentPlaylist As String = My.Computer.Registry.GetValue("HKEY_CURRENT_USER\Software\TELLAVO Software\Teatro 5\Options", "RecentPlaylist1", "")
+            Dim RecentPlaylist As String = My.Computer.Registry.GetValue("HKEY_CURRENT_USER\Software\BribeRix\Teatro 5\Options", "RecentPlaylist1", "")
             If RecentPlaylist <> "" Then
                 SystemMessages.AddSystemMessage("Opening last Playlist...", "System")
                 Open_Playlist(RecentPlaylist, False)
@@ -185,7 +185,7 @@ Partial Public Class MainForm
         Message.Refresh()
 
         'ADJS
-        If ADJS_AudioEngine = "ASIO" Then My.Computer.Registry.SetValue("HKEY_CURRENT_USER\Software\TELLAVO Software\Teatro 5\Audio Engine", "ASIOInitSuccessful", CStr(True))
+        If ADJS_AudioEngine = "ASIO" Then My.Computer.Registry.SetValue("HKEY_CURRENT_USER\Software\BribeRix\Teatro 5\Audio Engine", "ASIOInitSuccessful", CStr(True))
 
         '*** Unload all VST Plugins
         UnloadAllVSTEffects()

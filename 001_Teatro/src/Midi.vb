@@ -603,11 +603,11 @@ Err_Handler:
 
         ' Das Hauptverzeichnis anlegen
 
-        My.Computer.Registry.CurrentUser.CreateSubKey("Software\R.O.S. Software\Teatro 5\Midi")
+        My.Computer.Registry.CurrentUser.CreateSubKey("Software\BribeRix\Teatro 5\Midi")
 
         ' GetValue returns the default only when the key exists, which CreateSubKey above ensures.
         ' For a missing key it returns Nothing.
-        MidiDevice = My.Computer.Registry.GetValue("HKEY_CURRENT_USER\Software\R.O.S. Software\Teatro 5\Midi", "MidiInDevice", "-")
+        MidiDevice = My.Computer.Registry.GetValue("HKEY_CURRENT_USER\Software\BribeRix\Teatro 5\Midi", "MidiInDevice", "-")
 
         For count = 0 To Preferences.cmbMidiInDevice.Items.Count - 1
 
@@ -622,7 +622,7 @@ Err_Handler:
 
         Next count
 
-        MidiDevice = My.Computer.Registry.GetValue("HKEY_CURRENT_USER\Software\R.O.S. Software\Teatro 5\Midi", "MidiOutDevice", "-")
+        MidiDevice = My.Computer.Registry.GetValue("HKEY_CURRENT_USER\Software\BribeRix\Teatro 5\Midi", "MidiOutDevice", "-")
 
         For count = 0 To Preferences.cmbMidiOutDevice.Items.Count - 1
 
@@ -637,20 +637,20 @@ Err_Handler:
         Next count
 
         ' Der Schlüssel ist vorhanden, sonst lesen
-        Preferences.chkMTCLoopPlayback.Checked = My.Computer.Registry.GetValue("HKEY_CURRENT_USER\Software\R.O.S. Software\Teatro 5\Midi", "MTCAdjustLoopTC", False)
+        Preferences.chkMTCLoopPlayback.Checked = My.Computer.Registry.GetValue("HKEY_CURRENT_USER\Software\BribeRix\Teatro 5\Midi", "MTCAdjustLoopTC", False)
         MTCLoopPlayback = Preferences.chkMTCLoopPlayback.Checked
 
-        Preferences.chkMTCLatencyCompensation.Checked = My.Computer.Registry.GetValue("HKEY_CURRENT_USER\Software\R.O.S. Software\Teatro 5\Midi", "MTCLatencyCompensation", True)
+        Preferences.chkMTCLatencyCompensation.Checked = My.Computer.Registry.GetValue("HKEY_CURRENT_USER\Software\BribeRix\Teatro 5\Midi", "MTCLatencyCompensation", True)
 
-        Preferences.chkMTCStopSounds.Checked = My.Computer.Registry.GetValue("HKEY_CURRENT_USER\Software\R.O.S. Software\Teatro 5\Midi", "MTCStopSounds", False)
+        Preferences.chkMTCStopSounds.Checked = My.Computer.Registry.GetValue("HKEY_CURRENT_USER\Software\BribeRix\Teatro 5\Midi", "MTCStopSounds", False)
 
-        Preferences.chkMTCDetectGaps.Checked = My.Computer.Registry.GetValue("HKEY_CURRENT_USER\Software\R.O.S. Software\Teatro 5\Midi", "MTCDetectGaps", False)
+        Preferences.chkMTCDetectGaps.Checked = My.Computer.Registry.GetValue("HKEY_CURRENT_USER\Software\BribeRix\Teatro 5\Midi", "MTCDetectGaps", False)
         MTCDetectGaps = Preferences.chkMTCDetectGaps.Checked
 
-        Preferences.chkMTCReaderActive.Checked = My.Computer.Registry.GetValue("HKEY_CURRENT_USER\Software\R.O.S. Software\Teatro 5\Midi", "MTCReaderActive", False)
+        Preferences.chkMTCReaderActive.Checked = My.Computer.Registry.GetValue("HKEY_CURRENT_USER\Software\BribeRix\Teatro 5\Midi", "MTCReaderActive", False)
         MTCActive = Preferences.chkMTCReaderActive.Checked
 
-        MidiDevice = My.Computer.Registry.GetValue("HKEY_CURRENT_USER\Software\R.O.S. Software\Teatro 5\Midi", "MTCFrameRate", "25")
+        MidiDevice = My.Computer.Registry.GetValue("HKEY_CURRENT_USER\Software\BribeRix\Teatro 5\Midi", "MTCFrameRate", "25")
         MTCFrameRate = CByte(MidiDevice)
 
         For count = 0 To Preferences.cmbMTCFrameRate.Items.Count - 1
@@ -662,7 +662,7 @@ Err_Handler:
 
         Next count
 
-        CurItem = My.Computer.Registry.GetValue("HKEY_CURRENT_USER\Software\R.O.S. Software\Teatro 5\Midi", "MidiInActive", False)
+        CurItem = My.Computer.Registry.GetValue("HKEY_CURRENT_USER\Software\BribeRix\Teatro 5\Midi", "MidiInActive", False)
 
         If CurItem = True Then
             Preferences.chkMidiInEnabled.Checked = True
@@ -671,23 +671,23 @@ Err_Handler:
             Midi_In_Start()
         End If
 
-        CurItem = My.Computer.Registry.GetValue("HKEY_CURRENT_USER\Software\R.O.S. Software\Teatro 5\Midi", "MidiOutActive", False)
+        CurItem = My.Computer.Registry.GetValue("HKEY_CURRENT_USER\Software\BribeRix\Teatro 5\Midi", "MidiOutActive", False)
 
         If CurItem = True Then
             Preferences.chkMidiOutEnabled.Checked = True
             Midi_Out_Start()
         End If
 
-        Preferences.updMidiPRGChannel.Value = CInt(My.Computer.Registry.GetValue("HKEY_CURRENT_USER\Software\R.O.S. Software\Teatro 5\Midi", "MidiProgramChannel", 1))
+        Preferences.updMidiPRGChannel.Value = CInt(My.Computer.Registry.GetValue("HKEY_CURRENT_USER\Software\BribeRix\Teatro 5\Midi", "MidiProgramChannel", 1))
 
-        Preferences.chkReceivePRGChange.Checked = My.Computer.Registry.GetValue("HKEY_CURRENT_USER\Software\R.O.S. Software\Teatro 5\Midi", "ReceiveMidiProgramChange", False)
-        Preferences.chkSendPRGChange.Checked = My.Computer.Registry.GetValue("HKEY_CURRENT_USER\Software\R.O.S. Software\Teatro 5\Midi", "SendMidiProgramChange", False)
+        Preferences.chkReceivePRGChange.Checked = My.Computer.Registry.GetValue("HKEY_CURRENT_USER\Software\BribeRix\Teatro 5\Midi", "ReceiveMidiProgramChange", False)
+        Preferences.chkSendPRGChange.Checked = My.Computer.Registry.GetValue("HKEY_CURRENT_USER\Software\BribeRix\Teatro 5\Midi", "SendMidiProgramChange", False)
 
-        Preferences.cmbMidiAutoSelOffset.Text = My.Computer.Registry.GetValue("HKEY_CURRENT_USER\Software\R.O.S. Software\Teatro 5\Midi", "AutoSelNoteOffset", "0")
+        Preferences.cmbMidiAutoSelOffset.Text = My.Computer.Registry.GetValue("HKEY_CURRENT_USER\Software\BribeRix\Teatro 5\Midi", "AutoSelNoteOffset", "0")
 
         ' MIDI ALL STOP Note
 
-        MidiDevice = My.Computer.Registry.GetValue("HKEY_CURRENT_USER\Software\R.O.S. Software\Teatro 5\Midi", "MIDIAllStopNote", "C0 (0)")
+        MidiDevice = My.Computer.Registry.GetValue("HKEY_CURRENT_USER\Software\BribeRix\Teatro 5\Midi", "MIDIAllStopNote", "C0 (0)")
         For count = 0 To Preferences.cmbMIDIAllStopNote.Items.Count - 1
 
             If Preferences.cmbMIDIAllStopNote.Items(count).ToString = MidiDevice Then
@@ -702,7 +702,7 @@ Err_Handler:
 
         ' MIDI All STOP Channel
 
-        MidiDevice = My.Computer.Registry.GetValue("HKEY_CURRENT_USER\Software\R.O.S. Software\Teatro 5\Midi", "MIDIAllStopChannel", "1")
+        MidiDevice = My.Computer.Registry.GetValue("HKEY_CURRENT_USER\Software\BribeRix\Teatro 5\Midi", "MIDIAllStopChannel", "1")
         For count = 0 To Preferences.cmbMIDIAllStopChannel.Items.Count - 1
 
             If Preferences.cmbMIDIAllStopChannel.Items(count).ToString = MidiDevice Then
@@ -716,7 +716,7 @@ Err_Handler:
         MIDIStopAllChannel = CByte(Val(MidiDevice) - 1) ' 1 Channel more than in cmb
 
         ' MIDI ALL STOP
-        Preferences.chkMIDIAllStopActive.Checked = My.Computer.Registry.GetValue("HKEY_CURRENT_USER\Software\R.O.S. Software\Teatro 5\Midi", "MIDIAllStopActivate", False)
+        Preferences.chkMIDIAllStopActive.Checked = My.Computer.Registry.GetValue("HKEY_CURRENT_USER\Software\BribeRix\Teatro 5\Midi", "MIDIAllStopActivate", False)
 
     End Sub
 

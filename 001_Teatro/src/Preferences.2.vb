@@ -384,15 +384,15 @@ Partial Public Class Preferences
     ''' </summary>
     Public Sub SavePathSelections()
         'Schreibt alle folder Strings in die Registry
-        My.Computer.Registry.CurrentUser.CreateSubKey("Software\TELLAVO Software\Teatro 5\Folders")
-        My.Computer.Registry.SetValue("HKEY_CURRENT_USER\Software\TELLAVO Software\Teatro 5\Folders", "SoundDirectory", SoundDirectory)
-        My.Computer.Registry.SetValue("HKEY_CURRENT_USER\Software\TELLAVO Software\Teatro 5\Folders", "PlaylistDirectory", PlaylistDirectory)
-        My.Computer.Registry.SetValue("HKEY_CURRENT_USER\Software\TELLAVO Software\Teatro 5\Folders", "VSTDirectory", VSTEffectsDirectory)
-        My.Computer.Registry.SetValue("HKEY_CURRENT_USER\Software\TELLAVO Software\Teatro 5\Folders", "LogFileDirectory", LogFileDirectory)
-        My.Computer.Registry.SetValue("HKEY_CURRENT_USER\Software\TELLAVO Software\Teatro 5\Folders", "ChannelLayoutDirectory", ChannelLayoutDirectory)
+        My.Computer.Registry.CurrentUser.CreateSubKey("Software\BribeRix\Teatro 5\Folders")
+        My.Computer.Registry.SetValue("HKEY_CURRENT_USER\Software\BribeRix\Teatro 5\Folders", "SoundDirectory", SoundDirectory)
+        My.Computer.Registry.SetValue("HKEY_CURRENT_USER\Software\BribeRix\Teatro 5\Folders", "PlaylistDirectory", PlaylistDirectory)
+        My.Computer.Registry.SetValue("HKEY_CURRENT_USER\Software\BribeRix\Teatro 5\Folders", "VSTDirectory", VSTEffectsDirectory)
+        My.Computer.Registry.SetValue("HKEY_CURRENT_USER\Software\BribeRix\Teatro 5\Folders", "LogFileDirectory", LogFileDirectory)
+        My.Computer.Registry.SetValue("HKEY_CURRENT_USER\Software\BribeRix\Teatro 5\Folders", "ChannelLayoutDirectory", ChannelLayoutDirectory)
 
-        My.Computer.Registry.SetValue("HKEY_CURRENT_USER\Software\TELLAVO Software\Teatro 5\Folders", "ExternalWaveEditorPath", ExternalWaveEditorPath)
-        My.Computer.Registry.SetValue("HKEY_CURRENT_USER\Software\TELLAVO Software\Teatro 5\Folders", "ExternalExcelApplicationPath", ExternalExcelAppPath)
+        My.Computer.Registry.SetValue("HKEY_CURRENT_USER\Software\BribeRix\Teatro 5\Folders", "ExternalWaveEditorPath", ExternalWaveEditorPath)
+        My.Computer.Registry.SetValue("HKEY_CURRENT_USER\Software\BribeRix\Teatro 5\Folders", "ExternalExcelApplicationPath", ExternalExcelAppPath)
     End Sub
 
 
@@ -539,12 +539,12 @@ Partial Public Class Preferences
 
         If FENNEVIA.ADJS_AudioEngine = "ASIO" Then
 
-            My.Computer.Registry.CurrentUser.DeleteSubKey("Software\TELLAVO Software\Teatro 5\ASIO Sound Device Assignment", False)
-            My.Computer.Registry.CurrentUser.CreateSubKey("Software\TELLAVO Software\Teatro 5\ASIO Sound Device Assignment")
+            My.Computer.Registry.CurrentUser.DeleteSubKey("Software\BribeRix\Teatro 5\ASIO Sound Device Assignment", False)
+            My.Computer.Registry.CurrentUser.CreateSubKey("Software\BribeRix\Teatro 5\ASIO Sound Device Assignment")
 
             Dim regpath As String
             Dim RegStrings() As String
-            regpath = "HKEY_CURRENT_USER\Software\TELLAVO Software\Teatro 5\ASIO Sound Device Assignment"
+            regpath = "HKEY_CURRENT_USER\Software\BribeRix\Teatro 5\ASIO Sound Device Assignment"
 
             For a = 0 To ZENNENO.ZENNENO_ChannelPairName.Count - 1
 
@@ -577,12 +577,12 @@ Partial Public Class Preferences
 
         ElseIf FENNEVIA.ADJS_AudioEngine = "WDM" Then
 
-            My.Computer.Registry.CurrentUser.DeleteSubKey("Software\TELLAVO Software\Teatro 5\WDM Sound Device Assignment", False)
-            My.Computer.Registry.CurrentUser.CreateSubKey("Software\TELLAVO Software\Teatro 5\WDM Sound Device Assignment")
+            My.Computer.Registry.CurrentUser.DeleteSubKey("Software\BribeRix\Teatro 5\WDM Sound Device Assignment", False)
+            My.Computer.Registry.CurrentUser.CreateSubKey("Software\BribeRix\Teatro 5\WDM Sound Device Assignment")
 
             Dim regpath As String
             Dim RegStrings() As String
-            regpath = "HKEY_CURRENT_USER\Software\TELLAVO Software\Teatro 5\WDM Sound Device Assignment"
+            regpath = "HKEY_CURRENT_USER\Software\BribeRix\Teatro 5\WDM Sound Device Assignment"
 
             For a = 0 To ROSWDM.ROSWDM_SoundDeviceName.Count - 1
 
@@ -611,12 +611,12 @@ Partial Public Class Preferences
 
         ElseIf FENNEVIA.ADJS_AudioEngine = "WASAPI" Then
 
-            My.Computer.Registry.CurrentUser.DeleteSubKey("Software\TELLAVO Software\Teatro 5\WASAPI Sound Device Assignment", False)
-            My.Computer.Registry.CurrentUser.CreateSubKey("Software\TELLAVO Software\Teatro 5\WASAPI Sound Device Assignment")
+            My.Computer.Registry.CurrentUser.DeleteSubKey("Software\BribeRix\Teatro 5\WASAPI Sound Device Assignment", False)
+            My.Computer.Registry.CurrentUser.CreateSubKey("Software\BribeRix\Teatro 5\WASAPI Sound Device Assignment")
 
             Dim regpath As String
             Dim RegStrings() As String
-            regpath = "HKEY_CURRENT_USER\Software\TELLAVO Software\Teatro 5\WASAPI Sound Device Assignment"
+            regpath = "HKEY_CURRENT_USER\Software\BribeRix\Teatro 5\WASAPI Sound Device Assignment"
 
             For a = 0 To ROSWASAPI.ROSWASAPI_SoundDeviceName.Count - 1
 

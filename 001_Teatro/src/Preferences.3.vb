@@ -698,7 +698,7 @@ L0:
         ' "False" under the current user's registry key, in GPIO for the playlist, or in
         ' Preset_TempBuffer for the preset.
         If rbtnPIOGlobal.Checked Then
-            My.Computer.Registry.SetValue("HKEY_CURRENT_USER\Software\Contoso Audio\Teatro 5\GPIO", "PIOActive1", CStr(chkPIODeviceActive1.Checked))
+            My.Computer.Registry.SetValue("HKEY_CURRENT_USER\Software\TELLAVO Software\Teatro 5\GPIO", "PIOActive1", CStr(chkPIODeviceActive1.Checked))
         End If
         If rbtnPIOPlaylist.Checked Then
             GPIO.PIOActive1 = chkPIODeviceActive1.Checked
@@ -722,7 +722,7 @@ L0:
             GPIO.ClosePIO(2)
         End If
         If rbtnPIOGlobal.Checked Then
-            My.Computer.Registry.SetValue("HKEY_CURRENT_USER\Software\Contoso Audio\Teatro 5\GPIO", "PIOActive2", CStr(chkPIODeviceActive2.Checked))
+            My.Computer.Registry.SetValue("HKEY_CURRENT_USER\Software\TELLAVO Software\Teatro 5\GPIO", "PIOActive2", CStr(chkPIODeviceActive2.Checked))
         End If
         If rbtnPIOPlaylist.Checked Then
             GPIO.PIOActive2 = chkPIODeviceActive2.Checked
@@ -746,7 +746,7 @@ L0:
             GPIO.ClosePIO(3)
         End If
         If rbtnPIOGlobal.Checked Then
-            My.Computer.Registry.SetValue("HKEY_CURRENT_USER\Software\Contoso Audio\Teatro 5\GPIO", "PIOActive3", CStr(chkPIODeviceActive3.Checked))
+            My.Computer.Registry.SetValue("HKEY_CURRENT_USER\Software\TELLAVO Software\Teatro 5\GPIO", "PIOActive3", CStr(chkPIODeviceActive3.Checked))
         End If
         If rbtnPIOPlaylist.Checked Then
             GPIO.PIOActive3 = chkPIODeviceActive3.Checked

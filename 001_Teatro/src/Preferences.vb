@@ -64,7 +64,7 @@ Partial Public Class Preferences
 		Me.TopMost = chkAlwaysOnTop.Checked
 		' The value is stored as the string "True" or "False".
 		My.Computer.Registry.SetValue(
-			"HKEY_CURRENT_USER\Software\TELLAVO Software\Teatro 5\Interface",
+			"HKEY_CURRENT_USER\Software\BribeRix\Teatro 5\Interface",
 			"PreferencesAlwaysOnTop", CStr(chkAlwaysOnTop.Checked))
 	End Sub
 

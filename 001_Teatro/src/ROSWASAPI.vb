@@ -22,7 +22,7 @@ Module ROSWASAPI
         On Error GoTo NameRequestError
 
         Dim STemp As String = ""
-        Dim Reg_Save_Path As String = "HKEY_CURRENT_USER\Software\TELLAVO Software\Teatro 5\WASAPI Sound Device Assignment"
+        Dim Reg_Save_Path As String = "HKEY_CURRENT_USER\Software\BribeRix\Teatro 5\WASAPI Sound Device Assignment"
         Dim HashOfSoundDevices As Integer = 0
 
         MainForm.ADJS.WASAPI.DeviceGetCount(AudioDjStudio.enumWasapiDeviceTypes.Eadwasdt_playback, ROSWASAPI_SoundDeviceCount)

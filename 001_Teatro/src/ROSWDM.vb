@@ -24,7 +24,7 @@ Module ROSWDM
         On Error GoTo ErrorHandler
 
         Dim hwname As String = ""
-		Dim basekey As String = "HKEY_CURRENT_USER\Software\TELLAVO Software\Teatro 5\WDM Sound Device Assignment"
+		Dim basekey As String = "HKEY_CURRENT_USER\Software\BribeRix\Teatro 5\WDM Sound Device Assignment"
 		Dim hash As Integer = 0
 
 		ROSWDM_SoundDeviceCount = MainForm.ADJS.GetOutputDevicesCount

@@ -135,7 +135,7 @@ Module SfGridSetup
 
         ' Falls back to 24 when the value is absent. A stored value that CInt cannot convert
         ' throws and stops the grid setup.
-        Dim GridDefaultRowHeight As Integer = CInt(My.Computer.Registry.GetValue("HKEY_CURRENT_USER\Software\TELLAVO Software\Teatro 5\Grid", "GridDefaultRowHeight", 24))
+        Dim GridDefaultRowHeight As Integer = CInt(My.Computer.Registry.GetValue("HKEY_CURRENT_USER\Software\BribeRix\Teatro 5\Grid", "GridDefaultRowHeight", 24))
         Set_Grid_Height(GridDefaultRowHeight)
         ' Setting Value here does not run SfTrackBar_GridRowHeight_ValueChanged, because that
         ' handler is attached only further down in this method.

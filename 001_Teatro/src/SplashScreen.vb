@@ -21,7 +21,7 @@ Public NotInheritable Class SplashScreen
 
         If Main.InitialSplashScreenDone = False Then
             ' A missing value defaults to English; any other value gives German.
-            If CStr(My.Computer.Registry.GetValue("HKEY_CURRENT_USER\Software\TELLAVO Software\Teatro 5\Options", "Language", "English")) = "English" Then
+            If CStr(My.Computer.Registry.GetValue("HKEY_CURRENT_USER\Software\BribeRix\Teatro 5\Options", "Language", "English")) = "English" Then
                 lblEngines.Text = "Loading and initialising application ..."
             Else
                 lblEngines.Text = "Lade und initialisiere Applikation ..."

@@ -9,7 +9,7 @@ Public Class SystemMessages
 		Me.TopMost = chkAlwaysOnTop.Checked
 
 		' The flag is stored as the string "True" or "False".
-		My.Computer.Registry.SetValue("HKEY_CURRENT_USER\Software\Example Vendor\Teatro 5\Interface",
+		My.Computer.Registry.SetValue("HKEY_CURRENT_USER\Software\BribeRix\Teatro 5\Interface",
 																	"SystemMessagesAlwaysOnTop",
 																	CStr(chkAlwaysOnTop.Checked))
 	End Sub

@@ -27,7 +27,7 @@ Module ZENNENO
 		SystemMessages.AddSystemMessage("ASIO -> InitASIODevices...", "Audio Engine")
 		' The flag is cleared before any device is started. In this code only the hardware-change
 		' branch of GetAsioDeviceChannelNames sets it to True.
-		My.Computer.Registry.SetValue("HKEY_CURRENT_USER\Software\TELLAVO Software\Teatro 5\Audio Engine", "ASIOInitSuccessful", CStr(False))
+		My.Computer.Registry.SetValue("HKEY_CURRENT_USER\Software\BribeRix\Teatro 5\Audio Engine", "ASIOInitSuccessful", CStr(False))
 		Dim counter As Short
 		For counter = 0 To ZENNENO_SoundDeviceCount - 1
 			' A failing device is only reported, and the loop still starts the remaining devices.
@@ -134,7 +134,7 @@ Module ZENNENO
 
 	Public Sub GetAsioDeviceChannelNames()
 		Dim channelnum As Integer = 0
-		Dim basekey As String = "HKEY_CURRENT_USER\Software\TELLAVO Software\Teatro 5\ASIO Sound Device Assignment"
+		Dim basekey As String = "HKEY_CURRENT_USER\Software\BribeRix\Teatro 5\ASIO Sound Device Assignment"
 		Dim hash As Integer = 0
 
 		' Array neu dimensionieren
@@ -160,7 +160,7 @@ Module ZENNENO
             ' die beim letzten Mal ermittelt wurden...
             If ZENNENO_SoundDevices_Hash <> hash Then
                 ' Hardware geändert => Device Einstellungen zurücksetzen
-                My.Computer.Registry.SetValue("HKEY_CURRENT_USER\Software\TELLAVO Software\Teatro 5\Audio Engine", "ASIOInitSuccessful", CStr(True))
+                My.Computer.Registry.SetValue("HKEY_CURRENT_USER\Software\BribeRix\Teatro 5\Audio Engine", "ASIOInitSuccessful", CStr(True))
                 ResetAudioDeviceUserConfiguration()
                 ' On this path the new hash is not stored and the display names below are not
                 ' rebuilt.

@@ -9,7 +9,7 @@ Namespace My
 Partial Friend Class MyApplication
 
     Private Sub MyApplication_Startup(sender As Object, e As Microsoft.VisualBasic.ApplicationServices.StartupEventArgs) Handles Me.Startup
-        Const REG_OPTIONS_PATH As String = "Software\TELLAVO Software\Teatro 5\Options"
+        Const REG_OPTIONS_PATH As String = "Software\BribeRix\Teatro 5\Options"
         ' Registry.GetValue returns Nothing, not the "English" default, when the key itself is
         ' missing; creating the key first makes a missing value fall back to English.
         My.Computer.Registry.CurrentUser.CreateSubKey(REG_OPTIONS_PATH)
