@@ -7,13 +7,29 @@ Imports System.Windows.Forms
 ''' are kept per thread, so every test that touches the program's forms and modules must run on
 ''' the same thread, as the program itself does on its UI thread.
 ''' </summary>
+<Assembly: CollectionBehavior(DisableTestParallelization:=True)>
+
 Friend Module ProgramThread
 
     Private ReadOnly Work As New BlockingCollection(Of Action)
     Private Started As Boolean
     Private Initialized As Boolean
 
+    ''' <summary>Texts of the message boxes the program showed; each box is answered with its default button.</summary>
+    Public ReadOnly Dialogs As New List(Of String)
+
     Private Sub Loop_()
+        ' A message box runs its own message loop on this thread, where this timer answers it.
+        Dim answer As New System.Windows.Forms.Timer With {.Interval = 100}
+        AddHandler answer.Tick, Sub()
+                                    For Each f As Form In Application.OpenForms.Cast(Of Form)().ToList()
+                                        If f.GetType().Name = "MessageBoxForm" Then
+                                            Dialogs.Add(f.Text & ": " & CStr(f.GetType().GetField("msgbox_text", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).GetValue(f)))
+                                            f.Close()
+                                        End If
+                                    Next
+                                End Sub
+        answer.Start()
         For Each a In Work.GetConsumingEnumerable()
             a()
         Next

@@ -1,0 +1,34 @@
+Imports Teatro
+
+''' <summary>The start path (MainForm_Load's Initialize_All) and settings kept across a restart.</summary>
+Public Class StartTests
+
+    <Fact>
+    Public Sub StartBuildsTheChannelGridAndThePlayers()
+        ProgramThread.Start()
+        ProgramThread.Run(Sub()
+                              Dim grid = Global.Teatro.My.MyProject.Forms.MainForm.SfGrid
+                              Assert.Equal(64, grid.RowCount)
+                              Assert.True(Teatro.Audio.SoundCardInstalled())
+                          End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub FolderChosenInPreferencesIsReadBackAtTheNextStart()
+        ProgramThread.Start()
+        ProgramThread.Run(Sub()
+                              Dim kept = Teatro.Main.SoundDirectory
+                              Try
+                                  Teatro.Main.SoundDirectory = "/tmp/teatro-sounds"
+                                  Global.Teatro.My.MyProject.Forms.Preferences.SavePathSelections()
+                                  Teatro.Main.SoundDirectory = ""
+                                  Teatro.Registry.ReadSettingsFromRegistry()
+                                  Assert.Equal("/tmp/teatro-sounds", Teatro.Main.SoundDirectory)
+                              Finally
+                                  Teatro.Main.SoundDirectory = kept
+                                  Global.Teatro.My.MyProject.Forms.Preferences.SavePathSelections()
+                              End Try
+                          End Sub)
+    End Sub
+
+End Class
