@@ -70,12 +70,16 @@ Friend Module ProgramThread
         Loop While Date.Now < until
     End Sub
 
-    ''' <summary>Starts the program once as MainForm_Load does: the main form, then Initialize_All.</summary>
+    ''' <summary>
+    ''' Starts the program once as its start does: the main form is shown, so MainForm_Load runs
+    ''' Initialize_All and MainForm_Shown runs the licence check before anything else.
+    ''' </summary>
     Public Sub Start()
         Run(Sub()
                 If Initialized Then Return
-                Dim f = Global.Teatro.My.MyProject.Forms.MainForm
-                Teatro.Main.Initialize_All()
+                Global.Teatro.My.MyProject.Forms.MainForm.Show()
+                Pump(1500)
+                If Teatro.Main.ForceProgramEnd Then Throw New InvalidOperationException("The licence check ended the program.")
                 Initialized = True
             End Sub)
     End Sub

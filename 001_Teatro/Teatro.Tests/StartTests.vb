@@ -1,6 +1,6 @@
 Imports Teatro
 
-''' <summary>The start path (MainForm_Load's Initialize_All) and settings kept across a restart.</summary>
+''' <summary>The start path (Initialize_All, then the licence check's evaluation notice) and settings kept across a restart.</summary>
 Public Class StartTests
 
     <Fact>
@@ -10,6 +10,7 @@ Public Class StartTests
                               Dim grid = Global.Teatro.My.MyProject.Forms.MainForm.SfGrid
                               Assert.Equal(64, grid.RowCount)
                               Assert.True(Teatro.Audio.SoundCardInstalled())
+                              Assert.Contains(ProgramThread.Dialogs, Function(d) d.StartsWith("Unregistered Version: Teatro is not registered on this system!"))
                           End Sub)
     End Sub
 
