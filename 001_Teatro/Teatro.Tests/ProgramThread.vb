@@ -15,7 +15,7 @@ Friend Module ProgramThread
     Private Started As Boolean
     Private Initialized As Boolean
 
-    ''' <summary>Texts of the message boxes the program showed; each box is answered with its default button.</summary>
+    ''' <summary>Caption and text of each message box the program showed; each is closed, which answers Cancel where the box has one.</summary>
     Public ReadOnly Dialogs As New List(Of String)
 
     Private Sub Loop_()

@@ -56,7 +56,7 @@ Public Class Archive
         End If
 
         ' set current path to the drive of the program files folder
-        My.Computer.FileSystem.CurrentDirectory = My.Computer.FileSystem.SpecialDirectories.ProgramFiles.Substring(0, 3)
+        My.Computer.FileSystem.CurrentDirectory = Path.GetPathRoot(My.Computer.FileSystem.SpecialDirectories.ProgramFiles)
 
         ' GetValue returns False when the value is absent. The value is written as the string
         ' "True" or "False" and converted back implicitly.
@@ -920,11 +920,13 @@ CloseProgress:
         file = New System.IO.FileStream(FileName, IO.FileMode.OpenOrCreate)
         reader = New System.IO.StreamReader(file)
 
-        ' add items from playlist
+        ' add items from playlist; a playlist has thousands of lines, so the list is laid out once
         lstConformList.Items.Clear()
+        lstConformList.BeginUpdate()
         While (reader.EndOfStream = False)
             lstConformList.Items.Add(reader.ReadLine())
         End While
+        lstConformList.EndUpdate()
 
         'close the reader
         reader.Close()

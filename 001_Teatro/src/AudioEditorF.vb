@@ -357,6 +357,9 @@ Partial Public Class AudioEditor
             AudioEditorProgress.lblMessage.Text = "Exportiere Sound: " & ASE_LoadedSoundPath
         End If
 
+        ' The export-done handler reloads the file named in the save dialog: here the sound's own.
+        SaveFileDialog.FileName = ASE_LoadedSoundPath
+
         ' Only an exception stops the save; the progress dialog is shown after ExportToFile
         ' returns, and the unsaved flag is cleared once that dialog closes.
         Try

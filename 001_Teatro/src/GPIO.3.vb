@@ -456,30 +456,34 @@ Partial Module GPIO
                 End If
             End If
             If GPOIsActiveDevice2(i) Then
-                If CBool(Preferences.SfPIOGrid2(i, SfPIOGrid_InvertColumn).CellValue) = False Then
-                    SetSingleGPOLine(2, i, False) 'Reset the line to off
+                If GPODurationDevice2(i) > 0 And My.Computer.Clock.TickCount >= (GPOStartTimeDevice2(i) + GPODurationDevice2(i)) Then
+                    If CBool(Preferences.SfPIOGrid2(i, SfPIOGrid_InvertColumn).CellValue) = False Then
+                        SetSingleGPOLine(2, i, False) 'Reset the line to off
+                    Else
+                        SetSingleGPOLine(2, i, True) 'Set the line to on
+                    End If
                 Else
-                    SetSingleGPOLine(2, i, True) 'Set the line to on
-                End If
-            Else
-                If GPOIntervalDevice2(i) > 0 Then
-                    If My.Computer.Clock.TickCount >= (GPOTimeDevice2(i) + GPOIntervalDevice2(i)) Then 'IF Last time was longer ago on this line than the Interval...
-                        SetSingleGPOLine(2, i, Not GetSingleGPOLine(2, i)) 'Toggle the line
-                        GPOTimeDevice2(i) = My.Computer.Clock.TickCount 'Set last time to now
+                    If GPOIntervalDevice2(i) > 0 Then
+                        If My.Computer.Clock.TickCount >= (GPOTimeDevice2(i) + GPOIntervalDevice2(i)) Then 'IF Last time was longer ago on this line than the Interval...
+                            SetSingleGPOLine(2, i, Not GetSingleGPOLine(2, i)) 'Toggle the line
+                            GPOTimeDevice2(i) = My.Computer.Clock.TickCount 'Set last time to now
+                        End If
                     End If
                 End If
             End If
             If GPOIsActiveDevice3(i) Then
-                If CBool(Preferences.SfPIOGrid3(i, SfPIOGrid_InvertColumn).CellValue) = False Then
-                    SetSingleGPOLine(3, i, False) 'Reset the line to off
+                If GPODurationDevice3(i) > 0 And My.Computer.Clock.TickCount >= (GPOStartTimeDevice3(i) + GPODurationDevice3(i)) Then
+                    If CBool(Preferences.SfPIOGrid3(i, SfPIOGrid_InvertColumn).CellValue) = False Then
+                        SetSingleGPOLine(3, i, False) 'Reset the line to off
+                    Else
+                        SetSingleGPOLine(3, i, True) 'Set the line to on
+                    End If
                 Else
-                    SetSingleGPOLine(3, i, True) 'Set the line to on
-                End If
-            Else
-                If GPOIntervalDevice3(i) > 0 Then
-                    If My.Computer.Clock.TickCount >= (GPOTimeDevice3(i) + GPOIntervalDevice3(i)) Then 'IF Last time was longer ago on this line than the Interval...
-                        SetSingleGPOLine(3, i, Not GetSingleGPOLine(3, i)) 'Toggle the line
-                        GPOTimeDevice3(i) = My.Computer.Clock.TickCount 'Set last time to now
+                    If GPOIntervalDevice3(i) > 0 Then
+                        If My.Computer.Clock.TickCount >= (GPOTimeDevice3(i) + GPOIntervalDevice3(i)) Then 'IF Last time was longer ago on this line than the Interval...
+                            SetSingleGPOLine(3, i, Not GetSingleGPOLine(3, i)) 'Toggle the line
+                            GPOTimeDevice3(i) = My.Computer.Clock.TickCount 'Set last time to now
+                        End If
                     End If
                 End If
             End If

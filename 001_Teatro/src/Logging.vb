@@ -158,11 +158,12 @@ Err_Log:
         cntrl.ExcelVersion = Syncfusion.XlsIO.ExcelVersion.Excel2016
         If Directory.Exists(LogFileDirectory) Then
             If Not LogFileDirectory.EndsWith("\") Then LogFileDirectory &= "\"
-            ' Colons in the time are replaced because Windows file names cannot contain them.
-            path = LogFileDirectory & "Log Backup (" & Date.Today.ToShortDateString & " " & Date.Now.ToLongTimeString.Replace(":", "-") & ").xls"
+            ' Slashes in the date and colons in the time are replaced because Windows file names
+            ' cannot contain them.
+            path = LogFileDirectory & "Log Backup (" & Date.Today.ToShortDateString.Replace("/", "-") & " " & Date.Now.ToLongTimeString.Replace(":", "-") & ").xls"
         Else
             If DesktopPath.EndsWith("\") = False Then DesktopPath &= "\"
-            path = DesktopPath & "Log Backup (" & Date.Today.ToShortDateString & " " & Date.Now.ToLongTimeString.Replace(":", "-") & ").xls"
+            path = DesktopPath & "Log Backup (" & Date.Today.ToShortDateString.Replace("/", "-") & " " & Date.Now.ToLongTimeString.Replace(":", "-") & ").xls"
         End If
 
         cntrl.GridToExcel(MainForm.SfGridLogging.Model, path)

@@ -446,8 +446,8 @@ Module MainMenus
   End Sub
 
   Public Sub Menu_SoundListPasteSound(ByVal sender As Object, ByVal e As System.EventArgs)
-    ' The sound clipboard counts as empty when the first path in the copy buffer is "".
-    If Preset_CopyBuffer.ChannelFileList_FilePath(0, 0) = "" Then
+    ' The sound clipboard, channel 0 of the temporary buffer, counts as empty when its first path is "".
+    If Preset_TempBuffer.ChannelFileList_FilePath(0, 0) = "" Then
       If UCase(Main.UILanguage) = "ENGLISH" Then
         MessageBox.Show("The Clipboard is empty!", "Paste Sound", MessageBoxButtons.OK, MessageBoxIcon.Information)
       Else

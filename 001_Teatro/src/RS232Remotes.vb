@@ -90,7 +90,6 @@ Module RS232Remotes
         MainForm.COMPort1.StopBits = IO.Ports.StopBits.One
         MainForm.COMPort1.Handshake = IO.Ports.Handshake.None
         MainForm.COMPort1.Encoding = System.Text.Encoding.GetEncoding(Globalization.CultureInfo.CurrentCulture.TextInfo.ANSICodePage)
-        MainForm.COMPort1.ReceivedBytesThreshold = 1
         MainForm.COMPort1.Open()
     End Sub
 

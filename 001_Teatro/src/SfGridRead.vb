@@ -916,7 +916,7 @@ Module SfGridRead
                     If Not ADJS_ChannelIsPlaying(0) Then
                         Preview_Play(Preset_TempBuffer.LoadedSoundFile(rowindex))
                         If UILanguage = "english" Then PreviewControl.Text = "Preview Channel " & rowindex.ToString
-                        If UILanguage = "german" Then PreviewControl.Text = "Vorhören Kanal " & rowindex.ToString
+                        If UILanguage = "deutsch" Then PreviewControl.Text = "Vorhören Kanal " & rowindex.ToString
                         PreviewControl.Show()
                         PreviewControl.lblPreviewSoundname.Text = File_ReadWrite.ExtractFilename(Preset_TempBuffer.LoadedSoundFile(rowindex), False)
                     Else

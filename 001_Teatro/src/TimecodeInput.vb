@@ -88,7 +88,7 @@ skip:
                 SfGridWrite.Copy_Setting_To_Range("MTC Start", SfGridSetup.TC_Input_Target_Channel, SfGridSetup.SfGrid_EditSelectionStart, SfGridSetup.SfGrid_EditSelectionEnd)
             Case SfGridWrite.SfG_MTCStop
                 Audio.SetMTCStopTime(SfGridSetup.TC_Input_Target_Channel, Midi.ConvertTimeStringToFrames(medTCInput.Text))
-                SfGridWrite.Copy_Setting_To_Range("MTC Start", SfGridSetup.TC_Input_Target_Channel, SfGridSetup.SfGrid_EditSelectionStart, SfGridSetup.SfGrid_EditSelectionEnd)
+                SfGridWrite.Copy_Setting_To_Range("MTC Stop", SfGridSetup.TC_Input_Target_Channel, SfGridSetup.SfGrid_EditSelectionStart, SfGridSetup.SfGrid_EditSelectionEnd)
 
         End Select
         Me.Close()

@@ -460,7 +460,8 @@ namespace AudioSoundEditor
         }
 
         /// <summary>
-        /// Raises started, then runs work one step at a time (each step posted to the UI thread, so a
+        /// Raises started once the caller has returned (posted to the UI thread, so the caller's code
+        /// after the call runs first), then runs work one step at a time (each step posted, so a
         /// modal dialog opened by started keeps running them), raises the percentage each step
         /// yields and at the end done with the result. A cancel request stops it before the next step.
         /// </summary>
@@ -492,10 +493,11 @@ namespace AudioSoundEditor
                 done(result);
             };
             if (IsHandleCreated)
-            {
-                BeginInvoke(step);
-                started();
-            }
+                BeginInvoke((Action)(() =>
+                {
+                    BeginInvoke(step);
+                    started();
+                }));
             else
             {
                 started();

@@ -1,0 +1,542 @@
+Imports System.Reflection
+Imports Teatro
+
+''' <summary>Preferences, audio driver, MIDI, GPIO, X-keys, touchscreen, T3 strips, VST, system messages, MTC entry, help, crash log and shut-down.</summary>
+Public Class SystemJobsTests
+
+    Private Const OptionsKey As String = "HKEY_CURRENT_USER\Software\BribeRix\Teatro 5\Options"
+    Private Const EngineKey As String = "HKEY_CURRENT_USER\Software\BribeRix\Teatro 5\Audio Engine"
+
+    Private Shared ReadOnly Property Forms As Global.Teatro.My.MyProject.MyForms
+        Get
+            Return Global.Teatro.My.MyProject.Forms
+        End Get
+    End Property
+
+    Private Shared Function MakeWav() As String
+        Dim path = IO.Path.Combine(IO.Path.GetTempPath(), "teatro-system-jobs.wav")
+        Dim rate = 8000, size = rate * 4
+        Using w As New BinaryWriter(File.Create(path))
+            w.Write(System.Text.Encoding.ASCII.GetBytes("RIFF")) : w.Write(36 + size) : w.Write(System.Text.Encoding.ASCII.GetBytes("WAVEfmt "))
+            w.Write(16) : w.Write(CShort(1)) : w.Write(CShort(1)) : w.Write(rate) : w.Write(rate * 2) : w.Write(CShort(2)) : w.Write(CShort(16))
+            w.Write(System.Text.Encoding.ASCII.GetBytes("data")) : w.Write(size) : w.Write(New Byte(size - 1) {})
+        End Using
+        Return path
+    End Function
+
+    Private Shared Sub Raise(control As Control, handler As String, args As EventArgs)
+        GetType(Control).GetMethod(handler, BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(control, {args})
+    End Sub
+
+    Private Shared Sub Press(button As Control)
+        Raise(button, "OnMouseDown", New MouseEventArgs(MouseButtons.Left, 1, 1, 1, 0))
+        Raise(button, "OnMouseUp", New MouseEventArgs(MouseButtons.Left, 1, 1, 1, 0))
+    End Sub
+
+    Private Shared Function LastDialog() As String
+        Return If(ProgramThread.Dialogs.Count = 0, "", ProgramThread.Dialogs(ProgramThread.Dialogs.Count - 1))
+    End Function
+
+    Private Shared Sub Restore(key As String, name As String, value As Object)
+        If value Is Nothing Then
+            Using k = Microsoft.Win32.Registry.CurrentUser.OpenSubKey(key.Substring("HKEY_CURRENT_USER\".Length), True)
+                k?.DeleteValue(name, False)
+            End Using
+        Else
+            Microsoft.Win32.Registry.SetValue(key, name, value)
+        End If
+    End Sub
+
+    <Fact>
+    Public Sub ChoiceMadeInPreferencesIsWrittenAtExitAndReadBackAtTheNextStart()
+        ProgramThread.Start()
+        ProgramThread.Run(Sub()
+                              Dim p = Forms.Preferences
+                              Dim kept = {p.rbtnAddSoundsToChannelOnly, p.rbtnAddSoundsToAllChannels, p.rbtnAddSoundsToAllChannelsInAllPresets}.FirstOrDefault(Function(b) b.Checked)
+                              Try
+                                  p.rbtnAddSoundsToAllChannels.Checked = True
+                                  Teatro.Registry.WriteSettingsToRegistry()
+                                  p.rbtnAddSoundsToChannelOnly.Checked = True
+                                  Teatro.Registry.ReadSettingsFromRegistry()
+                                  Assert.True(p.rbtnAddSoundsToAllChannels.Checked)
+                                  Assert.Equal("All Channels", Microsoft.Win32.Registry.GetValue(OptionsKey, "AddSoundsTo", ""))
+                              Finally
+                                  If kept IsNot Nothing Then kept.Checked = True
+                                  Teatro.Registry.WriteSettingsToRegistry()
+                              End Try
+                          End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub AsioChosenWithoutAnAsioDeviceFallsBackToDirectSound()
+        ProgramThread.Start()
+        ProgramThread.Run(Sub()
+                              Dim stored = Microsoft.Win32.Registry.GetValue(EngineKey, "AudioEngine", Nothing)
+                              Try
+                                  Dim chooser = Forms.SelectAudioDriver
+                                  chooser.rbtnASIO.Checked = True
+                                  Raise(chooser.btnOK, "OnClick", EventArgs.Empty)
+                                  Assert.Equal("ASIO", Teatro.FENNEVIA.ADJS_AudioEngine)
+                                  Assert.True(Forms.Preferences.rbtnASIODriver.Checked)
+
+                                  Teatro.Audio.Initialize_AudioSystem()
+                                  Assert.Contains("No ASIO Device detected", LastDialog())
+                                  Assert.Equal("WDM", Teatro.FENNEVIA.ADJS_AudioEngine)
+                                  Assert.Equal("WDM", Microsoft.Win32.Registry.GetValue(EngineKey, "AudioEngine", ""))
+                                  Assert.True(Forms.Preferences.rbtnDirectSoundDriver.Checked)
+                                  Assert.True(Teatro.FENNEVIA.ADJS_AudioEnabled)
+                              Finally
+                                  Restore(EngineKey, "AudioEngine", stored)
+                              End Try
+                          End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub FailedAsioStartIsSwitchedToDirectSoundAtTheNextStart()
+        ProgramThread.Start()
+        ProgramThread.Run(Sub()
+                              Dim stored = Microsoft.Win32.Registry.GetValue(EngineKey, "AudioEngine", Nothing)
+                              Dim success = Microsoft.Win32.Registry.GetValue(EngineKey, "ASIOInitSuccessful", Nothing)
+                              Try
+                                  Microsoft.Win32.Registry.SetValue(EngineKey, "AudioEngine", "ASIO")
+                                  Microsoft.Win32.Registry.SetValue(EngineKey, "ASIOInitSuccessful", "False")
+                                  Teatro.Registry.ReadSettingsFromRegistry()
+                                  Assert.Contains("ASIO driver was not successful", LastDialog())
+                                  Assert.Equal("WDM", Teatro.FENNEVIA.ADJS_AudioEngine)
+                                  Assert.True(Forms.Preferences.rbtnDirectSoundDriver.Checked)
+                              Finally
+                                  Restore(EngineKey, "AudioEngine", stored)
+                                  Restore(EngineKey, "ASIOInitSuccessful", success)
+                                  Teatro.Registry.ReadSettingsFromRegistry()
+                              End Try
+                          End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub MidiWithoutAPortIsLeftOff()
+        ProgramThread.Start()
+        ProgramThread.Run(Sub()
+                              Dim p = Forms.Preferences
+                              p.cmbMidiInDevice.Enabled = True
+                              p.cmbMidiOutDevice.Enabled = True
+                              Teatro.Midi.Initialize_Midi()
+                              Assert.False(p.cmbMidiInDevice.Enabled)
+                              Assert.False(p.cmbMidiOutDevice.Enabled)
+                              Assert.False(p.chkMidiInEnabled.Checked)
+                              Assert.False(Forms.MainForm.MIDITimer.Enabled)
+                          End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub MidiMatrixShowsAndClearsTheNotesOfTheSelectedChannel()
+        ProgramThread.Start()
+        ProgramThread.Run(Sub()
+                              Dim buffer = Teatro.Presets.Preset_TempBuffer
+                              Dim kept = buffer.MidiInMatrix(2)
+                              Dim matrix = Forms.MIDIMatrix
+                              Try
+                                  buffer.MidiInMatrix(2) = New String("0"c, 69) & "1" & New String("0"c, 58)
+                                  matrix.Show()
+                                  Teatro.Main.SelectChannel(2)
+                                  Assert.True(CBool(matrix.SfGridMidiInMatrix(6, 10).CellValue))
+                                  Raise(matrix.btnClearAllMidiInMatrix, "OnClick", EventArgs.Empty)
+                                  Assert.Equal(New String("0"c, 128), buffer.MidiInMatrix(2))
+                                  Assert.False(CBool(matrix.SfGridMidiInMatrix(6, 10).CellValue))
+                              Finally
+                                  buffer.MidiInMatrix(2) = kept
+                                  matrix.Hide()
+                                  Teatro.Main.SelectChannel(1)
+                              End Try
+                          End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub GpiLineOfAnOpenedBoardStartsItsChannelAndTheChannelLightsItsGpo()
+        ProgramThread.Start()
+        ProgramThread.Run(Sub()
+                              Dim p = Forms.Preferences
+                              Dim board = AxLIBADX.AxLIBADX.AddBoard("usb-pio:0")
+                              Dim grid = p.SfPIOGrid1
+                              Dim directions = {grid(1, Teatro.GPIO.SfPIOGrid_DirectionColumn).Text, grid(9, Teatro.GPIO.SfPIOGrid_DirectionColumn).Text}
+                              Try
+                                  p.cmbPIOSystem.SelectedIndex = 0
+                                  p.chkPIOExtendedMode.Checked = False
+                                  Teatro.GPIO.OpenPIO(1)
+                                  Assert.True(Teatro.GPIO.PIOIsOpen1)
+                                  grid(1, Teatro.GPIO.SfPIOGrid_DirectionColumn).Text = "IN"
+                                  grid(1, Teatro.GPIO.SfPIOGrid_FunctionColumn).Text = "Start/Stop Channel 3"
+                                  grid(9, Teatro.GPIO.SfPIOGrid_DirectionColumn).Text = "OUT"
+                                  grid(9, Teatro.GPIO.SfPIOGrid_FunctionColumn).Text = "Start/Stop Channel 3"
+                                  Teatro.Presets.Preset_TempBuffer.GPIOEnabled(3) = True
+                                  Teatro.Audio.LoadSound(3, MakeWav())
+
+                                  board.Inputs(1) = 1
+                                  Teatro.GPIO.GPITimerTick(Nothing, EventArgs.Empty)
+                                  Assert.True(Teatro.GPIO.GetSingleGPILine(1, 1))
+                                  Assert.True(Teatro.FENNEVIA.ADJS_ChannelIsPlaying(3))
+                                  Assert.Equal(1, board.Outputs(2))
+                                  ProgramThread.Pump(200)
+                                  Assert.Equal(1, board.Outputs(2))
+                              Finally
+                                  board.Inputs(1) = 0
+                                  Teatro.GPIO.GPITimerTick(Nothing, EventArgs.Empty)
+                                  Teatro.Audio.PanicStop(1, 64)
+                                  Teatro.Presets.Preset_TempBuffer.GPIOEnabled(3) = False
+                                  grid(1, Teatro.GPIO.SfPIOGrid_DirectionColumn).Text = directions(0)
+                                  grid(9, Teatro.GPIO.SfPIOGrid_DirectionColumn).Text = directions(1)
+                                  grid(1, Teatro.GPIO.SfPIOGrid_FunctionColumn).Text = ""
+                                  grid(9, Teatro.GPIO.SfPIOGrid_FunctionColumn).Text = ""
+                                  Teatro.GPIO.ClosePIO(1)
+                              End Try
+                          End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub BoardThatCannotBeOpenedIsReported()
+        ProgramThread.Start()
+        ProgramThread.Run(Sub()
+                              Dim p = Forms.Preferences
+                              Dim serial = p.txtPIODeviceSerial1.Text
+                              Try
+                                  p.chkPIOExtendedMode.Checked = True
+                                  p.txtPIODeviceSerial1.Text = ""
+                                  Teatro.GPIO.OpenPIO(1)
+                                  Assert.StartsWith("GPIO Setup Error: No serial number applied for GPIO device 1", LastDialog())
+                                  p.txtPIODeviceSerial1.Text = "MISSING"
+                                  Teatro.GPIO.OpenPIO(1)
+                                  Assert.Contains("No board found for 'usb-pio:@MISSING'", LastDialog())
+                                  Assert.False(Teatro.GPIO.PIOIsOpen1)
+                              Finally
+                                  p.chkPIOExtendedMode.Checked = False
+                                  p.txtPIODeviceSerial1.Text = serial
+                              End Try
+                          End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub GpoLineOfASecondBoardStaysOnUntilItsDurationHasPassed()
+        ProgramThread.Start()
+        ProgramThread.Run(Sub()
+                              Dim p = Forms.Preferences
+                              Dim board = AxLIBADX.AxLIBADX.AddBoard("usb-pio:@GPO2")
+                              Dim serial = p.txtPIODeviceSerial2.Text
+                              Dim duration = Teatro.GPIO.GPODurationDevice2(1)
+                              Dim interval = Teatro.GPIO.GPOIntervalDevice2(1)
+                              Try
+                                  p.cmbPIOSystem.SelectedIndex = 0
+                                  p.txtPIODeviceSerial2.Text = "GPO2"
+                                  Teatro.GPIO.OpenPIO(2)
+                                  p.SfPIOGrid2(1, Teatro.GPIO.SfPIOGrid_DirectionColumn).Text = "OUT"
+                                  Teatro.GPIO.GPODurationDevice2(1) = 0
+                                  Teatro.GPIO.GPOIntervalDevice2(1) = 0
+                                  Teatro.GPIO.CueListSetPIOLine(2, 1, True)
+                                  Teatro.GPIO.GPOTimerTick(Nothing, EventArgs.Empty)
+                                  Assert.Equal(1, board.Outputs(1))
+                                  Teatro.GPIO.GPODurationDevice2(1) = 1
+                                  Threading.Thread.Sleep(20)
+                                  Teatro.GPIO.GPOTimerTick(Nothing, EventArgs.Empty)
+                                  Assert.Equal(0, board.Outputs(1))
+                              Finally
+                                  Teatro.GPIO.CueListSetPIOLine(2, 1, False)
+                                  Teatro.GPIO.GPODurationDevice2(1) = duration
+                                  Teatro.GPIO.GPOIntervalDevice2(1) = interval
+                                  Teatro.GPIO.ClosePIO(2)
+                                  p.txtPIODeviceSerial2.Text = serial
+                              End Try
+                          End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub XKeysSwitchedOnWithoutAPadIsReportedAndSwitchedOff()
+        ProgramThread.Start()
+        ProgramThread.Run(Sub()
+                              Dim p = Forms.Preferences
+                              PIEHid32Net.PIEDevice.Connected.Clear()
+                              p.chkEnableXKeysDevice1.Checked = True
+                              Teatro.XKeys.EnableXKeys()
+                              Assert.False(p.chkEnableXKeysDevice1.Checked)
+                              Assert.False(Teatro.XKeys.XKeysDeviceEnabled)
+                              p.chkEnableXKeysDevice1.Checked = True
+                              Teatro.XKeys.ActivateXKeys()
+                              Assert.StartsWith("X-Keys USB Device Error: No X-Keys USB Device found!", LastDialog())
+                              Assert.False(p.chkEnableXKeysDevice1.Checked)
+                          End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub KeyPressedOnAnXk24PadPlaysItsChannel()
+        ProgramThread.Start()
+        ProgramThread.Run(Sub()
+                              Dim p = Forms.Preferences
+                              Dim pad As New PIEHid32Net.PIEDevice(&H403, 33, 36)
+                              Try
+                                  PIEHid32Net.PIEDevice.Connected.Add(pad)
+                                  p.chkEnableXKeysDevice1.Checked = True
+                                  Teatro.XKeys.EnableXKeys()
+                                  Assert.True(Teatro.XKeys.XKeysDeviceEnabled)
+                                  Assert.Equal("X-Keys XK-24 Device (24 Keys)", p.txtXKeysDeviceInfo1.Text)
+                                  Teatro.Audio.LoadSound(1, MakeWav())
+
+                                  Dim report(32) As Byte
+                                  report(3) = 1
+                                  pad.Reports.Enqueue(report)
+                                  Teatro.Main.XKeysReaderTick(Nothing, EventArgs.Empty)
+                                  Assert.True(Teatro.FENNEVIA.ADJS_ChannelIsPlaying(1))
+                              Finally
+                                  pad.Reports.Enqueue(New Byte(32) {})
+                                  Teatro.Main.XKeysReaderTick(Nothing, EventArgs.Empty)
+                                  Teatro.Audio.PanicStop(1, 64)
+                                  p.chkEnableXKeysDevice1.Checked = False
+                                  Teatro.XKeys.ActivateXKeys()
+                                  PIEHid32Net.PIEDevice.Connected.Clear()
+                                  Teatro.XKeys.Enumerate_XKeys_Devices()
+                              End Try
+                          End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub TouchscreenPlayButtonPlaysAndSelectsItsChannel()
+        ProgramThread.Start()
+        ProgramThread.Run(Sub()
+                              Try
+                                  Teatro.MainMenus.Menu_Touchscreen(Nothing, EventArgs.Empty)
+                                  Assert.True(Forms.Touchscreen.Visible)
+                                  Teatro.Audio.LoadSound(4, MakeWav())
+                                  Press(Forms.Touchscreen.btnPlay4)
+                                  Assert.True(Teatro.FENNEVIA.ADJS_ChannelIsPlaying(4))
+                                  Assert.Equal(4, Teatro.Main.SelectedChannel)
+                              Finally
+                                  Teatro.Audio.PanicStop(1, 64)
+                                  Forms.Touchscreen.Hide()
+                                  Teatro.Main.SelectChannel(1)
+                              End Try
+                          End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub T3PlayButtonOnTheSecondPagePlaysTheChannelOfThatPage()
+        ProgramThread.Start()
+        ProgramThread.Run(Sub()
+                              Dim main = Forms.MainForm
+                              Try
+                                  Raise(main.rbtn_Channels_9to16, "OnClick", EventArgs.Empty)
+                                  Teatro.Audio.LoadSound(10, MakeWav())
+                                  Dim buttons = CType(GetType(Teatro.T3_Interface).GetField("btn_T3_Play", BindingFlags.NonPublic Or BindingFlags.Static).GetValue(Nothing), Button())
+                                  Press(buttons(2))
+                                  Assert.True(Teatro.FENNEVIA.ADJS_ChannelIsPlaying(10))
+                                  Assert.Equal(10, Teatro.Main.SelectedChannel)
+                              Finally
+                                  Teatro.Audio.PanicStop(1, 64)
+                                  Raise(main.rbtn_Channels_1to8, "OnClick", EventArgs.Empty)
+                                  Teatro.Main.SelectChannel(1)
+                              End Try
+                          End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub VstPlugInThatIsMissingOrWillNotLoadIsReported()
+        ProgramThread.Start()
+        ProgramThread.Run(Sub()
+                              Dim main = Forms.MainForm
+                              Assert.False(Teatro.VST.LoadVSTEffect1(1, "/nonexistent/effect.dll"))
+                              Assert.Equal("Loading of VST Plug-In failed!", main.stbStatus.Text)
+                              main.stbStatus.Text = ""
+                              Assert.False(Teatro.VST.LoadVSTEffect1(1, MakeWav()))
+                              Assert.Equal("Loading of VST Plug-In failed!", main.stbStatus.Text)
+                              main.chkVSTEffect1Enable.Checked = True
+                              Teatro.VST.VSTEffect1Enable(Nothing, EventArgs.Empty)
+                              Assert.False(main.chkVSTEffect1Enable.Checked)
+                          End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub SystemMessageIsListedWhenMessagesAreEnabled()
+        ProgramThread.Start()
+        ProgramThread.Run(Sub()
+                              Dim messages = Forms.SystemMessages
+                              Dim kept = messages.mnuEnabled.Checked
+                              Try
+                                  messages.mnuEnabled.Checked = True
+                                  messages.mnuSystem.Checked = True
+                                  messages.AddSystemMessage("job 32", "System")
+                                  Assert.EndsWith(": job 32", CStr(messages.lstSystemMessages.Items(messages.lstSystemMessages.Items.Count - 1)))
+                              Finally
+                                  messages.mnuEnabled.Checked = kept
+                              End Try
+                          End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub SystemMessagesFollowTheirCategoryFilterAndNameUnknownCategories()
+        ProgramThread.Start()
+        ProgramThread.Run(Sub()
+                              Dim messages = Forms.SystemMessages
+                              Dim kept = messages.mnuEnabled.Checked
+                              Try
+                                  messages.mnuEnabled.Checked = True
+                                  messages.mnuRemote.Checked = False
+                                  Dim count = messages.lstSystemMessages.Items.Count
+                                  messages.AddSystemMessage("filtered", "Remote")
+                                  Assert.Equal(count, messages.lstSystemMessages.Items.Count)
+                                  messages.AddSystemMessage("text", "Lighting")
+                                  Assert.EndsWith(": Category identifier 'Lighting' unknown!", CStr(messages.lstSystemMessages.Items(count)))
+                                  messages.mnuEnabled.Checked = False
+                                  messages.AddSystemMessage("text", "Lighting")
+                                  Assert.Equal(count + 1, messages.lstSystemMessages.Items.Count)
+                              Finally
+                                  messages.mnuRemote.Checked = True
+                                  messages.mnuEnabled.Checked = kept
+                              End Try
+                          End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub MtcStartTypedInIsWrittenIntoTheChannel()
+        ProgramThread.Start()
+        ProgramThread.Run(Sub()
+                              Try
+                                  Teatro.Main.SelectChannel(2)
+                                  Teatro.SfGridRead.SfGrid_Static_Textboxes_Delegate("MTC Start")
+                                  Forms.TimecodeInput.medTCInput.Text = "00:01:02:03"
+                                  Forms.TimecodeInput.Confirm_Input()
+                                  Assert.Equal(62 * 25 + 3, Teatro.Presets.Preset_TempBuffer.MTCStartTime(2))
+                                  Assert.Equal("00:01:02:03", Forms.MainForm.SfGrid(2, Teatro.SfGridWrite.SfG_MTCStart).Text)
+                              Finally
+                                  Teatro.Audio.SetMTCStartTime(2, 0)
+                                  Teatro.SfGridWrite.Set_MTCStartTime(2, 0)
+                                  Teatro.Main.SelectChannel(1)
+                              End Try
+                          End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub MtcStopTypedInIsCopiedToTheSelectedChannelRange()
+        ProgramThread.Start()
+        ProgramThread.Run(Sub()
+                              Try
+                                  Teatro.Main.SelectChannel(2)
+                                  Teatro.SfGridSetup.SfGrid_RangeIsActive = True
+                                  Teatro.SfGridSetup.SfGrid_EditSelectionStart = 2
+                                  Teatro.SfGridSetup.SfGrid_EditSelectionEnd = 3
+                                  Teatro.SfGridRead.SfGrid_Static_Textboxes_Delegate("MTC Stop")
+                                  Forms.TimecodeInput.medTCInput.Text = "00:00:10:00"
+                                  Forms.TimecodeInput.Confirm_Input()
+                                  Assert.Equal(250, Teatro.Presets.Preset_TempBuffer.MTCStopTime(3))
+                                  Assert.Equal(0, Teatro.Presets.Preset_TempBuffer.MTCStartTime(3))
+                              Finally
+                                  Teatro.SfGridSetup.SfGrid_RangeIsActive = False
+                                  For Each channel As Short In {2, 3}
+                                      Teatro.Audio.SetMTCStopTime(channel, 0)
+                                      Teatro.SfGridWrite.Set_MTCStopTime(channel, 0)
+                                  Next
+                                  Teatro.Main.SelectChannel(1)
+                              End Try
+                          End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub AboutShowsTheSplashScreenWithTheEngineVersionsAndASecondCallClosesIt()
+        ProgramThread.Start()
+        ProgramThread.Run(Sub()
+                              Teatro.Main.InitialSplashScreenDone = True
+                              Teatro.MainMenus.Menu_AboutTeatro(Nothing, EventArgs.Empty)
+                              Assert.True(Forms.SplashScreen.Visible)
+                              Assert.StartsWith("Engine: ", Forms.SplashScreen.lblEngines.Text)
+                              Teatro.MainMenus.Menu_AboutTeatro(Nothing, EventArgs.Empty)
+                              Assert.False(Forms.SplashScreen.Visible)
+                          End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub MissingManualIsReported()
+        ProgramThread.Start()
+        ProgramThread.Run(Sub()
+                              Dim count = ProgramThread.Dialogs.Count
+                              Teatro.MainMenus.Menu_Manual(Nothing, EventArgs.Empty)
+                              Assert.Equal(count + 1, ProgramThread.Dialogs.Count)
+                              Assert.StartsWith("Error: ", LastDialog())
+                          End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub UnhandledErrorIsWrittenToTheErrorLogAndShown()
+        ProgramThread.Start()
+        ProgramThread.Run(Sub()
+                              Dim log = Teatro.Main.UsersMyErrorLogsFolder & "\Teatro Eventlog.txt"
+                              Dim keep As FormClosingEventHandler = Sub(s, e) e.Cancel = True
+                              Dim open = Application.OpenForms.Cast(Of Form)().ToList()
+                              Dim main = Forms.MainForm
+                              Try
+                                  For Each f In open
+                                      AddHandler f.FormClosing, keep
+                                  Next
+                                  Dim failure As Exception
+                                  Try
+                                      Throw New InvalidOperationException("job 35 crash")
+                                  Catch ex As Exception
+                                      failure = ex
+                                  End Try
+                                  Application.OnThreadException(failure)
+                                  Assert.Contains("job 35 crash", File.ReadAllText(log))
+                                  Assert.StartsWith("Error: Unexpected Application Error:", LastDialog())
+                                  Assert.False(main.IsDisposed)
+                              Finally
+                                  For Each f In open
+                                      RemoveHandler f.FormClosing, keep
+                                  Next
+                                  Teatro.Main.ErrorMessage = ""
+                              End Try
+                          End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub ClosingStopsAllChannelsAndAsksBeforeQuitting()
+        ProgramThread.Start()
+        ProgramThread.Run(Sub()
+                              Dim p = Forms.Preferences
+                              Dim warnings = {p.chkWarnIfPresetChanges.Checked, p.chkWarnIfPlaylistChanges.Checked}
+                              Dim asked As String = Nothing
+                              Dim answer As New Timer With {.Interval = 10}
+                              AddHandler answer.Tick, Sub()
+                                                          For Each f In Application.OpenForms.Cast(Of Form)().Where(Function(x) x.GetType().Name = "MessageBoxForm").ToList()
+                                                              asked = f.Text
+                                                              CType(f.CancelButton, Button).PerformClick()
+                                                          Next
+                                                      End Sub
+                              Try
+                                  p.chkWarnIfPresetChanges.Checked = False
+                                  p.chkWarnIfPlaylistChanges.Checked = False
+                                  Teatro.Audio.LoadSound(5, MakeWav())
+                                  Teatro.Audio.PlayButtonPressed(5)
+                                  Dim e As New FormClosingEventArgs(CloseReason.UserClosing, False)
+                                  answer.Start()
+                                  GetType(Teatro.MainForm).GetMethod("MainForm_FormClosing", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(Forms.MainForm, {Forms.MainForm, e})
+                                  Assert.Equal("Teatro", asked)
+                                  Assert.True(e.Cancel)
+                                  Assert.False(Teatro.FENNEVIA.ADJS_ChannelIsPlaying(5))
+                              Finally
+                                  answer.Dispose()
+                                  p.chkWarnIfPresetChanges.Checked = warnings(0)
+                                  p.chkWarnIfPlaylistChanges.Checked = warnings(1)
+                              End Try
+                          End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub ClosingAfterACrashAsksNothing()
+        ProgramThread.Start()
+        ProgramThread.Run(Sub()
+                              Dim count = ProgramThread.Dialogs.Count
+                              Try
+                                  Teatro.Main.ErrorMessage = "crash"
+                                  Dim e As New FormClosingEventArgs(CloseReason.UserClosing, True)
+                                  GetType(Teatro.MainForm).GetMethod("MainForm_FormClosing", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(Forms.MainForm, {Forms.MainForm, e})
+                                  Assert.False(e.Cancel)
+                                  Assert.Equal(count, ProgramThread.Dialogs.Count)
+                              Finally
+                                  Teatro.Main.ErrorMessage = ""
+                              End Try
+                          End Sub)
+    End Sub
+
+End Class

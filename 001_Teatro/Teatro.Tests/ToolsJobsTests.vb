@@ -1,0 +1,430 @@
+Imports System.Reflection
+Imports Teatro
+
+''' <summary>Tools, grid layout, tracksheet and play log (jobs 13 to 19).</summary>
+Public Class ToolsJobsTests
+
+    Private Shared ReadOnly Folder As String = Path.Combine(Path.GetTempPath(), "teatro-tools-" & Guid.NewGuid().ToString("N"))
+
+    Shared Sub New()
+        Directory.CreateDirectory(Folder)
+    End Sub
+
+    ''' <summary>Writes a mono 16-bit 44.1 kHz WAV of the given length.</summary>
+    Private Shared Function WriteWav(name As String, milliseconds As Integer) As String
+        Dim file = Folder & "\" & name
+        Dim frames = 44100 * milliseconds \ 1000
+        Using w As New BinaryWriter(System.IO.File.Create(file))
+            w.Write("RIFF".ToCharArray()) : w.Write(36 + frames * 2) : w.Write("WAVEfmt ".ToCharArray())
+            w.Write(16) : w.Write(CShort(1)) : w.Write(CShort(1)) : w.Write(44100) : w.Write(88200) : w.Write(CShort(2)) : w.Write(CShort(16))
+            w.Write("data".ToCharArray()) : w.Write(frames * 2)
+            For i = 0 To frames - 1
+                w.Write(CShort(8000 * Math.Sin(i / 20.0)))
+            Next
+        End Using
+        Return file
+    End Function
+
+    Private Shared Function WavDataBytes(file As String) As Integer
+        Dim bytes = System.IO.File.ReadAllBytes(file)
+        Return BitConverter.ToInt32(bytes, System.Text.Encoding.ASCII.GetString(bytes).IndexOf("data") + 4)
+    End Function
+
+    ''' <summary>Answers the next showing of a file or folder dialog with OK (for a file dialog, with the given path).</summary>
+    Private Shared Sub AnswerDialog(dialog As CommonDialog, Optional answer As String = Nothing)
+        Dim flags = BindingFlags.NonPublic Or BindingFlags.Instance
+        Dim t As New Timer With {.Interval = 50}
+        AddHandler t.Tick, Sub()
+                               Dim form = CType(GetType(CommonDialog).GetField("form", flags).GetValue(dialog), Form)
+                               If form Is Nothing OrElse Not form.Visible Then Return
+                               t.Dispose()
+                               If TypeOf dialog Is FileDialog Then
+                                   CType(GetType(FileDialog).GetField("fileNameComboBox", flags).GetValue(dialog), ComboBox).Text = answer
+                                   CType(GetType(FileDialog).GetField("openSaveButton", flags).GetValue(dialog), Button).PerformClick()
+                               Else
+                                   CType(GetType(FolderBrowserDialog).GetField("okButton", flags).GetValue(dialog), Button).PerformClick()
+                               End If
+                           End Sub
+        t.Start()
+    End Sub
+
+    ''' <summary>Puts a sound into channel 1's sound list and loads it, as Channel > Open Sound does.</summary>
+    Private Shared Sub LoadIntoChannel1(file As String)
+        Teatro.Main.SelectChannel(1)
+        Teatro.File_ReadWrite.OpenSoundSilent(1, file)
+    End Sub
+
+    ''' <summary>Opens the audio editor on channel 1's sound as the sound list's "open in editor" does.</summary>
+    Private Shared Function OpenEditor() As AudioEditor
+        Teatro.MainMenus.Menu_OpenSoundInInternalAudioEditor(Nothing, Nothing)
+        Dim editor = Global.Teatro.My.MyProject.Forms.AudioEditor
+        WaitFor(Function() editor.ASE.GetSoundDuration() > 0 AndAlso Not Global.Teatro.My.MyProject.Forms.AudioEditorProgress.Visible)
+        Return editor
+    End Function
+
+    Private Shared Sub CloseEditor(editor As AudioEditor)
+        editor.ASE_SoundMustBeSaved = False
+        editor.Close()
+    End Sub
+
+    Private Shared Sub WaitFor(condition As Func(Of Boolean))
+        Dim until = Date.Now.AddSeconds(10)
+        Do Until condition() OrElse Date.Now > until
+            ProgramThread.Pump(20)
+        Loop
+        Assert.True(condition())
+    End Sub
+
+    Private Shared Function LastDialog() As String
+        Return If(ProgramThread.Dialogs.Count = 0, "", ProgramThread.Dialogs.Last())
+    End Function
+
+    ' ---- Job 13: audio editor -------------------------------------------------------------
+
+    <Fact>
+    Public Sub AudioEditorDeletesARangeUndoesItAndSavesTheEdit()
+        ProgramThread.Start()
+        ProgramThread.Run(Sub()
+                              Dim wav = WriteWav("edit.wav", 1000)
+                              LoadIntoChannel1(wav)
+                              Dim editor = OpenEditor()
+                              Try
+                                  Assert.Equal(wav, editor.ASE_LoadedSoundPath)
+                                  Assert.Equal(1000, editor.ASE.GetSoundDuration())
+                                  editor.ASE.DisplayWaveformAnalyzer.SetSelection(True, 200, 700)
+                                  editor.mnuDeleteSelection.PerformClick()
+                                  WaitFor(Function() editor.ASE.GetSoundDuration() = 500)
+                                  editor.mnuUndoRedo.PerformClick()
+                                  WaitFor(Function() editor.ASE.GetSoundDuration() = 1000)
+                                  editor.ASE.DisplayWaveformAnalyzer.SetSelection(True, 200, 700)
+                                  editor.mnuDeleteSelection.PerformClick()
+                                  WaitFor(Function() editor.ASE_SoundMustBeSaved)
+                                  System.IO.File.Delete(wav)
+                                  editor.mnuSaveSound.PerformClick()
+                                  Assert.False(editor.ASE_SoundMustBeSaved)
+                                  Assert.Equal(22050 * 2, WavDataBytes(wav))
+                              Finally
+                                  CloseEditor(editor)
+                              End Try
+                          End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub AudioEditorRefusesEditsWithoutARangeAndKeepsUnsavedWork()
+        ProgramThread.Start()
+        ProgramThread.Run(Sub()
+                              Dim wav = WriteWav("guarded.wav", 1000)
+                              LoadIntoChannel1(wav)
+                              Dim editor = OpenEditor()
+                              Try
+                                  editor.ASE.DisplayWaveformAnalyzer.SetSelection(True, 300, 300)
+                                  editor.mnuDeleteSelection.PerformClick()
+                                  Assert.Equal("Audio Editor - Delete selection: A range must be selected for this function!", LastDialog())
+                                  editor.mnuUndoRedo.PerformClick()
+                                  Assert.Equal("Audio Editor - Undo/Redo: No 'Undo/Redo' data available!", LastDialog())
+                                  editor.ASE.DisplayWaveformAnalyzer.SetSelection(True, 0, 500)
+                                  editor.mnuInsertSilence.PerformClick()
+                                  WaitFor(Function() editor.ASE_SoundMustBeSaved AndAlso editor.ASE.GetSoundDuration() = 1500)
+                                  Dim before = System.IO.File.ReadAllBytes(wav)
+                                  editor.mnuSaveSound.PerformClick()
+                                  Assert.StartsWith("Audio Editor: Would you like to overwrite the existing file:", LastDialog())
+                                  Assert.Equal(before, System.IO.File.ReadAllBytes(wav))
+                                  editor.Close()
+                                  Assert.StartsWith("Audio Editor: The edited sound was not saved!", LastDialog())
+                                  Assert.True(editor.Visible)
+                              Finally
+                                  CloseEditor(editor)
+                              End Try
+                          End Sub)
+    End Sub
+
+    ' ---- Job 14: external wave editor -----------------------------------------------------
+
+    <Fact>
+    Public Sub ExternalEditorIsStartedWithTheChannelsSound()
+        ProgramThread.Start()
+        ProgramThread.Run(Sub()
+                              Dim wav = WriteWav("external.wav", 100)
+                              Dim received = Path.Combine(Folder, "received.txt")
+                              Dim script = Path.Combine(Folder, "editor.sh")
+                              System.IO.File.WriteAllText(script, "#!/bin/sh" & vbLf & "printf %s ""$1"" > """ & received & """" & vbLf)
+                              Process.Start("chmod", "+x """ & script & """").WaitForExit()
+                              LoadIntoChannel1(wav)
+                              Dim kept = Teatro.Main.ExternalWaveEditorPath
+                              Try
+                                  Teatro.Main.ExternalWaveEditorPath = script
+                                  Teatro.MainMenus.Menu_Editor_External(Nothing, Nothing)
+                                  Dim until = Date.Now.AddSeconds(5)
+                                  Do While Not System.IO.File.Exists(received) AndAlso Date.Now < until
+                                      ProgramThread.Pump(50)
+                                  Loop
+                                  Assert.Equal(wav, System.IO.File.ReadAllText(received).Trim())
+                              Finally
+                                  Teatro.Main.ExternalWaveEditorPath = kept
+                              End Try
+                          End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub ExternalEditorReportsAMissingOrInvalidPath()
+        ProgramThread.Start()
+        ProgramThread.Run(Sub()
+                              Dim kept = Teatro.Main.ExternalWaveEditorPath
+                              Try
+                                  Teatro.Main.ExternalWaveEditorPath = ""
+                                  Teatro.MainMenus.Menu_Editor_External(Nothing, Nothing)
+                                  Assert.Equal("Wave Editor Error: No Wave Editor selected in Options/Folders dialog!", LastDialog())
+                                  Teatro.Main.ExternalWaveEditorPath = Folder & "\no-editor"
+                                  Teatro.MainMenus.Menu_Editor_External(Nothing, Nothing)
+                                  Assert.Equal("Wave Editor Error: The path information for the external Wave Editor is invalid!", LastDialog())
+                              Finally
+                                  Teatro.Main.ExternalWaveEditorPath = kept
+                              End Try
+                          End Sub)
+    End Sub
+
+    ' ---- Job 15: CD ripping ---------------------------------------------------------------
+
+    <Fact>
+    Public Sub CdRippingWithoutADriveListsNoDriveAndNoTracks()
+        ProgramThread.Start()
+        ProgramThread.Run(Sub()
+                              Teatro.MainMenus.Menu_CDRipping(Nothing, Nothing)
+                              Dim ripping = Global.Teatro.My.MyProject.Forms.CDRipping
+                              Try
+                                  ProgramThread.Pump(1200)
+                                  Assert.Empty(ripping.cmbCDDrives.Items)
+                                  Assert.Equal(0, ripping.SfGridCDTracks.RowCount)
+                                  Assert.Equal("Loading CD tracks ...", ripping.stbStatus.Text)
+                              Finally
+                                  ripping.Close()
+                              End Try
+                          End Sub)
+    End Sub
+
+    ' ---- Job 16: backup, test and restore of an archive ------------------------------------
+
+    <Fact>
+    Public Sub ArchiveBacksUpAPlaylistAndRestoresItWithConformedPaths()
+        ProgramThread.Start()
+        ProgramThread.Run(Sub()
+                              Dim wav = WriteWav("archived.wav", 200)
+                              Dim playlist = Folder & "\show.tea"
+                              Dim zip = Folder & "\show.zip"
+                              Dim restore = Folder & "\restore"
+                              Dim keptDirectory = My.Computer.FileSystem.CurrentDirectory
+                              Directory.CreateDirectory(restore)
+                              LoadIntoChannel1(wav)
+                              AnswerDialog(Teatro.Main.SaveFileDialog, playlist)
+                              Teatro.File_ReadWrite.Save_Playlist_Dialog()
+                              Teatro.MainMenus.Menu_Backup(Nothing, Nothing)
+                              Dim archive = Global.Teatro.My.MyProject.Forms.Archive
+                              Assert.Contains(wav, archive.lstFilelist.Items.Cast(Of String)())
+                              Assert.Equal(playlist, archive.lblPlaylistName.Text)
+                              archive.CreateZipFile(zip)
+                              archive.Close()
+                              Teatro.MainMenus.Menu_Restore(Nothing, Nothing)
+                              archive = Global.Teatro.My.MyProject.Forms.Archive
+                              Try
+                                  archive.ListArchive(zip)
+                                  Assert.Contains("archived.wav", archive.lstFilelist.Items.Cast(Of String)())
+                                  Assert.Equal("show.tea", archive.lblPlaylistName.Text)
+                                  archive.TestArchive(zip)
+                                  Assert.Equal("Archive Test: No Errors found in ZIP Archive!", LastDialog())
+                                  archive.mnuConformPathsInPlaylist.Checked = True
+                                  My.Computer.FileSystem.CurrentDirectory = restore
+                                  AnswerDialog(Teatro.Main.FolderDialog)
+                                  archive.mnuStartRestore.PerformClick()
+                                  Dim restored = restore & "\archived.wav"
+                                  Assert.Equal(System.IO.File.ReadAllBytes(wav), System.IO.File.ReadAllBytes(restored))
+                                  Dim lines = System.IO.File.ReadAllLines(Path.Combine(restore, "show.tea"))
+                                  Assert.DoesNotContain(wav, lines)
+                                  Assert.Contains(lines, Function(l) l.Replace("\", "/") = restored.Replace("\", "/"))
+                              Finally
+                                  archive.Close()
+                                  My.Computer.FileSystem.CurrentDirectory = keptDirectory
+                              End Try
+                          End Sub)
+    End Sub
+
+    ' ---- Job 17: grid layout and columns --------------------------------------------------
+
+    <Fact>
+    Public Sub GridLayoutKeepsHiddenColumnsWidthsAndFrozenColumns()
+        ProgramThread.Start()
+        ProgramThread.Run(Sub()
+                              Dim grid = Global.Teatro.My.MyProject.Forms.MainForm.SfGrid
+                              Dim columns = Global.Teatro.My.MyProject.Forms.ColumnsSetup
+                              Dim volume = Teatro.SfGridWrite.SfG_Volume, pan = Teatro.SfGridWrite.SfG_Pan
+                              Dim keptWidth = grid.Cols.Size(pan), keptFixed = Teatro.SfGridSetup.SfGrid_FixedColumns, keptFile = Teatro.Main.LoadedLayoutFile
+                              Dim file = Folder & "\layout.tvw"
+                              Try
+                                  columns.Show_Hide_Columns(volume, False)
+                                  grid.Cols.Size(pan) = 77
+                                  Teatro.SfGridWrite.Set_Fixed_Colums(2)
+                                  Teatro.File_ReadWrite.Save_ChannelGrid_Layout(file)
+                                  Assert.Equal("{Teatro Channel Grid Layout Fileformat 5.0}", System.IO.File.ReadLines(file).First())
+                                  columns.Show_Hide_Columns(volume, True)
+                                  grid.Cols.Size(pan) = 50
+                                  Teatro.SfGridWrite.Set_Fixed_Colums(0)
+                                  Teatro.File_ReadWrite.Open_ChannelGrid_Layout(file)
+                                  Assert.True(grid.Cols.Hidden(volume))
+                                  Assert.False(columns.chk_Volume.Checked)
+                                  Assert.Equal(77, grid.Cols.Size(pan))
+                                  Assert.Equal(2, Teatro.SfGridSetup.SfGrid_FixedColumns)
+                                  Assert.Equal(file, Teatro.Main.LoadedLayoutFile)
+                              Finally
+                                  columns.Show_Hide_Columns(volume, True)
+                                  columns.Set_Checkboxes_Based_On_Column_Status()
+                                  grid.Cols.Size(pan) = keptWidth
+                                  Teatro.SfGridWrite.Set_Fixed_Colums(keptFixed)
+                                  Teatro.Main.LoadedLayoutFile = keptFile
+                              End Try
+                          End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub GridLayoutRefusesOldAndUnknownFormats()
+        ProgramThread.Start()
+        ProgramThread.Run(Sub()
+                              Dim kept = Teatro.Main.LoadedLayoutFile
+                              Dim old = Folder & "\old.tvw", unknown = Folder & "\unknown.tvw"
+                              System.IO.File.WriteAllText(old, "{Teatro ChannelGrid Layout Fileformat 4.5}" & vbCrLf)
+                              System.IO.File.WriteAllText(unknown, "{Something else}" & vbCrLf)
+                              Teatro.File_ReadWrite.Open_ChannelGrid_Layout(old)
+                              Assert.StartsWith("Error: Layout files can only be loaded", LastDialog())
+                              Teatro.File_ReadWrite.Open_ChannelGrid_Layout(unknown)
+                              Assert.Equal("Error: Unknown File format!", LastDialog())
+                              Assert.Equal(kept, Teatro.Main.LoadedLayoutFile)
+                          End Sub)
+    End Sub
+
+    ' ---- Job 18: tracksheet ---------------------------------------------------------------
+
+    <Fact>
+    Public Sub TracksheetIsSavedAsASheetOfInfoSoundAndLength()
+        ProgramThread.Start()
+        ProgramThread.Run(Sub()
+                              Dim wav = WriteWav("tracksheet.wav", 200)
+                              Dim sheetFile = Folder & "\tracksheet.xls"
+                              LoadIntoChannel1(wav)
+                              Dim grid = Global.Teatro.My.MyProject.Forms.MainForm.SfGrid
+                              Dim playShown = Not grid.Cols.Hidden(Teatro.SfGridWrite.SfG_Playbutton)
+                              AnswerDialog(Teatro.Main.SaveFileDialog, sheetFile)
+                              Teatro.File_ReadWrite.SfGrid_Save_Tracksheet_To_Excel_Format()
+                              Using stream = System.IO.File.OpenRead(sheetFile)
+                                  Dim sheet = New NPOI.HSSF.UserModel.HSSFWorkbook(stream).GetSheetAt(0)
+                                  Assert.Equal({"Info", "Sound", "Length"}, sheet.GetRow(0).Cells.Skip(1).Select(Function(c) c.StringCellValue))
+                                  Assert.Equal("tracksheet", sheet.GetRow(1).GetCell(2).StringCellValue)
+                              End Using
+                              Assert.Equal(playShown, Not grid.Cols.Hidden(Teatro.SfGridWrite.SfG_Playbutton))
+                          End Sub)
+    End Sub
+
+    ' ---- Job 19: play log -----------------------------------------------------------------
+
+    <Fact>
+    Public Sub PlayLogRecordsAPlaySavesAndLoadsItBack()
+        ProgramThread.Start()
+        ProgramThread.Run(Sub()
+                              Dim wav = WriteWav("Band - Song.wav", 3000)
+                              Dim logFile = Folder & "\log.xls"
+                              Dim log = Global.Teatro.My.MyProject.Forms.MainForm.SfGridLogging
+                              Dim wasOn = Global.Teatro.My.MyProject.Forms.MainForm.mnuEnableLogging.Checked
+                              LoadIntoChannel1(wav)
+                              Try
+                                  Teatro.Logging.LoggingOn()
+                                  Teatro.Logging.Clear_Log()
+                                  Teatro.Audio.PlaySound_Chain(1)
+                                  Teatro.Logging.Fill_Log(1)
+                                  Assert.Equal("Band", log(1, 1).Text)
+                                  Assert.Equal("Song", log(1, 2).Text)
+                                  Assert.Equal("00:00:01", log(1, 5).Text)
+                                  Teatro.Audio.PanicStop(1, 64)
+                                  AnswerDialog(Teatro.Main.SaveFileDialog, logFile)
+                                  Teatro.Logging.Save_Logging_File()
+                                  Assert.Equal(1, log.RowCount)
+                                  Teatro.Logging.Clear_Log()
+                                  Assert.Equal("", log(1, 2).Text)
+                                  AnswerDialog(Teatro.Main.OpenFileDialog, logFile)
+                                  Teatro.Logging.Load_Logging_File()
+                                  Assert.Equal("Song", log(1, 2).Text)
+                                  Assert.Equal("00:00:01", log(1, 5).Text)
+                              Finally
+                                  Teatro.Audio.PanicStop(1, 64)
+                                  Teatro.Logging.Clear_Log()
+                                  If Not wasOn Then Teatro.Logging.LoggingOff()
+                              End Try
+                          End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub PlayLogGivesEachPlayARowAndBacksUpANonEmptyLog()
+        ProgramThread.Start()
+        ProgramThread.Run(Sub()
+                              Dim first = WriteWav("First.wav", 3000), second = WriteWav("Second.wav", 3000)
+                              Dim log = Global.Teatro.My.MyProject.Forms.MainForm.SfGridLogging
+                              Dim prefs = Global.Teatro.My.MyProject.Forms.Preferences
+                              Dim wasOn = Global.Teatro.My.MyProject.Forms.MainForm.mnuEnableLogging.Checked
+                              Dim keptWarning = prefs.chkShowWarningIfLogNotEmpty.Checked, keptBackup = prefs.chkBackupLogFileIfNotEmpty.Checked, keptDirectory = Teatro.Main.LogFileDirectory
+                              Dim backups = Folder & "\backups"
+                              Directory.CreateDirectory(backups)
+                              Try
+                                  prefs.chkShowWarningIfLogNotEmpty.Checked = False
+                                  prefs.chkBackupLogFileIfNotEmpty.Checked = True
+                                  Teatro.Main.LogFileDirectory = backups
+                                  Teatro.Logging.LoggingOn()
+                                  Teatro.Logging.Clear_Log()
+                                  Teatro.Logging.Check_If_Log_Is_Empty()
+                                  Assert.Empty(Directory.GetFiles(backups))
+                                  LoadIntoChannel1(first)
+                                  Teatro.Audio.PlaySound_Chain(1)
+                                  Teatro.Main.SelectChannel(2)
+                                  Teatro.File_ReadWrite.OpenSoundSilent(2, second)
+                                  Teatro.Audio.PlaySound_Chain(2)
+                                  Teatro.Audio.PanicStop(1, 64)
+                                  Teatro.Audio.PlaySound_Chain(1)
+                                  Assert.Equal({"First", "Second", "First"}, {log(1, 2).Text, log(2, 2).Text, log(3, 2).Text})
+                                  Teatro.Logging.Check_If_Log_Is_Empty()
+                                  Assert.Single(Directory.GetFiles(backups, "Log Backup (*).xls"))
+                              Finally
+                                  Teatro.Audio.PanicStop(1, 64)
+                                  Teatro.Logging.Clear_Log()
+                                  Teatro.Main.SelectChannel(1)
+                                  prefs.chkShowWarningIfLogNotEmpty.Checked = keptWarning
+                                  prefs.chkBackupLogFileIfNotEmpty.Checked = keptBackup
+                                  Teatro.Main.LogFileDirectory = keptDirectory
+                                  If Not wasOn Then Teatro.Logging.LoggingOff()
+                              End Try
+                          End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub ArchiveReportsMissingFilesAndUnreadableArchives()
+        ProgramThread.Start()
+        ProgramThread.Run(Sub()
+                              Dim wav = WriteWav("kept.wav", 100), missing = Folder & "\missing.wav"
+                              Dim notZip = WriteWav("notzip.zip", 10)
+                              Teatro.MainMenus.Menu_Restore(Nothing, Nothing)
+                              Dim archive = Global.Teatro.My.MyProject.Forms.Archive
+                              Try
+                                  archive.mnuStartRestore.PerformClick()
+                                  Assert.Equal("Error: No ZIP archive selected for restore!", LastDialog())
+                                  archive.ListArchive(notZip)
+                                  Assert.Equal("File Error: Error while opening ZIP Archive!", LastDialog())
+                                  archive.lstFilelist.Items.Clear()
+                                  archive.lstFilelist.Items.AddRange({missing, wav})
+                                  archive.mnuIgnoreMissingFiles.Checked = False
+                                  archive.CreateZipFile(Folder & "\stopped.zip")
+                                  Assert.Equal("File Error: The file " & missing & " does not exist!", LastDialog())
+                                  archive.mnuIgnoreMissingFiles.Checked = True
+                                  archive.CreateZipFile(Folder & "\skipped.zip")
+                                  archive.ListArchive(Folder & "\skipped.zip")
+                                  Assert.Equal({"kept.wav"}, archive.lstFilelist.Items.Cast(Of String)())
+                              Finally
+                                  archive.Close()
+                              End Try
+                          End Sub)
+    End Sub
+
+End Class
