@@ -841,7 +841,7 @@ Module SfGridRead
                         ReloadSoundAndContinuePlayback(rowindex)
                     Else
                         If UILanguage = "english" Then MessageBox.Show("Audio device is not configured for Surround!", "Error", MessageBoxButtons.OK, MessageBoxIcon.Warning)
-                        If UILanguage = "german" Then MessageBox.Show("Audiogerät ist nicht für Surround konfiguriert!", "Fehler", MessageBoxButtons.OK, MessageBoxIcon.Warning)
+                        If UILanguage = "deutsch" Then MessageBox.Show("Audiogerät ist nicht für Surround konfiguriert!", "Fehler", MessageBoxButtons.OK, MessageBoxIcon.Warning)
                         Exit Sub
                     End If
                 End If
