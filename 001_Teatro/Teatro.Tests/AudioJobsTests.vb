@@ -4,54 +4,12 @@ Imports Teatro
 ''' <summary>Channel playback (jobs 1-4, 11, 12): F-keys, grid buttons, groups, locate, settings, cue list and cue-in.</summary>
 Public Class AudioJobsTests
 
-    Private Shared ReadOnly Property Form As MainForm
-        Get
-            Return Global.Teatro.My.MyProject.Forms.MainForm
-        End Get
-    End Property
-
-    Private Shared ReadOnly Property Options As Preferences
-        Get
-            Return Global.Teatro.My.MyProject.Forms.Preferences
-        End Get
-    End Property
-
-    Private Shared ReadOnly Property Buffer As ClassPreset
-        Get
-            Return Presets.Preset_TempBuffer
-        End Get
-    End Property
-
-    ''' <summary>A 16-bit mono 8 kHz WAV: silence for silentMs, then a tone up to ms; named with backslashes as the program's dialogs name files.</summary>
-    Private Shared Function Wav(name As String, ms As Integer, Optional silentMs As Integer = 0) As String
-        Dim path = IO.Path.Combine(Directory.CreateDirectory(IO.Path.Combine(IO.Path.GetTempPath(), "teatro-tests")).FullName, name & ".wav")
-        Dim samples = ms * 8
-        Using w As New BinaryWriter(File.Create(path))
-            w.Write("RIFF".ToCharArray()) : w.Write(36 + samples * 2) : w.Write("WAVEfmt ".ToCharArray())
-            w.Write(16) : w.Write(CShort(1)) : w.Write(CShort(1)) : w.Write(8000) : w.Write(16000) : w.Write(CShort(2)) : w.Write(CShort(16))
-            w.Write("data".ToCharArray()) : w.Write(samples * 2)
-            For i = 0 To samples - 1
-                w.Write(If(i < silentMs * 8, CShort(0), CShort(If(i Mod 16 < 8, 16000, -16000))))
-            Next
-        End Using
-        Return path.Replace("/", "\")
-    End Function
-
     Private Shared Function Status(channel As Short) As enumPlayerStatus
         Return Form.ADJS.GetPlayerStatus(channel)
     End Function
 
     Private Shared Function Position(channel As Short) As Integer
         Return FENNEVIA.ADJS_GetPlaybackPositionMSec(channel)
-    End Function
-
-    ''' <summary>Lets the program's timers run until the condition holds or ms have passed; returns the condition.</summary>
-    Private Shared Function PumpUntil(condition As Func(Of Boolean), Optional ms As Integer = 3000) As Boolean
-        Dim until = Date.Now.AddMilliseconds(ms)
-        Do Until condition() OrElse Date.Now > until
-            ProgramThread.Pump(20)
-        Loop
-        Return condition()
     End Function
 
     ''' <summary>Runs the test on the program thread, then stops and empties the channels it used and selects channel 1 again.</summary>
@@ -158,14 +116,14 @@ Public Class AudioJobsTests
                        Buffer.ChannelFileList_FilePath(3, 2) = ">Act 2"
                        Audio.LoadSound(3, a)
                        Audio.SetJump(3, True)
-                       Dim endOnly = Options.chkJumpOnSoundEndOnly.Checked
+                       Dim endOnly = Prefs.chkJumpOnSoundEndOnly.Checked
                        Try
-                           Options.chkJumpOnSoundEndOnly.Checked = True
+                           Prefs.chkJumpOnSoundEndOnly.Checked = True
                            Audio.PlayButtonPressed(3)
                            Audio.StopButtonPressed(3)
                            Assert.True(Stopped(3))
                            Assert.Equal(a, Buffer.LoadedSoundFile(3))
-                           Options.chkJumpOnSoundEndOnly.Checked = False
+                           Prefs.chkJumpOnSoundEndOnly.Checked = False
                            Audio.PlayButtonPressed(3)
                            Audio.StopButtonPressed(3)
                            Assert.Equal(b, Buffer.LoadedSoundFile(3))
@@ -174,7 +132,7 @@ Public Class AudioJobsTests
                            Assert.Equal(a, Buffer.LoadedSoundFile(3))
                            Assert.Equal(0, Buffer.PathlistIndex(3))
                        Finally
-                           Options.chkJumpOnSoundEndOnly.Checked = endOnly
+                           Prefs.chkJumpOnSoundEndOnly.Checked = endOnly
                        End Try
                    End Sub, 3)
     End Sub
@@ -232,18 +190,18 @@ Public Class AudioJobsTests
                        Assert.Equal(enumPlayerStatus.playerstatusPlaying, Status(8))
                        Assert.Equal(enumPlayerStatus.playerstatusPlaying, Status(9))
                        Assert.True(Stopped(10))
-                       Dim individual = Options.chkIndividualStopForPlayGroups.Checked
+                       Dim individual = Prefs.chkIndividualStopForPlayGroups.Checked
                        Try
-                           Options.chkIndividualStopForPlayGroups.Checked = True
+                           Prefs.chkIndividualStopForPlayGroups.Checked = True
                            Audio.StopButtonPressed(8)
                            Assert.True(Stopped(8))
                            Assert.Equal(enumPlayerStatus.playerstatusPlaying, Status(9))
-                           Options.chkIndividualStopForPlayGroups.Checked = False
+                           Prefs.chkIndividualStopForPlayGroups.Checked = False
                            Audio.PlayButtonPressed(8)
                            Audio.StopButtonPressed(8)
                            Assert.True(Stopped(8, 9))
                        Finally
-                           Options.chkIndividualStopForPlayGroups.Checked = individual
+                           Prefs.chkIndividualStopForPlayGroups.Checked = individual
                        End Try
                    End Sub, 8, 9, 10)
     End Sub
@@ -251,7 +209,7 @@ Public Class AudioJobsTests
     <Fact>
     Public Sub LocateTimePausesAStoppedChannelAtTheTimeAndSpoolAndProgressClickMovePlayback()
         OnChannels(Sub()
-                       Dim locate = Global.Teatro.My.MyProject.Forms.LocateTime
+                       Dim locate = Forms.LocateTime
                        Audio.LoadSound(11, Wav("locate", 6000))
                        Main.SelectChannel(11)
                        locate.mtbTimeInput.Text = "00:00:03"
@@ -363,7 +321,7 @@ Public Class AudioJobsTests
                        Buffer.ChannelCueList_Parameter2(13, 1) = "Play"
                        Buffer.ChannelCueList_Time(13, 1) = 300
                        Buffer.ChannelCueList_Active(13, 1) = True
-                       Global.Teatro.My.MyProject.Forms.CueList.Add_CuePointToChannel(13, 1, 300)
+                       Forms.CueList.Add_CuePointToChannel(13, 1, 300)
                        Audio.PlayButtonPressed(13)
                        ProgramThread.Pump(150)
                        Assert.Equal(enumPlayerStatus.playerstatusStopped, Status(14))

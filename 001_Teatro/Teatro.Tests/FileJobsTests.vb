@@ -3,43 +3,10 @@ Imports Teatro
 ''' <summary>Channel clipboards, playlists, presets, sound lists, loading and preview (jobs 5-10).</summary>
 Public Class FileJobsTests
 
-    Private Shared ReadOnly Property Form As MainForm
-        Get
-            Return Global.Teatro.My.MyProject.Forms.MainForm
-        End Get
-    End Property
-
-    Private Shared ReadOnly Property Buffer As ClassPreset
-        Get
-            Return Presets.Preset_TempBuffer
-        End Get
-    End Property
-
-    Private Shared ReadOnly Property Prefs As Preferences
-        Get
-            Return Global.Teatro.My.MyProject.Forms.Preferences
-        End Get
-    End Property
-
-    ''' <summary>A 16-bit mono 8 kHz WAV of ms milliseconds, named with backslashes as the program's dialogs name files.</summary>
-    Private Shared Function Wav(name As String, ms As Integer) As String
-        Dim path = IO.Path.Combine(IO.Path.GetTempPath(), "teatro-" & name & ".wav")
-        Dim samples = ms * 8
-        Using w As New BinaryWriter(File.Create(path))
-            w.Write("RIFF".ToCharArray()) : w.Write(36 + samples * 2) : w.Write("WAVEfmt ".ToCharArray())
-            w.Write(16) : w.Write(CShort(1)) : w.Write(CShort(1)) : w.Write(8000) : w.Write(16000) : w.Write(CShort(2)) : w.Write(CShort(16))
-            w.Write("data".ToCharArray()) : w.Write(samples * 2)
-            For i = 0 To samples - 1
-                w.Write(CShort(If(i Mod 16 < 8, 8000, -8000)))
-            Next
-        End Using
-        Return path.Replace("/", "\")
-    End Function
-
     ''' <summary>Drops files on the sound list as the Explorer does.</summary>
     Private Shared Sub DropOnSoundList(ParamArray files As String())
         Dim drop As New DragEventArgs(New DataObject(DataFormats.FileDrop, files), 0, 0, 0, DragDropEffects.Copy, DragDropEffects.Copy)
-        GetType(Control).GetMethod("OnDragDrop", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(Form.lstSounds, New Object() {drop})
+        Raise(Form.lstSounds, "OnDragDrop", drop)
     End Sub
 
     Private Shared Function TempFile(name As String) As String
@@ -208,7 +175,7 @@ Public Class FileJobsTests
     <Fact>
     Public Sub SavedPlaylistOpensWithEveryChannelFieldCueListGpioAndSoundList()
         OnProgram(Sub()
-                      Dim sound = Wav("playlist", 500)
+                      Dim sound = Wav("teatro-playlist", 500)
                       Dim path = TempFile("roundtrip.tea")
                       For Each f In ChannelFields
                           GetType(ClassPreset).GetProperty(f.Key).SetValue(Buffer, f.Value, New Object() {CShort(7)})
@@ -449,7 +416,7 @@ Public Class FileJobsTests
     <Fact>
     Public Sub SoundListAddsNextLoadsAfterTheDelayAndRemoveLoadsTheNeighbour()
         OnProgram(Sub()
-                      Dim a = Wav("list-a", 400), b = Wav("list-b", 600)
+                      Dim a = Wav("teatro-list-a", 400), b = Wav("teatro-list-b", 600)
                       Main.SelectChannel(3)
                       DropOnSoundList(a, b)
                       Assert.Equal({"teatro-list-a", "teatro-list-b"}, Form.lstSounds.Items.Cast(Of String)())
@@ -476,7 +443,7 @@ Public Class FileJobsTests
                       Try
                           Main.SelectChannel(4)
                           Buffer.Info(4) = "stays"
-                          DropOnSoundList(Wav("only", 300))
+                          DropOnSoundList(Wav("teatro-only", 300))
                           MainMenus.Menu_SoundListRemoveSounds(Nothing, Nothing)
                           Assert.Empty(Form.lstSounds.Items)
                           Assert.Equal({"-", "", "stays"}, {Buffer.LoadedSoundFile(4), Buffer.ChannelFileList_FilePath(4, 0), Buffer.Info(4)})
@@ -490,7 +457,7 @@ Public Class FileJobsTests
     <Fact>
     Public Sub CopiedSoundsArePastedAtTheSelectionAndMovedWithTheirPaths()
         OnProgram(Sub()
-                      Dim a = Wav("paste-a", 300), b = Wav("paste-b", 300), c = Wav("paste-c", 300)
+                      Dim a = Wav("teatro-paste-a", 300), b = Wav("teatro-paste-b", 300), c = Wav("teatro-paste-c", 300)
                       Main.SelectChannel(5)
                       DropOnSoundList(a, b)
                       Form.lstSounds.ClearSelected()
@@ -516,7 +483,7 @@ Public Class FileJobsTests
     Public Sub OpenedSoundShowsItsNameAndLengthAndAMissingFileIsReported()
         OnProgram(Sub()
                       Main.SelectChannel(9)
-                      File_ReadWrite.OpenSoundSilent(9, Wav("load", 2500))
+                      File_ReadWrite.OpenSoundSilent(9, Wav("teatro-load", 2500))
                       Assert.True(FENNEVIA.ADJS_SoundIsLoaded(9))
                       Assert.Equal("teatro-load", Form.SfGrid(9, SfGridWrite.SfG_Sound).Text)
                       Assert.Equal(2500, FENNEVIA.ADJS_GetSoundLengthMSec(9))
@@ -534,10 +501,10 @@ Public Class FileJobsTests
     <Fact>
     Public Sub PreviewCellPlaysTheChannelsSoundOnThePreviewPlayerAndStopsIt()
         OnProgram(Sub()
-                      Dim preview = Global.Teatro.My.MyProject.Forms.PreviewControl
+                      Dim preview = Forms.PreviewControl
                       Audio.Initialize_PreviewChannel()
                       Main.SelectChannel(11)
-                      File_ReadWrite.OpenSoundSilent(11, Wav("preview", 3000))
+                      File_ReadWrite.OpenSoundSilent(11, Wav("teatro-preview", 3000))
                       Try
                           SfGridRead.SfGrid_PushButtons_Evaluate(11, 13, True)
                           Assert.True(FENNEVIA.ADJS_ChannelIsPlaying(0))
@@ -563,7 +530,7 @@ Public Class FileJobsTests
     <Fact>
     Public Sub PreviewFavouritesAreSavedToAndReadFromMyDocuments()
         OnProgram(Sub()
-                      Dim search = Global.Teatro.My.MyProject.Forms.SoundPreviewSearch
+                      Dim search = Forms.SoundPreviewSearch
                       Dim path = Main.UsersMyDocumentsFolder & "\Preview Favourites.txt"
                       Dim before = Main.PreviewFavourites
                       Try

@@ -12,6 +12,8 @@ Imports System.Windows.Forms
 Friend Module ProgramThread
 
     Private ReadOnly Work As New BlockingCollection(Of Action)
+    ''' <summary>The message boxes shown while the program started.</summary>
+    Public StartDialogs As List(Of String)
     Private Started As Boolean
     Private Initialized As Boolean
 
@@ -79,6 +81,7 @@ Friend Module ProgramThread
                 If Initialized Then Return
                 Global.Teatro.My.MyProject.Forms.MainForm.Show()
                 Pump(1500)
+                StartDialogs = Dialogs.ToList()
                 If Teatro.Main.ForceProgramEnd Then Throw New InvalidOperationException("The licence check ended the program.")
                 Initialized = True
             End Sub)

@@ -3,8 +3,6 @@ Imports Teatro
 ''' <summary>The remotes on the serial ports (TR-1/2/3, TD-1, J.L.Cooper) and the TR-4 keyboard, with no serial port present.</summary>
 Public Class RemoteJobsTests
 
-    Private Shared ReadOnly Prefs As Func(Of Preferences) = Function() Global.Teatro.My.MyProject.Forms.Preferences
-
     Private Shared Function Queued() As List(Of String)
         Return RS232Remotes.ComQueue.Where(Function(s) s <> "").ToList()
     End Function
@@ -74,11 +72,11 @@ Public Class RemoteJobsTests
                                   RS232Remotes.TR3ReceiveBuffer.AddRange(New Byte() {4, 1, 44, 1, 194})
                                   RS232Remotes.TR3_ComDispatcher()
                                   Assert.Equal(2, GTT70ADisplay.GTT70ActiveScreen)
-                                  Assert.True(Prefs().rbtnGTT70A8Channels.Checked)
+                                  Assert.True(Prefs.rbtnGTT70A8Channels.Checked)
                                   Assert.Empty(ProgramThread.Dialogs)
                               Finally
                                   GTT70ADisplay.GTT70ActiveScreen = screen
-                                  Prefs().rbtnGTT70A32Channels.Checked = True
+                                  Prefs.rbtnGTT70A32Channels.Checked = True
                                   RS232Remotes.Close_TR_Remote()
                               End Try
                           End Sub)
@@ -105,7 +103,7 @@ Public Class RemoteJobsTests
     Public Sub TRAndTD1WithoutTheirPortAreReportedAndSwitchedOff()
         ProgramThread.Start()
         ProgramThread.Run(Sub()
-                              Dim p = Prefs()
+                              Dim p = Prefs
                               Dim controller = p.cmbTRController.SelectedIndex
                               ProgramThread.Dialogs.Clear()
                               Try
@@ -123,7 +121,7 @@ Public Class RemoteJobsTests
                                   RS232Remotes.Activate_TR_Remote()
                                   Assert.Equal(0, RS232Remotes.ComModeVar)
                                   Assert.False(p.chkTREnabled.Checked)
-                                  Assert.False(Global.Teatro.My.MyProject.Forms.MainForm.Com1Timer.Enabled)
+                                  Assert.False(Form.Com1Timer.Enabled)
 
                                   p.chkDM500Enabled.Checked = True
                                   DM500.DM500_Activation(True)
@@ -144,14 +142,14 @@ Public Class RemoteJobsTests
     Public Sub JLCooperRemoteWithoutItsPortIsReportedAndSwitchedOff()
         ProgramThread.Start()
         ProgramThread.Run(Sub()
-                              Dim p = Prefs()
+                              Dim p = Prefs
                               ProgramThread.Dialogs.Clear()
                               Try
                                   p.cmbJLCComPort.Items.Clear()
                                   p.chkJLCEnabled.Checked = True
                                   JLCRemotes.JLC_Activation(True)
                                   Assert.False(p.chkJLCEnabled.Checked)
-                                  Assert.False(Global.Teatro.My.MyProject.Forms.MainForm.COMPort2.IsOpen)
+                                  Assert.False(Form.COMPort2.IsOpen)
                                   Assert.Contains("cmbJLCComPort", Assert.Single(ProgramThread.Dialogs))
                               Finally
                                   DM500.GetSerialPortNames()
@@ -163,7 +161,7 @@ Public Class RemoteJobsTests
     Public Sub TD1DrawsTheSoundNameWithItsProgressInverted()
         ProgramThread.Start()
         ProgramThread.Run(Sub()
-                              Dim p = Prefs()
+                              Dim p = Prefs
                               Try
                                   p.chkDM500Enabled.Checked = True
                                   p.optDM500Size_2.Checked = True
@@ -191,8 +189,8 @@ Public Class RemoteJobsTests
     Public Sub TD1KeysRenameThePresetAndCancelReturnsToTheSoundList()
         ProgramThread.Start()
         ProgramThread.Run(Sub()
-                              Dim p = Prefs()
-                              Dim list = Global.Teatro.My.MyProject.Forms.MainForm.lstPresets
+                              Dim p = Prefs
+                              Dim list = Form.lstPresets
                               Dim index = list.SelectedIndex
                               Dim name = list.Items(index).ToString()
                               Try
@@ -243,7 +241,7 @@ Public Class RemoteJobsTests
         ProgramThread.Start()
         ProgramThread.Run(Sub()
                               SetEntryAssembly()
-                              Dim p = Prefs()
+                              Dim p = Prefs
                               ProgramThread.Dialogs.Clear()
                               Try
                                   GALLARIA.USB_HID.AddDevice("TR-4", &H53A, &HB0A, 65530)

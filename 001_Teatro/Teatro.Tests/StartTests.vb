@@ -10,7 +10,7 @@ Public Class StartTests
                               Dim grid = Global.Teatro.My.MyProject.Forms.MainForm.SfGrid
                               Assert.Equal(64, grid.RowCount)
                               Assert.True(Teatro.Audio.SoundCardInstalled())
-                              Assert.Contains(ProgramThread.Dialogs, Function(d) d.StartsWith("Unregistered Version: Teatro is not registered on this system!"))
+                              Assert.Contains(ProgramThread.StartDialogs, Function(d) d.StartsWith("Unregistered Version: Teatro is not registered on this system!"))
                           End Sub)
     End Sub
 

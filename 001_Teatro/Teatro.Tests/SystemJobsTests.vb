@@ -7,35 +7,10 @@ Public Class SystemJobsTests
     Private Const OptionsKey As String = "HKEY_CURRENT_USER\Software\BribeRix\Teatro 5\Options"
     Private Const EngineKey As String = "HKEY_CURRENT_USER\Software\BribeRix\Teatro 5\Audio Engine"
 
-    Private Shared ReadOnly Property Forms As Global.Teatro.My.MyProject.MyForms
-        Get
-            Return Global.Teatro.My.MyProject.Forms
-        End Get
-    End Property
-
-    Private Shared Function MakeWav() As String
-        Dim path = IO.Path.Combine(IO.Path.GetTempPath(), "teatro-system-jobs.wav")
-        Dim rate = 8000, size = rate * 4
-        Using w As New BinaryWriter(File.Create(path))
-            w.Write(System.Text.Encoding.ASCII.GetBytes("RIFF")) : w.Write(36 + size) : w.Write(System.Text.Encoding.ASCII.GetBytes("WAVEfmt "))
-            w.Write(16) : w.Write(CShort(1)) : w.Write(CShort(1)) : w.Write(rate) : w.Write(rate * 2) : w.Write(CShort(2)) : w.Write(CShort(16))
-            w.Write(System.Text.Encoding.ASCII.GetBytes("data")) : w.Write(size) : w.Write(New Byte(size - 1) {})
-        End Using
-        Return path
-    End Function
-
-    Private Shared Sub Raise(control As Control, handler As String, args As EventArgs)
-        GetType(Control).GetMethod(handler, BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(control, {args})
-    End Sub
-
     Private Shared Sub Press(button As Control)
         Raise(button, "OnMouseDown", New MouseEventArgs(MouseButtons.Left, 1, 1, 1, 0))
         Raise(button, "OnMouseUp", New MouseEventArgs(MouseButtons.Left, 1, 1, 1, 0))
     End Sub
-
-    Private Shared Function LastDialog() As String
-        Return If(ProgramThread.Dialogs.Count = 0, "", ProgramThread.Dialogs(ProgramThread.Dialogs.Count - 1))
-    End Function
 
     Private Shared Sub Restore(key As String, name As String, value As Object)
         If value Is Nothing Then
@@ -51,7 +26,7 @@ Public Class SystemJobsTests
     Public Sub ChoiceMadeInPreferencesIsWrittenAtExitAndReadBackAtTheNextStart()
         ProgramThread.Start()
         ProgramThread.Run(Sub()
-                              Dim p = Forms.Preferences
+                              Dim p = Prefs
                               Dim kept = {p.rbtnAddSoundsToChannelOnly, p.rbtnAddSoundsToAllChannels, p.rbtnAddSoundsToAllChannelsInAllPresets}.FirstOrDefault(Function(b) b.Checked)
                               Try
                                   p.rbtnAddSoundsToAllChannels.Checked = True
@@ -77,13 +52,13 @@ Public Class SystemJobsTests
                                   chooser.rbtnASIO.Checked = True
                                   Raise(chooser.btnOK, "OnClick", EventArgs.Empty)
                                   Assert.Equal("ASIO", Teatro.FENNEVIA.ADJS_AudioEngine)
-                                  Assert.True(Forms.Preferences.rbtnASIODriver.Checked)
+                                  Assert.True(Prefs.rbtnASIODriver.Checked)
 
                                   Teatro.Audio.Initialize_AudioSystem()
                                   Assert.Contains("No ASIO Device detected", LastDialog())
                                   Assert.Equal("WDM", Teatro.FENNEVIA.ADJS_AudioEngine)
                                   Assert.Equal("WDM", Microsoft.Win32.Registry.GetValue(EngineKey, "AudioEngine", ""))
-                                  Assert.True(Forms.Preferences.rbtnDirectSoundDriver.Checked)
+                                  Assert.True(Prefs.rbtnDirectSoundDriver.Checked)
                                   Assert.True(Teatro.FENNEVIA.ADJS_AudioEnabled)
                               Finally
                                   Restore(EngineKey, "AudioEngine", stored)
@@ -103,7 +78,7 @@ Public Class SystemJobsTests
                                   Teatro.Registry.ReadSettingsFromRegistry()
                                   Assert.Contains("ASIO driver was not successful", LastDialog())
                                   Assert.Equal("WDM", Teatro.FENNEVIA.ADJS_AudioEngine)
-                                  Assert.True(Forms.Preferences.rbtnDirectSoundDriver.Checked)
+                                  Assert.True(Prefs.rbtnDirectSoundDriver.Checked)
                               Finally
                                   Restore(EngineKey, "AudioEngine", stored)
                                   Restore(EngineKey, "ASIOInitSuccessful", success)
@@ -116,14 +91,14 @@ Public Class SystemJobsTests
     Public Sub MidiWithoutAPortIsLeftOff()
         ProgramThread.Start()
         ProgramThread.Run(Sub()
-                              Dim p = Forms.Preferences
+                              Dim p = Prefs
                               p.cmbMidiInDevice.Enabled = True
                               p.cmbMidiOutDevice.Enabled = True
                               Teatro.Midi.Initialize_Midi()
                               Assert.False(p.cmbMidiInDevice.Enabled)
                               Assert.False(p.cmbMidiOutDevice.Enabled)
                               Assert.False(p.chkMidiInEnabled.Checked)
-                              Assert.False(Forms.MainForm.MIDITimer.Enabled)
+                              Assert.False(Form.MIDITimer.Enabled)
                           End Sub)
     End Sub
 
@@ -131,19 +106,18 @@ Public Class SystemJobsTests
     Public Sub MidiMatrixShowsAndClearsTheNotesOfTheSelectedChannel()
         ProgramThread.Start()
         ProgramThread.Run(Sub()
-                              Dim buffer = Teatro.Presets.Preset_TempBuffer
-                              Dim kept = buffer.MidiInMatrix(2)
+                              Dim kept = Buffer.MidiInMatrix(2)
                               Dim matrix = Forms.MIDIMatrix
                               Try
-                                  buffer.MidiInMatrix(2) = New String("0"c, 69) & "1" & New String("0"c, 58)
+                                  Buffer.MidiInMatrix(2) = New String("0"c, 69) & "1" & New String("0"c, 58)
                                   matrix.Show()
                                   Teatro.Main.SelectChannel(2)
                                   Assert.True(CBool(matrix.SfGridMidiInMatrix(6, 10).CellValue))
                                   Raise(matrix.btnClearAllMidiInMatrix, "OnClick", EventArgs.Empty)
-                                  Assert.Equal(New String("0"c, 128), buffer.MidiInMatrix(2))
+                                  Assert.Equal(New String("0"c, 128), Buffer.MidiInMatrix(2))
                                   Assert.False(CBool(matrix.SfGridMidiInMatrix(6, 10).CellValue))
                               Finally
-                                  buffer.MidiInMatrix(2) = kept
+                                  Buffer.MidiInMatrix(2) = kept
                                   matrix.Hide()
                                   Teatro.Main.SelectChannel(1)
                               End Try
@@ -154,7 +128,7 @@ Public Class SystemJobsTests
     Public Sub GpiLineOfAnOpenedBoardStartsItsChannelAndTheChannelLightsItsGpo()
         ProgramThread.Start()
         ProgramThread.Run(Sub()
-                              Dim p = Forms.Preferences
+                              Dim p = Prefs
                               Dim board = AxLIBADX.AxLIBADX.AddBoard("usb-pio:0")
                               Dim grid = p.SfPIOGrid1
                               Dim directions = {grid(1, Teatro.GPIO.SfPIOGrid_DirectionColumn).Text, grid(9, Teatro.GPIO.SfPIOGrid_DirectionColumn).Text}
@@ -167,8 +141,8 @@ Public Class SystemJobsTests
                                   grid(1, Teatro.GPIO.SfPIOGrid_FunctionColumn).Text = "Start/Stop Channel 3"
                                   grid(9, Teatro.GPIO.SfPIOGrid_DirectionColumn).Text = "OUT"
                                   grid(9, Teatro.GPIO.SfPIOGrid_FunctionColumn).Text = "Start/Stop Channel 3"
-                                  Teatro.Presets.Preset_TempBuffer.GPIOEnabled(3) = True
-                                  Teatro.Audio.LoadSound(3, MakeWav())
+                                  Buffer.GPIOEnabled(3) = True
+                                  Teatro.Audio.LoadSound(3, Wav("teatro-system-jobs", 4000, 4000))
 
                                   board.Inputs(1) = 1
                                   Teatro.GPIO.GPITimerTick(Nothing, EventArgs.Empty)
@@ -181,7 +155,7 @@ Public Class SystemJobsTests
                                   board.Inputs(1) = 0
                                   Teatro.GPIO.GPITimerTick(Nothing, EventArgs.Empty)
                                   Teatro.Audio.PanicStop(1, 64)
-                                  Teatro.Presets.Preset_TempBuffer.GPIOEnabled(3) = False
+                                  Buffer.GPIOEnabled(3) = False
                                   grid(1, Teatro.GPIO.SfPIOGrid_DirectionColumn).Text = directions(0)
                                   grid(9, Teatro.GPIO.SfPIOGrid_DirectionColumn).Text = directions(1)
                                   grid(1, Teatro.GPIO.SfPIOGrid_FunctionColumn).Text = ""
@@ -195,7 +169,7 @@ Public Class SystemJobsTests
     Public Sub BoardThatCannotBeOpenedIsReported()
         ProgramThread.Start()
         ProgramThread.Run(Sub()
-                              Dim p = Forms.Preferences
+                              Dim p = Prefs
                               Dim serial = p.txtPIODeviceSerial1.Text
                               Try
                                   p.chkPIOExtendedMode.Checked = True
@@ -217,7 +191,7 @@ Public Class SystemJobsTests
     Public Sub GpoLineOfASecondBoardStaysOnUntilItsDurationHasPassed()
         ProgramThread.Start()
         ProgramThread.Run(Sub()
-                              Dim p = Forms.Preferences
+                              Dim p = Prefs
                               Dim board = AxLIBADX.AxLIBADX.AddBoard("usb-pio:@GPO2")
                               Dim serial = p.txtPIODeviceSerial2.Text
                               Dim duration = Teatro.GPIO.GPODurationDevice2(1)
@@ -250,7 +224,7 @@ Public Class SystemJobsTests
     Public Sub XKeysSwitchedOnWithoutAPadIsReportedAndSwitchedOff()
         ProgramThread.Start()
         ProgramThread.Run(Sub()
-                              Dim p = Forms.Preferences
+                              Dim p = Prefs
                               PIEHid32Net.PIEDevice.Connected.Clear()
                               p.chkEnableXKeysDevice1.Checked = True
                               Teatro.XKeys.EnableXKeys()
@@ -267,7 +241,7 @@ Public Class SystemJobsTests
     Public Sub KeyPressedOnAnXk24PadPlaysItsChannel()
         ProgramThread.Start()
         ProgramThread.Run(Sub()
-                              Dim p = Forms.Preferences
+                              Dim p = Prefs
                               Dim pad As New PIEHid32Net.PIEDevice(&H403, 33, 36)
                               Try
                                   PIEHid32Net.PIEDevice.Connected.Add(pad)
@@ -275,7 +249,7 @@ Public Class SystemJobsTests
                                   Teatro.XKeys.EnableXKeys()
                                   Assert.True(Teatro.XKeys.XKeysDeviceEnabled)
                                   Assert.Equal("X-Keys XK-24 Device (24 Keys)", p.txtXKeysDeviceInfo1.Text)
-                                  Teatro.Audio.LoadSound(1, MakeWav())
+                                  Teatro.Audio.LoadSound(1, Wav("teatro-system-jobs", 4000, 4000))
 
                                   Dim report(32) As Byte
                                   report(3) = 1
@@ -301,7 +275,7 @@ Public Class SystemJobsTests
                               Try
                                   Teatro.MainMenus.Menu_Touchscreen(Nothing, EventArgs.Empty)
                                   Assert.True(Forms.Touchscreen.Visible)
-                                  Teatro.Audio.LoadSound(4, MakeWav())
+                                  Teatro.Audio.LoadSound(4, Wav("teatro-system-jobs", 4000, 4000))
                                   Press(Forms.Touchscreen.btnPlay4)
                                   Assert.True(Teatro.FENNEVIA.ADJS_ChannelIsPlaying(4))
                                   Assert.Equal(4, Teatro.Main.SelectedChannel)
@@ -317,10 +291,10 @@ Public Class SystemJobsTests
     Public Sub T3PlayButtonOnTheSecondPagePlaysTheChannelOfThatPage()
         ProgramThread.Start()
         ProgramThread.Run(Sub()
-                              Dim main = Forms.MainForm
+                              Dim main = Form
                               Try
                                   Raise(main.rbtn_Channels_9to16, "OnClick", EventArgs.Empty)
-                                  Teatro.Audio.LoadSound(10, MakeWav())
+                                  Teatro.Audio.LoadSound(10, Wav("teatro-system-jobs", 4000, 4000))
                                   Dim buttons = CType(GetType(Teatro.T3_Interface).GetField("btn_T3_Play", BindingFlags.NonPublic Or BindingFlags.Static).GetValue(Nothing), Button())
                                   Press(buttons(2))
                                   Assert.True(Teatro.FENNEVIA.ADJS_ChannelIsPlaying(10))
@@ -337,11 +311,11 @@ Public Class SystemJobsTests
     Public Sub VstPlugInThatIsMissingOrWillNotLoadIsReported()
         ProgramThread.Start()
         ProgramThread.Run(Sub()
-                              Dim main = Forms.MainForm
+                              Dim main = Form
                               Assert.False(Teatro.VST.LoadVSTEffect1(1, "/nonexistent/effect.dll"))
                               Assert.Equal("Loading of VST Plug-In failed!", main.stbStatus.Text)
                               main.stbStatus.Text = ""
-                              Assert.False(Teatro.VST.LoadVSTEffect1(1, MakeWav()))
+                              Assert.False(Teatro.VST.LoadVSTEffect1(1, Wav("teatro-system-jobs", 4000, 4000)))
                               Assert.Equal("Loading of VST Plug-In failed!", main.stbStatus.Text)
                               main.chkVSTEffect1Enable.Checked = True
                               Teatro.VST.VSTEffect1Enable(Nothing, EventArgs.Empty)
@@ -399,8 +373,8 @@ Public Class SystemJobsTests
                                   Teatro.SfGridRead.SfGrid_Static_Textboxes_Delegate("MTC Start")
                                   Forms.TimecodeInput.medTCInput.Text = "00:01:02:03"
                                   Forms.TimecodeInput.Confirm_Input()
-                                  Assert.Equal(62 * 25 + 3, Teatro.Presets.Preset_TempBuffer.MTCStartTime(2))
-                                  Assert.Equal("00:01:02:03", Forms.MainForm.SfGrid(2, Teatro.SfGridWrite.SfG_MTCStart).Text)
+                                  Assert.Equal(62 * 25 + 3, Buffer.MTCStartTime(2))
+                                  Assert.Equal("00:01:02:03", Form.SfGrid(2, Teatro.SfGridWrite.SfG_MTCStart).Text)
                               Finally
                                   Teatro.Audio.SetMTCStartTime(2, 0)
                                   Teatro.SfGridWrite.Set_MTCStartTime(2, 0)
@@ -421,8 +395,8 @@ Public Class SystemJobsTests
                                   Teatro.SfGridRead.SfGrid_Static_Textboxes_Delegate("MTC Stop")
                                   Forms.TimecodeInput.medTCInput.Text = "00:00:10:00"
                                   Forms.TimecodeInput.Confirm_Input()
-                                  Assert.Equal(250, Teatro.Presets.Preset_TempBuffer.MTCStopTime(3))
-                                  Assert.Equal(0, Teatro.Presets.Preset_TempBuffer.MTCStartTime(3))
+                                  Assert.Equal(250, Buffer.MTCStopTime(3))
+                                  Assert.Equal(0, Buffer.MTCStartTime(3))
                               Finally
                                   Teatro.SfGridSetup.SfGrid_RangeIsActive = False
                                   For Each channel As Short In {2, 3}
@@ -465,7 +439,7 @@ Public Class SystemJobsTests
                               Dim log = Teatro.Main.UsersMyErrorLogsFolder & "\Teatro Eventlog.txt"
                               Dim keep As FormClosingEventHandler = Sub(s, e) e.Cancel = True
                               Dim open = Application.OpenForms.Cast(Of Form)().ToList()
-                              Dim main = Forms.MainForm
+                              Dim main = Form
                               Try
                                   For Each f In open
                                       AddHandler f.FormClosing, keep
@@ -493,7 +467,7 @@ Public Class SystemJobsTests
     Public Sub ClosingStopsAllChannelsAndAsksBeforeQuitting()
         ProgramThread.Start()
         ProgramThread.Run(Sub()
-                              Dim p = Forms.Preferences
+                              Dim p = Prefs
                               Dim warnings = {p.chkWarnIfPresetChanges.Checked, p.chkWarnIfPlaylistChanges.Checked}
                               Dim asked As String = Nothing
                               Dim answer As New Timer With {.Interval = 10}
@@ -506,11 +480,11 @@ Public Class SystemJobsTests
                               Try
                                   p.chkWarnIfPresetChanges.Checked = False
                                   p.chkWarnIfPlaylistChanges.Checked = False
-                                  Teatro.Audio.LoadSound(5, MakeWav())
+                                  Teatro.Audio.LoadSound(5, Wav("teatro-system-jobs", 4000, 4000))
                                   Teatro.Audio.PlayButtonPressed(5)
                                   Dim e As New FormClosingEventArgs(CloseReason.UserClosing, False)
                                   answer.Start()
-                                  GetType(Teatro.MainForm).GetMethod("MainForm_FormClosing", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(Forms.MainForm, {Forms.MainForm, e})
+                                  GetType(Teatro.MainForm).GetMethod("MainForm_FormClosing", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(Form, {Form, e})
                                   Assert.Equal("Teatro", asked)
                                   Assert.True(e.Cancel)
                                   Assert.False(Teatro.FENNEVIA.ADJS_ChannelIsPlaying(5))
@@ -530,7 +504,7 @@ Public Class SystemJobsTests
                               Try
                                   Teatro.Main.ErrorMessage = "crash"
                                   Dim e As New FormClosingEventArgs(CloseReason.UserClosing, True)
-                                  GetType(Teatro.MainForm).GetMethod("MainForm_FormClosing", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(Forms.MainForm, {Forms.MainForm, e})
+                                  GetType(Teatro.MainForm).GetMethod("MainForm_FormClosing", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(Form, {Form, e})
                                   Assert.False(e.Cancel)
                                   Assert.Equal(count, ProgramThread.Dialogs.Count)
                               Finally

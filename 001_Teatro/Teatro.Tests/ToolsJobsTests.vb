@@ -10,21 +10,6 @@ Public Class ToolsJobsTests
         Directory.CreateDirectory(Folder)
     End Sub
 
-    ''' <summary>Writes a mono 16-bit 44.1 kHz WAV of the given length.</summary>
-    Private Shared Function WriteWav(name As String, milliseconds As Integer) As String
-        Dim file = Folder & "\" & name
-        Dim frames = 44100 * milliseconds \ 1000
-        Using w As New BinaryWriter(System.IO.File.Create(file))
-            w.Write("RIFF".ToCharArray()) : w.Write(36 + frames * 2) : w.Write("WAVEfmt ".ToCharArray())
-            w.Write(16) : w.Write(CShort(1)) : w.Write(CShort(1)) : w.Write(44100) : w.Write(88200) : w.Write(CShort(2)) : w.Write(CShort(16))
-            w.Write("data".ToCharArray()) : w.Write(frames * 2)
-            For i = 0 To frames - 1
-                w.Write(CShort(8000 * Math.Sin(i / 20.0)))
-            Next
-        End Using
-        Return file
-    End Function
-
     Private Shared Function WavDataBytes(file As String) As Integer
         Dim bytes = System.IO.File.ReadAllBytes(file)
         Return BitConverter.ToInt32(bytes, System.Text.Encoding.ASCII.GetString(bytes).IndexOf("data") + 4)
@@ -57,8 +42,8 @@ Public Class ToolsJobsTests
     ''' <summary>Opens the audio editor on channel 1's sound as the sound list's "open in editor" does.</summary>
     Private Shared Function OpenEditor() As AudioEditor
         Teatro.MainMenus.Menu_OpenSoundInInternalAudioEditor(Nothing, Nothing)
-        Dim editor = Global.Teatro.My.MyProject.Forms.AudioEditor
-        WaitFor(Function() editor.ASE.GetSoundDuration() > 0 AndAlso Not Global.Teatro.My.MyProject.Forms.AudioEditorProgress.Visible)
+        Dim editor = Forms.AudioEditor
+        Assert.True(PumpUntil(Function() editor.ASE.GetSoundDuration() > 0 AndAlso Not Forms.AudioEditorProgress.Visible, 10000))
         Return editor
     End Function
 
@@ -67,25 +52,13 @@ Public Class ToolsJobsTests
         editor.Close()
     End Sub
 
-    Private Shared Sub WaitFor(condition As Func(Of Boolean))
-        Dim until = Date.Now.AddSeconds(10)
-        Do Until condition() OrElse Date.Now > until
-            ProgramThread.Pump(20)
-        Loop
-        Assert.True(condition())
-    End Sub
-
-    Private Shared Function LastDialog() As String
-        Return If(ProgramThread.Dialogs.Count = 0, "", ProgramThread.Dialogs.Last())
-    End Function
-
     ' ---- Job 13: audio editor -------------------------------------------------------------
 
     <Fact>
     Public Sub AudioEditorDeletesARangeUndoesItAndSavesTheEdit()
         ProgramThread.Start()
         ProgramThread.Run(Sub()
-                              Dim wav = WriteWav("edit.wav", 1000)
+                              Dim wav = WriteWav(Folder & "\edit.wav", 1000, rate:=44100)
                               LoadIntoChannel1(wav)
                               Dim editor = OpenEditor()
                               Try
@@ -93,12 +66,12 @@ Public Class ToolsJobsTests
                                   Assert.Equal(1000, editor.ASE.GetSoundDuration())
                                   editor.ASE.DisplayWaveformAnalyzer.SetSelection(True, 200, 700)
                                   editor.mnuDeleteSelection.PerformClick()
-                                  WaitFor(Function() editor.ASE.GetSoundDuration() = 500)
+                                  Assert.True(PumpUntil(Function() editor.ASE.GetSoundDuration() = 500, 10000))
                                   editor.mnuUndoRedo.PerformClick()
-                                  WaitFor(Function() editor.ASE.GetSoundDuration() = 1000)
+                                  Assert.True(PumpUntil(Function() editor.ASE.GetSoundDuration() = 1000, 10000))
                                   editor.ASE.DisplayWaveformAnalyzer.SetSelection(True, 200, 700)
                                   editor.mnuDeleteSelection.PerformClick()
-                                  WaitFor(Function() editor.ASE_SoundMustBeSaved)
+                                  Assert.True(PumpUntil(Function() editor.ASE_SoundMustBeSaved, 10000))
                                   System.IO.File.Delete(wav)
                                   editor.mnuSaveSound.PerformClick()
                                   Assert.False(editor.ASE_SoundMustBeSaved)
@@ -113,7 +86,7 @@ Public Class ToolsJobsTests
     Public Sub AudioEditorRefusesEditsWithoutARangeAndKeepsUnsavedWork()
         ProgramThread.Start()
         ProgramThread.Run(Sub()
-                              Dim wav = WriteWav("guarded.wav", 1000)
+                              Dim wav = WriteWav(Folder & "\guarded.wav", 1000, rate:=44100)
                               LoadIntoChannel1(wav)
                               Dim editor = OpenEditor()
                               Try
@@ -124,7 +97,7 @@ Public Class ToolsJobsTests
                                   Assert.Equal("Audio Editor - Undo/Redo: No 'Undo/Redo' data available!", LastDialog())
                                   editor.ASE.DisplayWaveformAnalyzer.SetSelection(True, 0, 500)
                                   editor.mnuInsertSilence.PerformClick()
-                                  WaitFor(Function() editor.ASE_SoundMustBeSaved AndAlso editor.ASE.GetSoundDuration() = 1500)
+                                  Assert.True(PumpUntil(Function() editor.ASE_SoundMustBeSaved AndAlso editor.ASE.GetSoundDuration() = 1500, 10000))
                                   Dim before = System.IO.File.ReadAllBytes(wav)
                                   editor.mnuSaveSound.PerformClick()
                                   Assert.StartsWith("Audio Editor: Would you like to overwrite the existing file:", LastDialog())
@@ -144,7 +117,7 @@ Public Class ToolsJobsTests
     Public Sub ExternalEditorIsStartedWithTheChannelsSound()
         ProgramThread.Start()
         ProgramThread.Run(Sub()
-                              Dim wav = WriteWav("external.wav", 100)
+                              Dim wav = WriteWav(Folder & "\external.wav", 100, rate:=44100)
                               Dim received = Path.Combine(Folder, "received.txt")
                               Dim script = Path.Combine(Folder, "editor.sh")
                               System.IO.File.WriteAllText(script, "#!/bin/sh" & vbLf & "printf %s ""$1"" > """ & received & """" & vbLf)
@@ -154,10 +127,7 @@ Public Class ToolsJobsTests
                               Try
                                   Teatro.Main.ExternalWaveEditorPath = script
                                   Teatro.MainMenus.Menu_Editor_External(Nothing, Nothing)
-                                  Dim until = Date.Now.AddSeconds(5)
-                                  Do While Not System.IO.File.Exists(received) AndAlso Date.Now < until
-                                      ProgramThread.Pump(50)
-                                  Loop
+                                  PumpUntil(Function() System.IO.File.Exists(received), 5000)
                                   Assert.Equal(wav, System.IO.File.ReadAllText(received).Trim())
                               Finally
                                   Teatro.Main.ExternalWaveEditorPath = kept
@@ -190,7 +160,7 @@ Public Class ToolsJobsTests
         ProgramThread.Start()
         ProgramThread.Run(Sub()
                               Teatro.MainMenus.Menu_CDRipping(Nothing, Nothing)
-                              Dim ripping = Global.Teatro.My.MyProject.Forms.CDRipping
+                              Dim ripping = Forms.CDRipping
                               Try
                                   ProgramThread.Pump(1200)
                                   Assert.Empty(ripping.cmbCDDrives.Items)
@@ -208,7 +178,7 @@ Public Class ToolsJobsTests
     Public Sub ArchiveBacksUpAPlaylistAndRestoresItWithConformedPaths()
         ProgramThread.Start()
         ProgramThread.Run(Sub()
-                              Dim wav = WriteWav("archived.wav", 200)
+                              Dim wav = WriteWav(Folder & "\archived.wav", 200, rate:=44100)
                               Dim playlist = Folder & "\show.tea"
                               Dim zip = Folder & "\show.zip"
                               Dim restore = Folder & "\restore"
@@ -218,13 +188,13 @@ Public Class ToolsJobsTests
                               AnswerDialog(Teatro.Main.SaveFileDialog, playlist)
                               Teatro.File_ReadWrite.Save_Playlist_Dialog()
                               Teatro.MainMenus.Menu_Backup(Nothing, Nothing)
-                              Dim archive = Global.Teatro.My.MyProject.Forms.Archive
+                              Dim archive = Forms.Archive
                               Assert.Contains(wav, archive.lstFilelist.Items.Cast(Of String)())
                               Assert.Equal(playlist, archive.lblPlaylistName.Text)
                               archive.CreateZipFile(zip)
                               archive.Close()
                               Teatro.MainMenus.Menu_Restore(Nothing, Nothing)
-                              archive = Global.Teatro.My.MyProject.Forms.Archive
+                              archive = Forms.Archive
                               Try
                                   archive.ListArchive(zip)
                                   Assert.Contains("archived.wav", archive.lstFilelist.Items.Cast(Of String)())
@@ -253,8 +223,8 @@ Public Class ToolsJobsTests
     Public Sub GridLayoutKeepsHiddenColumnsWidthsAndFrozenColumns()
         ProgramThread.Start()
         ProgramThread.Run(Sub()
-                              Dim grid = Global.Teatro.My.MyProject.Forms.MainForm.SfGrid
-                              Dim columns = Global.Teatro.My.MyProject.Forms.ColumnsSetup
+                              Dim grid = Form.SfGrid
+                              Dim columns = Forms.ColumnsSetup
                               Dim volume = Teatro.SfGridWrite.SfG_Volume, pan = Teatro.SfGridWrite.SfG_Pan
                               Dim keptWidth = grid.Cols.Size(pan), keptFixed = Teatro.SfGridSetup.SfGrid_FixedColumns, keptFile = Teatro.Main.LoadedLayoutFile
                               Dim file = Folder & "\layout.tvw"
@@ -305,10 +275,10 @@ Public Class ToolsJobsTests
     Public Sub TracksheetIsSavedAsASheetOfInfoSoundAndLength()
         ProgramThread.Start()
         ProgramThread.Run(Sub()
-                              Dim wav = WriteWav("tracksheet.wav", 200)
+                              Dim wav = WriteWav(Folder & "\tracksheet.wav", 200, rate:=44100)
                               Dim sheetFile = Folder & "\tracksheet.xls"
                               LoadIntoChannel1(wav)
-                              Dim grid = Global.Teatro.My.MyProject.Forms.MainForm.SfGrid
+                              Dim grid = Form.SfGrid
                               Dim playShown = Not grid.Cols.Hidden(Teatro.SfGridWrite.SfG_Playbutton)
                               AnswerDialog(Teatro.Main.SaveFileDialog, sheetFile)
                               Teatro.File_ReadWrite.SfGrid_Save_Tracksheet_To_Excel_Format()
@@ -327,10 +297,10 @@ Public Class ToolsJobsTests
     Public Sub PlayLogRecordsAPlaySavesAndLoadsItBack()
         ProgramThread.Start()
         ProgramThread.Run(Sub()
-                              Dim wav = WriteWav("Band - Song.wav", 3000)
+                              Dim wav = WriteWav(Folder & "\Band - Song.wav", 3000, rate:=44100)
                               Dim logFile = Folder & "\log.xls"
-                              Dim log = Global.Teatro.My.MyProject.Forms.MainForm.SfGridLogging
-                              Dim wasOn = Global.Teatro.My.MyProject.Forms.MainForm.mnuEnableLogging.Checked
+                              Dim log = Form.SfGridLogging
+                              Dim wasOn = Form.mnuEnableLogging.Checked
                               LoadIntoChannel1(wav)
                               Try
                                   Teatro.Logging.LoggingOn()
@@ -362,16 +332,15 @@ Public Class ToolsJobsTests
     Public Sub PlayLogGivesEachPlayARowAndBacksUpANonEmptyLog()
         ProgramThread.Start()
         ProgramThread.Run(Sub()
-                              Dim first = WriteWav("First.wav", 3000), second = WriteWav("Second.wav", 3000)
-                              Dim log = Global.Teatro.My.MyProject.Forms.MainForm.SfGridLogging
-                              Dim prefs = Global.Teatro.My.MyProject.Forms.Preferences
-                              Dim wasOn = Global.Teatro.My.MyProject.Forms.MainForm.mnuEnableLogging.Checked
-                              Dim keptWarning = prefs.chkShowWarningIfLogNotEmpty.Checked, keptBackup = prefs.chkBackupLogFileIfNotEmpty.Checked, keptDirectory = Teatro.Main.LogFileDirectory
+                              Dim first = WriteWav(Folder & "\First.wav", 3000, rate:=44100), second = WriteWav(Folder & "\Second.wav", 3000, rate:=44100)
+                              Dim log = Form.SfGridLogging
+                              Dim wasOn = Form.mnuEnableLogging.Checked
+                              Dim keptWarning = Prefs.chkShowWarningIfLogNotEmpty.Checked, keptBackup = Prefs.chkBackupLogFileIfNotEmpty.Checked, keptDirectory = Teatro.Main.LogFileDirectory
                               Dim backups = Folder & "\backups"
                               Directory.CreateDirectory(backups)
                               Try
-                                  prefs.chkShowWarningIfLogNotEmpty.Checked = False
-                                  prefs.chkBackupLogFileIfNotEmpty.Checked = True
+                                  Prefs.chkShowWarningIfLogNotEmpty.Checked = False
+                                  Prefs.chkBackupLogFileIfNotEmpty.Checked = True
                                   Teatro.Main.LogFileDirectory = backups
                                   Teatro.Logging.LoggingOn()
                                   Teatro.Logging.Clear_Log()
@@ -391,8 +360,8 @@ Public Class ToolsJobsTests
                                   Teatro.Audio.PanicStop(1, 64)
                                   Teatro.Logging.Clear_Log()
                                   Teatro.Main.SelectChannel(1)
-                                  prefs.chkShowWarningIfLogNotEmpty.Checked = keptWarning
-                                  prefs.chkBackupLogFileIfNotEmpty.Checked = keptBackup
+                                  Prefs.chkShowWarningIfLogNotEmpty.Checked = keptWarning
+                                  Prefs.chkBackupLogFileIfNotEmpty.Checked = keptBackup
                                   Teatro.Main.LogFileDirectory = keptDirectory
                                   If Not wasOn Then Teatro.Logging.LoggingOff()
                               End Try
@@ -403,10 +372,10 @@ Public Class ToolsJobsTests
     Public Sub ArchiveReportsMissingFilesAndUnreadableArchives()
         ProgramThread.Start()
         ProgramThread.Run(Sub()
-                              Dim wav = WriteWav("kept.wav", 100), missing = Folder & "\missing.wav"
-                              Dim notZip = WriteWav("notzip.zip", 10)
+                              Dim wav = WriteWav(Folder & "\kept.wav", 100, rate:=44100), missing = Folder & "\missing.wav"
+                              Dim notZip = WriteWav(Folder & "\notzip.zip", 10, rate:=44100)
                               Teatro.MainMenus.Menu_Restore(Nothing, Nothing)
-                              Dim archive = Global.Teatro.My.MyProject.Forms.Archive
+                              Dim archive = Forms.Archive
                               Try
                                   archive.mnuStartRestore.PerformClick()
                                   Assert.Equal("Error: No ZIP archive selected for restore!", LastDialog())
