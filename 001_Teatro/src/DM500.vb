@@ -82,11 +82,7 @@ Module DM500
                 If Preferences.cmbDM500ComPort.Items.Count > 0 Then portName = CStr(Preferences.cmbDM500ComPort.Items(Preferences.cmbDM500ComPort.SelectedIndex))
                 COMPort1_Open(portName, 9600)
             Catch ex As Exception
-                If UILanguage = "english" Then
-                    MessageBox.Show("COM Port Error!" & vbNewLine & "Port is already in use or not existing.", "TD-1 Display", MessageBoxButtons.OK, MessageBoxIcon.Error)
-                Else
-                    MessageBox.Show("COM Port Fehler!" & vbNewLine & "Port ist bereits belegt oder nicht vorhanden.", "TD-1 Display", MessageBoxButtons.OK, MessageBoxIcon.Error)
-                End If
+                Show_ComPortError("TD-1 Display")
             End Try
             If Not MainForm.COMPort1.IsOpen Then
                 SystemMessages.AddSystemMessage("COM Port for TD-1 Display could not be opened!", "Remote")

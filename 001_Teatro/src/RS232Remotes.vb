@@ -121,6 +121,15 @@ Module RS232Remotes
 Errorhandler:
     End Sub
 
+    ''' <summary>Tells the user that a COMPort1 device's port is in use or missing.</summary>
+    Public Sub Show_ComPortError(caption As String)
+        If UILanguage = "english" Then
+            MessageBox.Show("COM Port Error!" & vbNewLine & "Port is already in use or not existing.", caption, MessageBoxButtons.OK, MessageBoxIcon.Error)
+        Else
+            MessageBox.Show("COM Port Fehler!" & vbNewLine & "Port ist bereits belegt oder nicht vorhanden.", caption, MessageBoxButtons.OK, MessageBoxIcon.Error)
+        End If
+    End Sub
+
     Public Sub COMPort1_ErrorReceived(ByVal sender As Object, ByVal e As System.IO.Ports.SerialErrorReceivedEventArgs)
         SystemMessages.AddSystemMessage("COM1 ERROR RECEIVED!", "System")
     End Sub
@@ -151,13 +160,7 @@ Errorhandler:
             If Preferences.cmbTRComPort.Items.Count > 0 Then TRPortName = CStr(Preferences.cmbTRComPort.Items(Preferences.cmbTRComPort.SelectedIndex))
             COMPort1_Open(TRPortName, If(ComModeVar = 3, 115200, 9600))
         Catch ex As Exception
-            If ComModeVar <> 3 Then
-                If UILanguage = "english" Then
-                    MessageBox.Show("COM Port Error!" & vbNewLine & "Port is already in use or not existing.", ComMode & " Remote", MessageBoxButtons.OK, MessageBoxIcon.Error)
-                Else
-                    MessageBox.Show("COM Port Fehler!" & vbNewLine & "Port ist bereits belegt oder nicht vorhanden.", ComMode & " Remote", MessageBoxButtons.OK, MessageBoxIcon.Error)
-                End If
-            End If
+            If ComModeVar <> 3 Then Show_ComPortError(ComMode & " Remote")
         End Try
 
         If Not MainForm.COMPort1.IsOpen Then
