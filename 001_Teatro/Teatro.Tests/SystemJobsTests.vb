@@ -469,27 +469,19 @@ Public Class SystemJobsTests
         ProgramThread.Run(Sub()
                               Dim p = Prefs
                               Dim warnings = {p.chkWarnIfPresetChanges.Checked, p.chkWarnIfPlaylistChanges.Checked}
-                              Dim asked As String = Nothing
-                              Dim answer As New Timer With {.Interval = 10}
-                              AddHandler answer.Tick, Sub()
-                                                          For Each f In Application.OpenForms.Cast(Of Form)().Where(Function(x) x.GetType().Name = "MessageBoxForm").ToList()
-                                                              asked = f.Text
-                                                              CType(f.CancelButton, Button).PerformClick()
-                                                          Next
-                                                      End Sub
+                              Dim count = ProgramThread.Dialogs.Count
                               Try
                                   p.chkWarnIfPresetChanges.Checked = False
                                   p.chkWarnIfPlaylistChanges.Checked = False
                                   Teatro.Audio.LoadSound(5, Wav("teatro-system-jobs", 4000, 4000))
                                   Teatro.Audio.PlayButtonPressed(5)
                                   Dim e As New FormClosingEventArgs(CloseReason.UserClosing, False)
-                                  answer.Start()
                                   GetType(Teatro.MainForm).GetMethod("MainForm_FormClosing", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(Form, {Form, e})
-                                  Assert.Equal("Teatro", asked)
+                                  ' ProgramThread closed the quit box (after the log warning where other tests left log entries), which answers Cancel.
+                                  Assert.Contains("Teatro: Would you like to quit Teatro?", ProgramThread.Dialogs.Skip(count))
                                   Assert.True(e.Cancel)
                                   Assert.False(Teatro.FENNEVIA.ADJS_ChannelIsPlaying(5))
                               Finally
-                                  answer.Dispose()
                                   p.chkWarnIfPresetChanges.Checked = warnings(0)
                                   p.chkWarnIfPlaylistChanges.Checked = warnings(1)
                               End Try
