@@ -66,8 +66,9 @@ Module JLCRemotes
             MainForm.COMPort2.ReadTimeout = -1
             MainForm.COMPort2.WriteBufferSize = 512
             MainForm.COMPort2.WriteTimeout = -1
-            ' A threshold of 1 raises DataReceived for every incoming byte.
-            MainForm.COMPort2.ReceivedBytesThreshold = 1
+            ' A threshold of 1 raises DataReceived for every incoming byte. Mono, which raises no
+            ' DataReceived and has no threshold, reads on the Com2Timer tick instead.
+            If Not DataReceivedByTimer Then MainForm.COMPort2.ReceivedBytesThreshold = 1
 
 
             If MainForm.COMPort2.IsOpen = False Then
@@ -144,8 +145,8 @@ ErrorHandler:
     End Sub
 
     ''' <summary>
-    ''' Runs on a serial port worker thread, not the UI thread, and writes the shared receive
-    ''' buffer.
+    ''' Runs on a serial port worker thread, not the UI thread (on Mono, on the Com2Timer tick),
+    ''' and writes the shared receive buffer.
     ''' </summary>
     Public Sub COMPort2_DataReceived(ByVal sender As Object, ByVal e As System.IO.Ports.SerialDataReceivedEventArgs)
         On Error GoTo Errorhandler

@@ -1089,6 +1089,7 @@ Module Main
         If Not (ComModeVar = 3) And Not (MainForm.COMPort1.IsOpen) Then
             Exit Sub
         End If
+        If DataReceivedByTimer And MainForm.COMPort1.IsOpen Then RS232Remotes.COMPort1_DataReceived(MainForm.COMPort1, Nothing)
 
 
         'Process the received bytes in a dispatcher
@@ -1269,6 +1270,7 @@ Module Main
     Public Sub Com2TimerTick(ByVal sender As Object, ByVal e As EventArgs)
 
         If MainForm.COMPort2.IsOpen Then
+            If DataReceivedByTimer Then JLCRemotes.COMPort2_DataReceived(MainForm.COMPort2, Nothing)
 
             'Process the received bytes in a dispatcher
             If COMPort2_BytesReceived = True Then

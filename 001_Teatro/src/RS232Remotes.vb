@@ -46,6 +46,12 @@ Module RS232Remotes
     ''' </summary>
     Public TR3DetectedTimeout As Integer = 0
 
+    ''' <summary>
+    ''' Mono never raises SerialPort.DataReceived, so there the Com1Timer and Com2Timer ticks hand the
+    ''' waiting bytes to the DataReceived handlers. Where the event is raised, only it reads.
+    ''' </summary>
+    Public ReadOnly DataReceivedByTimer As Boolean = Type.GetType("Mono.Runtime") IsNot Nothing
+
     Private TRPortName As String = "COM1"
     Private TR3ProbeTime As Integer = 0
     Private TR3Dispatching As Boolean = False
@@ -94,8 +100,8 @@ Module RS232Remotes
     End Sub
 
     ''' <summary>
-    ''' Runs on a serial port worker thread. It only stores what arrived; the dispatchers run on
-    ''' the Com1Timer tick.
+    ''' Runs on a serial port worker thread, or on the Com1Timer tick where DataReceived is not
+    ''' raised. It only stores what arrived; the dispatchers run on the Com1Timer tick.
     ''' </summary>
     Public Sub COMPort1_DataReceived(ByVal sender As Object, ByVal e As System.IO.Ports.SerialDataReceivedEventArgs)
         On Error GoTo Errorhandler

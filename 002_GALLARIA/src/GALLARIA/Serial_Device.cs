@@ -20,6 +20,7 @@ namespace GALLARIA
         internal static byte[] BEEP_OFF = { 0x16, (byte)'M', 0x0D, (byte)'B', (byte)'E', (byte)'P', (byte)'B', (byte)'E', (byte)'P', (byte)'0', (byte)'.' };
 
         internal SerialPort COM;
+        private System.Timers.Timer Poll;
 
         internal Serial_Device(string portName)
         {
@@ -43,11 +44,20 @@ namespace GALLARIA
         }
         internal void Close()
         {
+            if (Poll != null) Poll.Dispose();
             COM.Close();
         }
+        /// <summary>
+        /// Mono never raises DataReceived, so there a timer hands the waiting bytes to the listener
+        /// every 10 ms, one call at a time. Where the event is raised, only it reads.
+        /// </summary>
         internal void SetDataListener(SerialDataReceivedEventHandler listener)
         {
             COM.DataReceived += listener;
+            if (Type.GetType("Mono.Runtime") == null) return;
+            Poll = new System.Timers.Timer(10);
+            Poll.Elapsed += (o, e) => { lock (Poll) if (COM.IsOpen && COM.BytesToRead > 0) listener(COM, null); };
+            Poll.Enabled = true;
         }
     }
 }
