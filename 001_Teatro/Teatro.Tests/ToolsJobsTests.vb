@@ -172,6 +172,37 @@ Public Class ToolsJobsTests
                           End Sub)
     End Sub
 
+    <Fact>
+    Public Sub CdRippingNamesATrackFromTheAlbumFileAndExtractsItsSamples()
+        ProgramThread.Start()
+        ProgramThread.Run(Sub()
+                              Dim disc = Directory.CreateDirectory(Path.Combine(Folder, "disc")).FullName
+                              Dim track = WriteWav(Path.Combine(disc, "01.wav"), 1000, rate:=44100)
+                              System.IO.File.WriteAllLines(Path.Combine(disc, "album.txt"), {"Album", "Artist", "Overture"})
+                              Dim keptDirectory = Teatro.Main.SoundDirectory
+                              Environment.SetEnvironmentVariable("TEATRO_CD_FOLDER", disc)
+                              Teatro.MainMenus.Menu_CDRipping(Nothing, Nothing)
+                              Dim ripping = Forms.CDRipping
+                              Try
+                                  ripping.mnuAddTracknumberToFilename.Checked = False
+                                  ripping.mnuAddArtistNameToFilename.Checked = True
+                                  ripping.mnuRetrieveCDInfoFromCDDB.PerformClick()
+                                  Assert.True(PumpUntil(Function() ripping.SfGridCDTracks(1, 1).Text = "Album - Overture"))
+                                  Teatro.Main.SoundDirectory = Folder
+                                  AnswerDialog(Teatro.Main.FolderDialog)
+                                  ripping.mnuExtractSelectedTrack.PerformClick()
+                                  Dim source = System.IO.File.ReadAllBytes(track), ripped = System.IO.File.ReadAllBytes(Folder & "\Album - Overture.wav")
+                                  Dim data = WavDataBytes(track)
+                                  Assert.Equal(data, WavDataBytes(Folder & "\Album - Overture.wav"))
+                                  Assert.Equal(source.Skip(source.Length - data), ripped.Skip(ripped.Length - data))
+                              Finally
+                                  ripping.Close()
+                                  Environment.SetEnvironmentVariable("TEATRO_CD_FOLDER", Nothing)
+                                  Teatro.Main.SoundDirectory = keptDirectory
+                              End Try
+                          End Sub)
+    End Sub
+
     ' ---- Job 16: backup, test and restore of an archive ------------------------------------
 
     <Fact>

@@ -1,10 +1,13 @@
-// Stand-in for the AudioDjStudio sound playback control (MainForm.ADJS). Sound output, drivers,
-// CD drives and CDDB are a plain stand-in: it offers one output device and no CD drive, keeps
-// what it is told and reports the state it was set to. A loaded file is really read (WAV and AIFF
-// through NAudio, MP3 from its frame headers and ID3v1 tag), a playing player's position advances
-// with the clock, SoundDone, CuePointReached and VolumeSlideCompleted come when the position or
-// the slide reaches them, silence detection scans the samples and the WAV export really writes
-// the file. Events are raised on the UI thread from a Windows Forms timer.
+// Stand-in for the AudioDjStudio sound playback control (MainForm.ADJS). Sound output and drivers
+// are a plain stand-in: it offers one output device, keeps what it is told and reports the state
+// it was set to. The CD drive is a plain stand-in too: with no TEATRO_CD_FOLDER there is none;
+// when that variable names a folder there is one drive whose disc holds the folder's .wav files,
+// in name order, as its tracks, and CDDB is replaced by one local server that reads the folder's
+// album.txt (album title, artist, then one track title a line). A loaded file is really read
+// (WAV and AIFF through NAudio, MP3 from its frame headers and ID3v1 tag), a playing player's
+// position advances with the clock, SoundDone, CuePointReached and VolumeSlideCompleted come when
+// the position or the slide reaches them, silence detection scans the samples and the WAV export
+// really writes the file. Events are raised on the UI thread from a Windows Forms timer.
 using System;
 using System.Collections.Generic;
 using System.Diagnostics;
@@ -150,19 +153,26 @@ namespace AudioDjStudio
             var p = Get(player);
             if (p == null) return Result(ErrInvalidIndex);
             CloseSound(player);
-            var loaded = new Player { Path = path };
-            try
-            {
-                if (!ReadHeader(loaded)) return Result(ErrFile);
-            }
-            catch (Exception ex) when (ex is IOException || ex is UnauthorizedAccessException || ex is FormatException || ex is ArgumentException || ex is InvalidDataException)
-            {
-                return Result(ErrFile);
-            }
+            var loaded = ReadFile(path);
+            if (loaded == null) return Result(ErrFile);
             loaded.Volume = p.Volume;
             players[player] = loaded;
             Post(() => SoundLoaded?.Invoke(this, new SoundLoadedEventArgs(player)));
             return Result(0);
+        }
+
+        /// <summary>A player with the file's header read, or null where it can't be read.</summary>
+        static Player ReadFile(string path)
+        {
+            var p = new Player { Path = path };
+            try
+            {
+                return ReadHeader(p) ? p : null;
+            }
+            catch (Exception ex) when (ex is IOException || ex is UnauthorizedAccessException || ex is FormatException || ex is ArgumentException || ex is InvalidDataException)
+            {
+                return null;
+            }
         }
 
         static bool ReadHeader(Player p)
@@ -565,28 +575,91 @@ namespace AudioDjStudio
             return Result(0);
         }
 
-        // ---- CD drives and CDDB: no drive here ----
+        // ---- CD drive: the folder named by TEATRO_CD_FOLDER, read at each call ----
+
+        const string CdFolderVariable = "TEATRO_CD_FOLDER", AlbumFile = "album.txt";
+        bool trayOpen;
+        string[] album;
+
+        static string CdFolder(int drive)
+        {
+            var folder = Environment.GetEnvironmentVariable(CdFolderVariable);
+            return drive == 0 && !string.IsNullOrEmpty(folder) && Directory.Exists(folder) ? folder : null;
+        }
+
+        /// <summary>The disc's track files in name order; none while the tray is open.</summary>
+        string[] CdTracks(int drive)
+        {
+            var folder = CdFolder(drive);
+            if (folder == null || trayOpen) return new string[0];
+            return Directory.GetFiles(folder).Where(f => Path.GetExtension(f).Equals(".wav", StringComparison.OrdinalIgnoreCase))
+                .OrderBy(f => Path.GetFileName(f), StringComparer.OrdinalIgnoreCase).ToArray();
+        }
+
+        string CdTrack(short drive, short track)
+        {
+            var tracks = CdTracks(drive);
+            return track >= 1 && track <= tracks.Length ? tracks[track - 1] : null;
+        }
 
         public enumErrorCodes EnableCdMonitor(bool enable) { return Result(0); }
-        public short GetCdDriveCount() { return 0; }
-        public string GetCdDriveLetter(short drive) { return ""; }
-        public string GetCdDriveDesc(short drive) { return ""; }
-        public enumCdStatus GetCdStatus(short drive) { return CdNotPresent; }
-        public short GetCdNumTracks(short drive) { return 0; }
-        public double GetCdTrackDuration(short drive, short track) { return 0; }
-        public enumErrorCodes PerformActionOnCd(short drive, enumCdActions action) { return Result(ErrInvalidIndex); }
-        public enumErrorCodes LoadTrackFromCd(short player, short drive, short track) { return Result(ErrInvalidIndex); }
+        public short GetCdDriveCount() { return (short)(CdFolder(0) == null ? 0 : 1); }
+        public string GetCdDriveLetter(short drive) { return CdFolder(drive) == null ? "" : "cd"; }
+        public string GetCdDriveDesc(short drive) { return CdFolder(drive) ?? ""; }
+        public enumCdStatus GetCdStatus(short drive) { return CdFolder(drive) == null ? CdNotPresent : trayOpen ? enumCdStatus.cdsTrayOpened : enumCdStatus.cdsReady; }
+        public short GetCdNumTracks(short drive) { return (short)CdTracks(drive).Length; }
 
-        /// <summary>No CDDB server can be reached: the list arrives empty.</summary>
-        public enumErrorCodes CddbRequestServersList()
+        /// <summary>The track file's length in seconds.</summary>
+        public double GetCdTrackDuration(short drive, short track)
         {
-            Post(() => CddbServersListAvailable?.Invoke(this, new CddbServersListAvailableEventArgs(0)));
+            var path = CdTrack(drive, track);
+            var p = path == null ? null : ReadFile(path);
+            return p == null ? 0 : p.DurationMs / 1000;
+        }
+
+        public enumErrorCodes PerformActionOnCd(short drive, enumCdActions action)
+        {
+            if (CdFolder(drive) == null) return Result(ErrInvalidIndex);
+            trayOpen = action == enumCdActions.cdOpenDoor;
             return Result(0);
         }
-        public string CddbGetServerName(int server) { return ""; }
-        public enumErrorCodes CddbRequestAlbumInfo(int drive, int server) { return Result(ErrInvalidIndex); }
-        public string CddbGetAlbumInfo(short drive, enumCddbAlbumInfo info) { return ""; }
-        public string CddbGetTrackTitle(short drive, short track) { return ""; }
+
+        /// <summary>Loads the track's file into the player; the read events follow from the timer.</summary>
+        public enumErrorCodes LoadTrackFromCd(short player, short drive, short track)
+        {
+            var path = CdTrack(drive, track);
+            if (path == null) return Result(ErrInvalidIndex);
+            if (LoadSoundFast(player, path) != 0) return LastError;
+            Post(() => CdReadTrackStart?.Invoke(this, new CdTrackEventArgs()));
+            Post(() => CdReadTrackPercentage?.Invoke(this, new CdTrackPercEventArgs { nPercentage = 100 }));
+            Post(() => CdReadTrackStop?.Invoke(this, new CdTrackEventArgs()));
+            return LastError;
+        }
+
+        // ---- CDDB: one local server, the album file in the disc's folder ----
+
+        public enumErrorCodes CddbRequestServersList()
+        {
+            Post(() => CddbServersListAvailable?.Invoke(this, new CddbServersListAvailableEventArgs(1)));
+            return Result(0);
+        }
+
+        public string CddbGetServerName(int server) { return server == 0 ? "local " + AlbumFile : ""; }
+
+        /// <summary>Reads the album file; with none (or no disc) the disc is reported unknown.</summary>
+        public enumErrorCodes CddbRequestAlbumInfo(int drive, int server)
+        {
+            var folder = server == 0 && !trayOpen ? CdFolder(drive) : null;
+            var file = folder == null ? null : Path.Combine(folder, AlbumFile);
+            album = file != null && File.Exists(file) ? File.ReadAllLines(file) : null;
+            bool known = album != null;
+            Post(() => CddbAlbumInfoAvailable?.Invoke(this, new CddbInfoEventArgs { nCdDriveIndex = (short)drive, bSuccess = known }));
+            return Result(0);
+        }
+
+        public string CddbGetAlbumInfo(short drive, enumCddbAlbumInfo info) { return info == enumCddbAlbumInfo.cddbalbumTitle ? AlbumLine(drive, 0) : ""; }
+        public string CddbGetTrackTitle(short drive, short track) { return track >= 1 ? AlbumLine(drive, track + 1) : ""; }
+        string AlbumLine(short drive, int line) { return drive == 0 && album != null && line < album.Length ? album[line].Trim() : ""; }
 
         // ---- helpers and the clock ----
 
