@@ -32,4 +32,25 @@ Public Class StartTests
                           End Sub)
     End Sub
 
+    <Fact>
+    Public Sub FadeInTimeSetInPreferencesIsReadBackAtTheNextStart()
+        ProgramThread.Start()
+        ProgramThread.Run(Sub()
+                              Dim fade = Prefs.cmbFadeInTime
+                              Dim kept = fade.SelectedIndex
+                              Try
+                                  fade.SelectedItem = "100"
+                                  Teatro.Registry.WriteSettingsToRegistry()
+                                  fade.SelectedItem = "0"
+                                  Teatro.FENNEVIA.ADJS_RampUpTime = 0
+                                  Teatro.Registry.ReadSettingsFromRegistry()
+                                  Assert.Equal("100", fade.Text)
+                                  Assert.Equal(100, Teatro.FENNEVIA.ADJS_RampUpTime)
+                              Finally
+                                  fade.SelectedIndex = kept
+                                  Teatro.Registry.WriteSettingsToRegistry()
+                              End Try
+                          End Sub)
+    End Sub
+
 End Class

@@ -222,9 +222,8 @@ Module Registry
 
     My.Computer.Registry.SetValue("HKEY_CURRENT_USER\Software\BribeRix\Teatro 5\Audio Engine", "PreviewOutputSurroundChannel", CStr(Preferences.cmbPreviewOutputSurroundChannel.SelectedIndex))
     My.Computer.Registry.SetValue("HKEY_CURRENT_USER\Software\BribeRix\Teatro 5\Audio Engine", "PreviewVolume", CStr(Preferences.sldPreviewLevel.Value))
-    ' The value name is "RampUptime" here and "RampUpTime" on read. Registry value names are
-    ' case-insensitive, so both address the same value. With no item selected, SelectedIndex is
-    ' -1, the item lookup raises, and the stored value stays as it was.
+    ' With no item selected, SelectedIndex is -1, the item lookup raises, and the stored value
+    ' stays as it was.
     My.Computer.Registry.SetValue("HKEY_CURRENT_USER\Software\BribeRix\Teatro 5\Audio Engine", "RampUptime", CStr(Preferences.cmbFadeInTime.Items.Item(Preferences.cmbFadeInTime.SelectedIndex)))
     My.Computer.Registry.SetValue("HKEY_CURRENT_USER\Software\BribeRix\Teatro 5\Audio Engine", "DefaulChannelVolume", CStr(Preferences.updDefaultVolume.Value))
     My.Computer.Registry.SetValue("HKEY_CURRENT_USER\Software\BribeRix\Teatro 5\Audio Engine", "LoopAndRangeOnTheFly", CStr(Preferences.chkRangePlaybackOnTheFly.Checked))
@@ -888,7 +887,7 @@ Module Registry
 
     Preferences.cmbPreviewOutputSurroundChannel.SelectedIndex = CInt(My.Computer.Registry.GetValue("HKEY_CURRENT_USER\Software\BribeRix\Teatro 5\Audio Engine", "PreviewOutputSurroundChannel", 0))
     ' ADJS_RampUpTime is set from the stored text even when no combo item matches it.
-    RES_AudioEngine = CStr(My.Computer.Registry.GetValue("HKEY_CURRENT_USER\Software\BribeRix\Teatro 5\Audio Engine", "RampUpTime", "0"))
+    RES_AudioEngine = CStr(My.Computer.Registry.GetValue("HKEY_CURRENT_USER\Software\BribeRix\Teatro 5\Audio Engine", "RampUptime", "0"))
     ADJS_RampUpTime = CInt(RES_AudioEngine)
     For Counter = 0 To (Preferences.cmbFadeInTime.Items.Count - 1)
       If (CStr(Preferences.cmbFadeInTime.Items.Item(Counter)) = RES_AudioEngine) Then
