@@ -88,17 +88,40 @@ Public Class SystemJobsTests
     End Sub
 
     <Fact>
-    Public Sub MidiWithoutAPortIsLeftOff()
+    Public Sub MidiNoteOnFromThePipePlaysItsMatrixChannelAndTheChannelSendsItsOutNote()
         ProgramThread.Start()
         ProgramThread.Run(Sub()
                               Dim p = Prefs
-                              p.cmbMidiInDevice.Enabled = True
-                              p.cmbMidiOutDevice.Enabled = True
-                              Teatro.Midi.Initialize_Midi()
-                              Assert.False(p.cmbMidiInDevice.Enabled)
-                              Assert.False(p.cmbMidiOutDevice.Enabled)
-                              Assert.False(p.chkMidiInEnabled.Checked)
-                              Assert.False(Form.MIDITimer.Enabled)
+                              Dim folder = Directory.CreateDirectory(Path.Combine(Path.GetTempPath(), "teatro-tests")).FullName
+                              Dim pipe = Path.Combine(folder, "midi-in"), sent = Path.Combine(folder, "midi-out.txt")
+                              File.Delete(pipe) : File.Delete(sent)
+                              Diagnostics.Process.Start("mkfifo", pipe).WaitForExit()
+                              Environment.SetEnvironmentVariable("TEATRO_MIDI_IN", pipe)
+                              Environment.SetEnvironmentVariable("TEATRO_MIDI_OUT", sent)
+                              Try
+                                  Teatro.Audio.LoadSound(2, Wav("midi", 3000))
+                                  Buffer.MidiEnabled(2) = True
+                                  Buffer.MidiInChannel(2) = 1
+                                  Buffer.MidiInNote(2) = 200
+                                  Buffer.MidiInMatrix(2) = New String("0"c, 60) & "1" & New String("0"c, 67)
+                                  Buffer.MidiOutNote(2) = 64
+                                  Buffer.MidiOutChannel(2) = 1
+                                  p.cmbMidiInDevice.SelectedIndex = 1
+                                  p.cmbMidiOutDevice.SelectedIndex = 1
+                                  Raise(p.chkMidiInEnabled, "OnClick", EventArgs.Empty)
+                                  Raise(p.chkMidiOutEnabled, "OnClick", EventArgs.Empty)
+                                  File.WriteAllBytes(pipe, {&H90, 60, 127})
+                                  Assert.True(PumpUntil(Function() Teatro.FENNEVIA.ADJS_ChannelIsPlaying(2)))
+                                  Assert.Equal({"90 40 7F"}, File.ReadAllLines(sent))
+                              Finally
+                                  If p.chkMidiInEnabled.Checked Then Raise(p.chkMidiInEnabled, "OnClick", EventArgs.Empty)
+                                  If p.chkMidiOutEnabled.Checked Then Raise(p.chkMidiOutEnabled, "OnClick", EventArgs.Empty)
+                                  Environment.SetEnvironmentVariable("TEATRO_MIDI_IN", Nothing)
+                                  Environment.SetEnvironmentVariable("TEATRO_MIDI_OUT", Nothing)
+                                  Form.ADJS.StopSound(2) : Teatro.FENNEVIA.ADJS_CloseSound(2)
+                                  Teatro.FENNEVIA.ADJS_SoundIsLoaded(2) = False
+                                  Buffer.Reset_SingleChannel(2, 2)
+                              End Try
                           End Sub)
     End Sub
 

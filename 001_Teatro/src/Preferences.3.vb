@@ -252,6 +252,11 @@ L0:
     End Sub
 
     Private Sub chkMidiOutEnabled_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles chkMidiOutEnabled.Click
+        If chkMidiOutEnabled.Checked Then
+            Midi_Out_Start()
+        Else
+            Midi_Out_Stop()
+        End If
     End Sub
 
     Private Sub chkMTCReaderActive_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles chkMTCReaderActive.Click
