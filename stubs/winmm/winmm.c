@@ -64,7 +64,7 @@ int32_t midiOutGetDevCaps(int32_t id, void *caps, int32_t size)
 {
     out_caps c = { 0, 0, 0, "MIDI Out 0 (file)", 1, 0, 0, (int16_t)0xFFFF, 0 }; /* 1: MOD_MIDIPORT */
     if (id < 0 || id > 1) return MMSYSERR_BADDEVICEID;
-    c.label[9] += id;
+    c.label[9] = (char)('0' + id); /* "MIDI Out 1 (file)" for device 1 */
     memcpy(caps, &c, size < (int32_t)sizeof c ? size : sizeof c);
     return MMSYSERR_NOERROR;
 }
