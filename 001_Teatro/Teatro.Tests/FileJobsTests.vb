@@ -10,7 +10,7 @@ Public Class FileJobsTests
     End Sub
 
     Private Shared Function TempFile(name As String) As String
-        Return IO.Path.Combine(IO.Path.GetTempPath(), "teatro-" & name).Replace("/", "\")
+        Return IO.Path.Combine(IO.Path.GetTempPath(), "teatro-" & name)
     End Function
 
     ''' <summary>Runs the test on the program thread with the warnings off, then closes the playlist, which leaves one empty preset.</summary>
@@ -483,9 +483,9 @@ Public Class FileJobsTests
     Public Sub OpenedSoundShowsItsNameAndLengthAndAMissingFileIsReported()
         OnProgram(Sub()
                       Main.SelectChannel(9)
-                      File_ReadWrite.OpenSoundSilent(9, Wav("teatro-load", 2500))
+                      File_ReadWrite.OpenSoundSilent(9, Wav("Overture", 2500))
                       Assert.True(FENNEVIA.ADJS_SoundIsLoaded(9))
-                      Assert.Equal("teatro-load", Form.SfGrid(9, SfGridWrite.SfG_Sound).Text)
+                      Assert.Equal("Overture", Form.SfGrid(9, SfGridWrite.SfG_Sound).Text)
                       Assert.Equal(2500, FENNEVIA.ADJS_GetSoundLengthMSec(9))
                       Assert.Equal(FENNEVIA.ADJS_GetSoundLengthString(9), Form.SfGrid(9, SfGridWrite.SfG_Length).Text)
                       Assert.Contains("02", Form.SfGrid(9, SfGridWrite.SfG_Length).Text)
@@ -504,13 +504,13 @@ Public Class FileJobsTests
                       Dim preview = Forms.PreviewControl
                       Audio.Initialize_PreviewChannel()
                       Main.SelectChannel(11)
-                      File_ReadWrite.OpenSoundSilent(11, Wav("teatro-preview", 3000))
+                      File_ReadWrite.OpenSoundSilent(11, Wav("Teatro Preview", 3000))
                       Try
                           SfGridRead.SfGrid_PushButtons_Evaluate(11, 13, True)
                           Assert.True(FENNEVIA.ADJS_ChannelIsPlaying(0))
                           Assert.Equal(Buffer.LoadedSoundFile(11), Buffer.LoadedSoundFile(0))
                           Assert.True(preview.Visible)
-                          Assert.Equal("teatro-preview", preview.lblPreviewSoundname.Text)
+                          Assert.Equal("Teatro Preview", preview.lblPreviewSoundname.Text)
                           Assert.Equal("Preview Channel 11", preview.Text)
                           Assert.False(FENNEVIA.ADJS_ChannelIsPlaying(11))
                           SfGridRead.SfGrid_PushButtons_Evaluate(11, 13, True)
@@ -528,26 +528,34 @@ Public Class FileJobsTests
     End Sub
 
     <Fact>
-    Public Sub PreviewFavouritesAreSavedToAndReadFromMyDocuments()
+    Public Sub SoundPreviewBrowsesToTheSoundFolderPlaysAFileAndKeepsTheFolderAsFavourite()
         OnProgram(Sub()
-                      Dim search = Forms.SoundPreviewSearch
                       Dim path = Main.UsersMyDocumentsFolder & "\Preview Favourites.txt"
                       Dim before = Main.PreviewFavourites
+                      Dim sound = Wav("Storm", 300)
+                      Dim folder = IO.Path.GetDirectoryName(sound)
+                      Dim search = Forms.SoundPreviewSearch
                       Try
-                          Main.PreviewFavourites = {"C:\Sounds\Rain", "C:\Sounds\Wind"}
-                          search.SaveFavouritesToDisk()
-                          Assert.Equal({"{Teatro Sound Preview Favourites Fileformat 1.0}", "C:\Sounds\Rain", "C:\Sounds\Wind"}, File.ReadAllLines(path))
-                          Main.PreviewFavourites = {"other"}
-                          search.LoadFavouritesFromDisk()
-                          Assert.Equal({"C:\Sounds\Rain", "C:\Sounds\Wind"}, Main.PreviewFavourites)
+                          Main.PreviewFavourites = {""}
+                          Main.SelectChannel(12)
+                          File_ReadWrite.OpenSoundSilent(12, sound)
                           search.Show()
-                          Assert.Equal({"C:\Sounds\Rain", "C:\Sounds\Wind"}, search.lstFavourites.Items.Cast(Of String)())
-                          search.lstFavourites.SelectedIndex = 0
-                          search.btnRemove.PerformClick()
+                          search.lvwPreviewFiles.Items.Cast(Of ListViewItem)().Single(Function(i) i.Text = "Storm.wav").Selected = True
+                          Raise(search.lvwPreviewFiles, "OnMouseClick", New MouseEventArgs(MouseButtons.Left, 1, 0, 0, 0))
+                          Assert.Equal(sound, Buffer.LoadedSoundFile(0))
+                          search.btnAdd.PerformClick()
                           search.Close()
                           search.SaveFavouritesToDisk()
-                          Assert.Equal({"{Teatro Sound Preview Favourites Fileformat 1.0}", "C:\Sounds\Wind"}, File.ReadAllLines(path))
+                          Assert.Equal({"{Teatro Sound Preview Favourites Fileformat 1.0}", folder}, File.ReadAllLines(path))
+                          Main.PreviewFavourites = {"other"}
+                          search.LoadFavouritesFromDisk()
+                          Main.SoundDirectory = ""
+                          search = Forms.SoundPreviewSearch
+                          search.Show()
+                          Assert.Equal({folder}, search.lstFavourites.Items.Cast(Of String)())
+                          Assert.Contains("Storm.wav", search.lvwPreviewFiles.Items.Cast(Of ListViewItem)().Select(Function(i) i.Text))
                       Finally
+                          If search.Visible Then search.Close()
                           Main.PreviewFavourites = before
                           search.SaveFavouritesToDisk()
                       End Try

@@ -47,10 +47,10 @@ Friend Module TestProgram
         Return path
     End Function
 
-    ''' <summary>An 8 kHz WAV (see WriteWav) name.wav in the temp folder teatro-tests, named with backslashes as the program's dialogs name files.</summary>
+    ''' <summary>An 8 kHz WAV (see WriteWav) name.wav in the temp folder teatro-tests/Show A, named as the file dialogs name files here.</summary>
     Public Function Wav(name As String, ms As Integer, Optional silentMs As Integer = 0) As String
-        Dim folder = Directory.CreateDirectory(Path.Combine(Path.GetTempPath(), "teatro-tests")).FullName
-        Return WriteWav(Path.Combine(folder, name & ".wav"), ms, silentMs).Replace("/", "\")
+        Dim folder = Directory.CreateDirectory(Path.Combine(Path.GetTempPath(), "teatro-tests", "Show A")).FullName
+        Return WriteWav(Path.Combine(folder, name & ".wav"), ms, silentMs)
     End Function
 
     ''' <summary>Lets the program's timers run until the condition holds or ms have passed; returns the condition.</summary>

@@ -178,12 +178,12 @@ Public Class ToolsJobsTests
     Public Sub ArchiveBacksUpAPlaylistAndRestoresItWithConformedPaths()
         ProgramThread.Start()
         ProgramThread.Run(Sub()
-                              Dim wav = WriteWav(Folder & "\archived.wav", 200, rate:=44100)
-                              Dim playlist = Folder & "\show.tea"
-                              Dim zip = Folder & "\show.zip"
-                              Dim restore = Folder & "\restore"
+                              Dim wav = TestProgram.Wav("Archived", 200)
+                              Dim playlist = Path.Combine(Folder, "Show.tea")
+                              Dim zip = Path.Combine(Folder, "Show.zip")
+                              Dim restore = Directory.CreateDirectory(Path.Combine(Folder, "Restore")).FullName
+                              Dim copies = Directory.CreateDirectory(Path.Combine(Folder, "Copies")).FullName
                               Dim keptDirectory = My.Computer.FileSystem.CurrentDirectory
-                              Directory.CreateDirectory(restore)
                               LoadIntoChannel1(wav)
                               AnswerDialog(Teatro.Main.SaveFileDialog, playlist)
                               Teatro.File_ReadWrite.Save_Playlist_Dialog()
@@ -191,25 +191,32 @@ Public Class ToolsJobsTests
                               Dim archive = Forms.Archive
                               Assert.Contains(wav, archive.lstFilelist.Items.Cast(Of String)())
                               Assert.Equal(playlist, archive.lblPlaylistName.Text)
-                              archive.CreateZipFile(zip)
+                              AnswerDialog(Teatro.Main.SaveFileDialog, zip)
+                              archive.mnuBackupToZipFile.PerformClick()
+                              My.Computer.FileSystem.CurrentDirectory = copies
+                              AnswerDialog(Teatro.Main.FolderDialog)
+                              archive.mnuBackupToFolder.PerformClick()
+                              Assert.True({"Archived.wav", "Show.tea"}.All(Function(f) System.IO.File.Exists(Path.Combine(copies, f))))
                               archive.Close()
                               Teatro.MainMenus.Menu_Restore(Nothing, Nothing)
                               archive = Forms.Archive
                               Try
-                                  archive.ListArchive(zip)
-                                  Assert.Contains("archived.wav", archive.lstFilelist.Items.Cast(Of String)())
-                                  Assert.Equal("show.tea", archive.lblPlaylistName.Text)
-                                  archive.TestArchive(zip)
+                                  AnswerDialog(Teatro.Main.OpenFileDialog, zip)
+                                  archive.mnuOpenZIPArchive.PerformClick()
+                                  Assert.Contains("Archived.wav", archive.lstFilelist.Items.Cast(Of String)())
+                                  Assert.Equal("Show.tea", archive.lblPlaylistName.Text)
+                                  AnswerDialog(Teatro.Main.OpenFileDialog, zip)
+                                  archive.mnuTestZIPArchive.PerformClick()
                                   Assert.Equal("Archive Test: No Errors found in ZIP Archive!", LastDialog())
                                   archive.mnuConformPathsInPlaylist.Checked = True
                                   My.Computer.FileSystem.CurrentDirectory = restore
                                   AnswerDialog(Teatro.Main.FolderDialog)
                                   archive.mnuStartRestore.PerformClick()
-                                  Dim restored = restore & "\archived.wav"
+                                  Dim restored = Path.Combine(restore, "Archived.wav")
                                   Assert.Equal(System.IO.File.ReadAllBytes(wav), System.IO.File.ReadAllBytes(restored))
-                                  Dim lines = System.IO.File.ReadAllLines(Path.Combine(restore, "show.tea"))
+                                  Dim lines = System.IO.File.ReadAllLines(Path.Combine(restore, "Show.tea"))
                                   Assert.DoesNotContain(wav, lines)
-                                  Assert.Contains(lines, Function(l) l.Replace("\", "/") = restored.Replace("\", "/"))
+                                  Assert.Contains(lines, Function(l) l.Replace("\", "/") = restored)
                               Finally
                                   archive.Close()
                                   My.Computer.FileSystem.CurrentDirectory = keptDirectory

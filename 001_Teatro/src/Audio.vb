@@ -1269,7 +1269,7 @@ pickrandom:
     Public Sub Preview_Play(ByVal filepath As String)
         On Error GoTo Err
         If filepath = "" Then Exit Sub
-        If Not IO.File.Exists(LCase(filepath)) Then Exit Sub
+        If Not IO.File.Exists(filepath) Then Exit Sub
         If ADJS_LoadSound(0, filepath) = 0 Then
             Preset_TempBuffer.LoadedSoundFile(0) = filepath
             ADJS_SoundIsLoaded(0) = True

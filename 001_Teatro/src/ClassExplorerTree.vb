@@ -18,7 +18,7 @@ Public Class ClassExplorerTree
         Next
     End Sub
     ''' <summary>
-    ''' The text feeds every child's FullPath, so it must be a real path.
+    ''' The text is the node's name, which FillTreeNode lists, so it must be a real path.
     ''' </summary>
     Public Sub ShowTree(ByVal Path As String)
         Dim dNode As New TreeNode(Path)
@@ -38,7 +38,7 @@ Public Class ClassExplorerTree
     Private Sub FillTreeNode(ByVal dNode As TreeNode)
         ' Unreadable folders, such as a drive not ready, just end up with no children.
         Try
-            Dim ndirinfo As New System.IO.DirectoryInfo(dNode.FullPath)
+            Dim ndirinfo As New System.IO.DirectoryInfo(dNode.Name)
             For Each ndir As System.IO.DirectoryInfo In ndirinfo.GetDirectories
                 Dim dChildNode As New TreeNode(ndir.Name)
                 dNode.Nodes.Add(dChildNode)

@@ -697,7 +697,7 @@ ErrorHandler:
     End Sub
 
     ''' <summary>
-    ''' After the trailing "\" is ensured, each result loses fPath.Length leading characters,
+    ''' After a trailing separator is ensured, each result loses fPath.Length leading characters,
     ''' leaving the bare file name when results start with fPath. An empty folder leaves one ""
     ''' entry, so Count is never 0. ReDim Preserve grows the array by one per file, and the first
     ''' file overwrites element 0.
@@ -706,7 +706,7 @@ ErrorHandler:
         ReDim EA408FileList(0)
         EA408FileList(0) = ""
         EA408FileListIndex = 0
-        If fPath.EndsWith("\") = False Then fPath = fPath & "\"
+        If fPath.EndsWith("\") = False And fPath.EndsWith("/") = False Then fPath = fPath & "\"
         For Each apath As String In My.Computer.FileSystem.GetFiles(fPath, FileIO.SearchOption.SearchTopLevelOnly, fPattern)
             ReDim Preserve EA408FileList(EA408FileListIndex)
             EA408FileList(EA408FileListIndex) = apath.Substring(fPath.Length)

@@ -3586,8 +3586,8 @@ ErrorHandler:
         Dim fName As String
         Dim i As Integer = 0
 
-        ' The trailing "\" makes Substring(fPath.Length) leave only the file name.
-        If Not fPath.EndsWith("\") Then fPath &= "\"
+        ' The trailing separator makes Substring(fPath.Length) leave only the file name.
+        If Not fPath.EndsWith("\") And Not fPath.EndsWith("/") Then fPath &= "\"
 
         For Each fName In My.Computer.FileSystem.GetFiles(fPath, FileIO.SearchOption.SearchTopLevelOnly, fPattern)
 

@@ -282,7 +282,7 @@ Partial Module File_ReadWrite
 			Return ""
 		ElseIf filepath = "-" Then
 			Return ""
-		ElseIf filepath.Contains("\") = False Then ' No path found
+		ElseIf filepath.IndexOfAny({"\"c, "/"c}) = -1 Then ' No path found
 			Return ""
 		ElseIf filepath.Contains(".") = False Then
 			Return ""
@@ -290,7 +290,7 @@ Partial Module File_ReadWrite
 			Try
 				' Example: "C:\Sounds\intro.wav" gives "intro", or "intro.wav" when addfiletype is
 				' True.
-				Dim TmpSplitSound As String = filepath.Substring(filepath.LastIndexOf("\"c) + 1)
+				Dim TmpSplitSound As String = filepath.Substring(filepath.LastIndexOfAny({"\"c, "/"c}) + 1)
 				Dim TmpSplitFilename As String = TmpSplitSound.Substring(0, TmpSplitSound.LastIndexOf("."c))
 				If addfiletype = True Then ' (Add / Remove filetype)
 					Return TmpSplitFilename & filepath.Substring(filepath.LastIndexOf("."c), filepath.Length - filepath.LastIndexOf("."c))
@@ -313,9 +313,10 @@ Partial Module File_ReadWrite
 		If fullpath = "" Then
 			Return System.String.Empty
 		Else
-			' Example: "C:\Sounds\intro.wav" gives "C:\Sounds\". Without any backslash,
-			' LastIndexOf is -1, Substring(0, 0) applies and the result is "".
-			Dim backslash As Integer = fullpath.LastIndexOf("\"c)
+			' Example: "C:\Sounds\intro.wav" gives "C:\Sounds\", "/home/show/intro.wav" gives
+			' "/home/show/". Without any separator, LastIndexOfAny is -1, Substring(0, 0) applies
+			' and the result is "".
+			Dim backslash As Integer = fullpath.LastIndexOfAny({"\"c, "/"c})
 			Dim filepath As String = fullpath.Substring(0, backslash + 1)
 			Return filepath
 		End If

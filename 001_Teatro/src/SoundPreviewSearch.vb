@@ -89,9 +89,8 @@ Public Class SoundPreviewSearch
             cmbDrives.Items.Add("Alle Laufwerke")
         End If
         For Each drv As DriveInfo In serverDrives
-            ' Each entry starts with the drive root, e.g. "C:\ (Label)". Later code cuts the first
-            ' three characters back out, and entry i is drive i-1 because of the all-drives entry
-            ' at 0.
+            ' Each entry starts with the drive root, e.g. "C:\ (Label)". Entry i is drive i-1
+            ' because of the all-drives entry at 0.
             cmbDrives.Items.Add(drv.Name + " " + "(" + drv.VolumeLabel + ")")
         Next
 
@@ -269,9 +268,9 @@ errorhandler:
     Private Sub btnAdd_Click(sender As Object, e As EventArgs) Handles btnAdd.Click
 
         Dim strTrimmedPath As String = ExtractPathname(CurrentPath)
-        ' Cutting at the last backslash drops a trailing separator, e.g. "D:\Sounds\Rain\" becomes
+        ' Cutting at the last separator drops a trailing one, e.g. "D:\Sounds\Rain\" becomes
         ' "D:\Sounds\Rain". The same folder can be added more than once.
-        strTrimmedPath = strTrimmedPath.Substring(0, strTrimmedPath.LastIndexOf("\"c))
+        strTrimmedPath = strTrimmedPath.Substring(0, strTrimmedPath.LastIndexOfAny({"\"c, "/"c}))
         lstFavourites.Items.Add(strTrimmedPath)
         lstFavourites.SelectedIndex = lstFavourites.Items.Count - 1
 
@@ -854,7 +853,7 @@ errorhandler:
         Try
 
             Dim tnCurrentNode As TreeNode = e.Node
-            Dim di As New DirectoryInfo(tnCurrentNode.FullPath)
+            Dim di As New DirectoryInfo(tnCurrentNode.Name)
             Dim dirs As DirectoryInfo()
             Dim files As FileInfo()
 
@@ -894,22 +893,25 @@ errorhandler:
     End Sub
 
     ''' <summary>
-    ''' Walks every prefix up to each backslash. "D:\Sounds\Rain\" calls FindNode with "D:",
-    ''' "D:\Sounds", "D:\Sounds\Rain" and finally the whole string. A match depends on node Name
-    ''' values equal to these prefixes.
+    ''' Walks every prefix up to each separator, a "\" taken as the system's one. "D:\Sounds\Rain\"
+    ''' calls FindNode with "D:", "D:\Sounds", "D:\Sounds\Rain" and finally the whole string. A
+    ''' match depends on node Name values equal to these prefixes.
     ''' </summary>
     Private Sub ExpandTreeToFolder(ByVal path As String)
 
         Dim CurrentOpenPath As String = ""
         Dim SearchIndex As Integer = 0
-        Dim StartIndex As Integer = 0
+        ' From 1, so that a leading separator ("/home") gives no empty prefix, which would match
+        ' the blank placeholder nodes.
+        Dim StartIndex As Integer = 1
 
         ' An empty path selects nothing and leaves the file list as it is.
         If path = "" Then Exit Sub
+        path = path.Replace("\"c, IO.Path.DirectorySeparatorChar)
 
         Do While True
 
-            SearchIndex = path.IndexOf("\"c, StartIndex)
+            SearchIndex = path.IndexOf(IO.Path.DirectorySeparatorChar, StartIndex)
             If SearchIndex = -1 Then
                 FindNode(path, ExplorerTree1.Nodes)
                 Exit Do
@@ -941,7 +943,7 @@ errorhandler:
                 Try
 
                     Dim tnCurrentNode As TreeNode = ExplorerTree1.SelectedNode
-                    Dim di As New DirectoryInfo(tnCurrentNode.FullPath)
+                    Dim di As New DirectoryInfo(tnCurrentNode.Name)
                     Dim dirs As DirectoryInfo()
                     Dim files As FileInfo()
                     dirs = di.GetDirectories()
@@ -1083,7 +1085,7 @@ errorhandler:
         If cmbDrives.SelectedIndex > 0 Then
             cmbFolders.BeginUpdate()
             ' Each added item is a full top-level folder path that GetFiles searches directly.
-            For Each folder In My.Computer.FileSystem.GetDirectories(currentDrive.Substring(0, 3))
+            For Each folder In My.Computer.FileSystem.GetDirectories(My.Computer.FileSystem.Drives(cmbDrives.SelectedIndex - 1).Name)
                 cmbFolders.Items.Add(folder)
             Next
             cmbFolders.EndUpdate()
@@ -1165,8 +1167,8 @@ errorhandler:
 
         Else
 
-            ' Entries read like "C:\ (Label)", so the first three characters are the root "C:\".
-            currentDrive = cmbDrives.SelectedItem.ToString.Substring(0, 3)
+            ' Entry i is drive i-1, whose root ("C:\", "/") is searched.
+            currentDrive = My.Computer.FileSystem.Drives(cmbDrives.SelectedIndex - 1).Name
             GetFiles(currentDrive, searchpattern)
 
         End If
