@@ -308,7 +308,7 @@ Partial Module File_ReadWrite
 	''' Extracts the pathname (without filename and filetype) from the given absolute path.
 	''' </summary>
 	''' <param name="fullpath">The absolute path (filename.filetype).</param>
-	''' <returns>Returns the path with ending '\'.</returns>
+	''' <returns>Returns the path with its ending separator ('\' or '/').</returns>
 	Public Function ExtractPathname(fullpath As String) As String
 		If fullpath = "" Then
 			Return System.String.Empty
