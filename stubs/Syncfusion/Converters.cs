@@ -335,12 +335,13 @@ namespace Syncfusion.GridHelperClasses
     public class GridPrintDocumentAdv : PrintDocument
     {
         readonly GridControl grid;
+        readonly PrintController printer;
         GridSheet sheet;
         List<(int, int)> pages;
-        int page;
+        int page, last;
         double scale;
 
-        public GridPrintDocumentAdv(GridControl grid) { this.grid = grid; }
+        public GridPrintDocumentAdv(GridControl grid) { this.grid = grid; printer = PrintController; }
         public int HeaderHeight { get; set; }
         public int FooterHeight { get; set; }
         public GridStyleInfo HeaderPrintStyleInfo { get; } = new GridStyleInfo();
@@ -354,17 +355,37 @@ namespace Syncfusion.GridHelperClasses
             base.OnBeginPrint(e);
         }
 
+        protected override void OnEndPrint(PrintEventArgs e)
+        {
+            // Mono's print preview leaves its own controller on the document; once the preview is drawn,
+            // the document prints to the printer again.
+            if (PrintController.IsPreview) System.Threading.SynchronizationContext.Current?.Post(_ => PrintController = printer, null);
+            base.OnEndPrint(e);
+        }
+
         protected override void OnPrintPage(PrintPageEventArgs e)
         {
             var g = e.Graphics;
             var bounds = e.MarginBounds;
+            // Mono places text on a printer's page in points whatever the page unit, so a printed page is drawn
+            // in points scaled to hundredths of an inch, like the preview; the fonts are set larger by that scale.
+            float grow = 1;
+            if (!PrintController.IsPreview) { g.PageUnit = GraphicsUnit.Point; g.ScaleTransform(0.72f, 0.72f); grow = 1 / 0.72f; }
             if (pages == null)
             {
                 scale = Math.Min(1, bounds.Width / Math.Max(1, sheet.TotalWidth));
                 pages = sheet.Pages(bounds.Height - HeaderHeight - FooterHeight, scale);
+                // The page range is known once the pages are laid out; "Pages" prints only the chosen ones.
+                PrinterSettings.MaximumPage = pages.Count;
+                if (PrinterSettings.PrintRange == PrintRange.SomePages)
+                {
+                    last = Math.Min(PrinterSettings.ToPage, pages.Count);
+                    page = Math.Max(0, Math.Min(PrinterSettings.FromPage, last) - 1);
+                }
+                else PrinterSettings.ToPage = last = pages.Count;
             }
-            PrintText(g, HeaderPrintStyleInfo, new Rectangle(bounds.Left, bounds.Top, bounds.Width, HeaderHeight));
-            PrintText(g, FooterPrintStyleInfo, new Rectangle(bounds.Left, bounds.Bottom - FooterHeight, bounds.Width, FooterHeight));
+            PrintText(g, HeaderPrintStyleInfo, new Rectangle(bounds.Left, bounds.Top, bounds.Width, HeaderHeight), grow);
+            PrintText(g, FooterPrintStyleInfo, new Rectangle(bounds.Left, bounds.Bottom - FooterHeight, bounds.Width, FooterHeight), grow);
             var fonts = new Dictionary<string, Font>();
             using (var pen = new Pen(Color.DarkGray))
                 sheet.DrawPage(pages[page].Item1, pages[page].Item2, bounds.Left, bounds.Top + HeaderHeight, scale,
@@ -374,21 +395,21 @@ namespace Syncfusion.GridHelperClasses
                         if (text.Length == 0) return;
                         var f = style.Font;
                         string key = f.Facename + f.Size + f.FontStyle;
-                        if (!fonts.TryGetValue(key, out var font)) fonts[key] = font = new Font(f.Facename, (float)Math.Max(4, f.Size * scale), f.FontStyle);
+                        if (!fonts.TryGetValue(key, out var font)) fonts[key] = font = new Font(f.Facename, (float)Math.Max(4, f.Size * scale) * grow, f.FontStyle);
                         DrawString(g, text, font, style, new RectangleF((float)x + 2, (float)y, (float)Math.Max(1, w - 4), (float)h));
                     },
                     (x, y, w, h) => g.DrawRectangle(pen, (float)x, (float)y, (float)w, (float)h));
             foreach (var font in fonts.Values) font.Dispose();
             page++;
-            e.HasMorePages = page < pages.Count;
+            e.HasMorePages = page < last;
             if (!e.HasMorePages) { page = 0; pages = null; }
             base.OnPrintPage(e);
         }
 
-        static void PrintText(Graphics g, GridStyleInfo style, Rectangle rect)
+        static void PrintText(Graphics g, GridStyleInfo style, Rectangle rect, float grow)
         {
             if (rect.Height <= 0 || style.Text.Length == 0) return;
-            using (var font = new Font(style.Font.Facename, style.Font.Size, style.Font.FontStyle))
+            using (var font = new Font(style.Font.Facename, style.Font.Size * grow, style.Font.FontStyle))
                 DrawString(g, style.Text, font, style, rect);
         }
 
