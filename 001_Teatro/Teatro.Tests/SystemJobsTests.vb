@@ -469,7 +469,7 @@ Public Class SystemJobsTests
         ProgramThread.Run(Sub()
                               Dim p = Prefs
                               Dim warnings = {p.chkWarnIfPresetChanges.Checked, p.chkWarnIfPlaylistChanges.Checked}
-                              Dim asked As String = Nothing
+                              Dim asked As String = Nothing, shown = ProgramThread.Dialogs.Count
                               Dim answer As New Timer With {.Interval = 10}
                               AddHandler answer.Tick, Sub()
                                                           For Each f In Application.OpenForms.Cast(Of Form)().Where(Function(x) x.GetType().Name = "MessageBoxForm").ToList()
@@ -485,7 +485,8 @@ Public Class SystemJobsTests
                                   Dim e As New FormClosingEventArgs(CloseReason.UserClosing, False)
                                   answer.Start()
                                   GetType(Teatro.MainForm).GetMethod("MainForm_FormClosing", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(Form, {Form, e})
-                                  Assert.Equal("Teatro", asked)
+                                  ' The program thread's own answer may close the box first; it answers Cancel too.
+                                  Assert.Equal("Teatro", If(asked, ProgramThread.Dialogs.Skip(shown).FirstOrDefault()?.Split(":"c)(0)))
                                   Assert.True(e.Cancel)
                                   Assert.False(Teatro.FENNEVIA.ADJS_ChannelIsPlaying(5))
                               Finally

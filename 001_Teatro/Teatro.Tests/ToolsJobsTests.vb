@@ -15,7 +15,7 @@ Public Class ToolsJobsTests
         Return BitConverter.ToInt32(bytes, System.Text.Encoding.ASCII.GetString(bytes).IndexOf("data") + 4)
     End Function
 
-    ''' <summary>Answers the next showing of a file or folder dialog with OK (for a file dialog, with the given path).</summary>
+    ''' <summary>Answers the next showing of a file, folder or colour dialog with OK (for a file dialog, with the given path; for a colour dialog, with the named colour).</summary>
     Private Shared Sub AnswerDialog(dialog As CommonDialog, Optional answer As String = Nothing)
         Dim flags = BindingFlags.NonPublic Or BindingFlags.Instance
         Dim t As New Timer With {.Interval = 50}
@@ -26,6 +26,9 @@ Public Class ToolsJobsTests
                                If TypeOf dialog Is FileDialog Then
                                    CType(GetType(FileDialog).GetField("fileNameComboBox", flags).GetValue(dialog), ComboBox).Text = answer
                                    CType(GetType(FileDialog).GetField("openSaveButton", flags).GetValue(dialog), Button).PerformClick()
+                               ElseIf TypeOf dialog Is ColorDialog Then
+                                   CType(dialog, ColorDialog).Color = Color.FromName(answer)
+                                   CType(GetType(ColorDialog).GetField("okButton", flags).GetValue(dialog), Button).PerformClick()
                                Else
                                    CType(GetType(FolderBrowserDialog).GetField("okButton", flags).GetValue(dialog), Button).PerformClick()
                                End If
@@ -249,6 +252,45 @@ Public Class ToolsJobsTests
                                   grid.Cols.Size(pan) = keptWidth
                                   Teatro.SfGridWrite.Set_Fixed_Colums(keptFixed)
                                   Teatro.Main.LoadedLayoutFile = keptFile
+                              End Try
+                          End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub GridLayoutSavedWithABoldItalicGridFontOpensWithIt()
+        ProgramThread.Start()
+        ProgramThread.Run(Sub()
+                              Dim style = Teatro.SfGridSetup.SfGridGlobalGridStyle, kept = Teatro.Main.LoadedLayoutFile
+                              Dim file = Folder & "\fonts.tvw"
+                              Try
+                                  style.Font.Facename = "DejaVu Serif"
+                                  style.Font.Size = 12
+                                  style.Font.FontStyle = FontStyle.Bold Or FontStyle.Italic
+                                  Teatro.SfGridSetup.Change_Global_Grid_Font(style)
+                                  Teatro.File_ReadWrite.Save_ChannelGrid_Layout(file)
+                                  Teatro.SfGridSetup.Reset_All_Column_Styles()
+                                  Teatro.File_ReadWrite.Open_ChannelGrid_Layout(file)
+                                  ' MTC Stop is the last section of the file.
+                                  Dim font = Form.SfGrid(1, Teatro.SfGridWrite.SfG_MTCStop).Font
+                                  Assert.Equal({"DejaVu Serif", "12", "Bold, Italic"}, {font.Facename, CStr(font.Size), font.FontStyle.ToString()})
+                              Finally
+                                  Teatro.SfGridSetup.Reset_All_Column_Styles()
+                                  Teatro.Main.LoadedLayoutFile = kept
+                              End Try
+                          End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub AlternatingRowColourChosenInTheColourDialogColoursTheEvenRows()
+        ProgramThread.Start()
+        ProgramThread.Run(Sub()
+                              Dim info = Teatro.SfGridWrite.SfG_Info
+                              Try
+                                  AnswerDialog(Teatro.Main.ColorDialog, "Crimson")
+                                  Teatro.MainMenus.Menu_AlternatingRowColor(Nothing, Nothing)
+                                  Assert.Equal({Color.GhostWhite, Color.Crimson, Color.Crimson}, {Form.SfGrid(1, info).BackColor, Form.SfGrid(2, info).BackColor, Teatro.SfGridSetup.SfGrid_SoundlistArray(2).BackColor})
+                              Finally
+                                  Teatro.SfGridSetup.Set_Global_Color("Alternating Row", Color.GhostWhite)
                               End Try
                           End Sub)
     End Sub

@@ -80,12 +80,12 @@ Module File_ReadWrite
         ' Int truncates the point size, so 9.75 is stored as 9. A layout reloaded from this file
         ' can lose fractional sizes.
         sw.WriteLine(Int(SfGridColumnHeaderStyle.Font.Size).ToString)
-        sw.WriteLine(SfGridColumnHeaderStyle.Font.FontStyle.ToString)
+        sw.WriteLine(CInt(SfGridColumnHeaderStyle.Font.FontStyle).ToString)
 
         sw.WriteLine("~ [Global Row Header Style]")
         sw.WriteLine(SfGridRowHeaderStyle.Font.Facename)
         sw.WriteLine(Int(SfGridRowHeaderStyle.Font.Size).ToString)
-        sw.WriteLine(SfGridRowHeaderStyle.Font.FontStyle.ToString)
+        sw.WriteLine(CInt(SfGridRowHeaderStyle.Font.FontStyle).ToString)
 
         'Define local grid column style
 
@@ -94,17 +94,17 @@ Module File_ReadWrite
         sw.WriteLine("~ [Local Column Style - Key]")
         sw.WriteLine(MainForm.SfGrid(1, SfG_Key).Font.Facename)
         sw.WriteLine(Int(MainForm.SfGrid(1, SfG_Key).Font.Size).ToString)
-        sw.WriteLine(MainForm.SfGrid(1, SfG_Key).Font.FontStyle.ToString)
+        sw.WriteLine(CInt(MainForm.SfGrid(1, SfG_Key).Font.FontStyle).ToString)
 
         sw.WriteLine("~ [Local Column Style - Status]")
         sw.WriteLine(MainForm.SfGrid(1, SfG_Status).Font.Facename)
         sw.WriteLine(Int(MainForm.SfGrid(1, SfG_Status).Font.Size).ToString)
-        sw.WriteLine(MainForm.SfGrid(1, SfG_Status).Font.FontStyle.ToString)
+        sw.WriteLine(CInt(MainForm.SfGrid(1, SfG_Status).Font.FontStyle).ToString)
 
         sw.WriteLine("~ [Local Column Style - Info]")
         sw.WriteLine(MainForm.SfGrid(1, SfG_Info).Font.Facename)
         sw.WriteLine(Int(MainForm.SfGrid(1, SfG_Info).Font.Size).ToString)
-        sw.WriteLine(MainForm.SfGrid(1, SfG_Info).Font.FontStyle.ToString)
+        sw.WriteLine(CInt(MainForm.SfGrid(1, SfG_Info).Font.FontStyle).ToString)
 
         Dim ChannelStateFont As Font
 
@@ -139,139 +139,139 @@ Module File_ReadWrite
         sw.WriteLine("~ [Local Column Style - Progress]")
         sw.WriteLine(ChannelStateFont.Name)
         sw.WriteLine(Int(ChannelStateFont.Size).ToString)
-        sw.WriteLine(ChannelStateFont.Style.ToString)
+        sw.WriteLine(CInt(ChannelStateFont.Style).ToString)
 
         sw.WriteLine("~ [Local Column Style - Sound]")
         sw.WriteLine(MainForm.SfGrid(1, SfG_Sound).Font.Facename)
         sw.WriteLine(Int(MainForm.SfGrid(1, SfG_Sound).Font.Size).ToString)
-        sw.WriteLine(MainForm.SfGrid(1, SfG_Sound).Font.FontStyle.ToString)
+        sw.WriteLine(CInt(MainForm.SfGrid(1, SfG_Sound).Font.FontStyle).ToString)
 
         sw.WriteLine("~ [Local Column Style - Soundlist]")
         ' The soundlist font comes from SfGrid_SoundlistArray(1), not from a grid cell, so it uses
         ' Name and Style rather than Facename and FontStyle.
         sw.WriteLine(SfGrid_SoundlistArray(1).Font.Name)
         sw.WriteLine(Int(SfGrid_SoundlistArray(1).Font.Size).ToString)
-        sw.WriteLine(SfGrid_SoundlistArray(1).Font.Style.ToString)
+        sw.WriteLine(CInt(SfGrid_SoundlistArray(1).Font.Style).ToString)
 
         sw.WriteLine("~ [Local Column Style - Time]")
         sw.WriteLine(MainForm.SfGrid(1, SfG_Time).Font.Facename)
         sw.WriteLine(Int(MainForm.SfGrid(1, SfG_Time).Font.Size).ToString)
-        sw.WriteLine(MainForm.SfGrid(1, SfG_Time).Font.FontStyle.ToString)
+        sw.WriteLine(CInt(MainForm.SfGrid(1, SfG_Time).Font.FontStyle).ToString)
 
         sw.WriteLine("~ [Local Column Style - Countdown]")
         sw.WriteLine(MainForm.SfGrid(1, SfG_Countdown).Font.Facename)
         sw.WriteLine(Int(MainForm.SfGrid(1, SfG_Countdown).Font.Size).ToString)
-        sw.WriteLine(MainForm.SfGrid(1, SfG_Countdown).Font.FontStyle.ToString)
+        sw.WriteLine(CInt(MainForm.SfGrid(1, SfG_Countdown).Font.FontStyle).ToString)
 
         sw.WriteLine("~ [Local Column Style - Length]")
         sw.WriteLine(MainForm.SfGrid(1, SfG_Length).Font.Facename)
         sw.WriteLine(Int(MainForm.SfGrid(1, SfG_Length).Font.Size).ToString)
-        sw.WriteLine(MainForm.SfGrid(1, SfG_Length).Font.FontStyle.ToString)
+        sw.WriteLine(CInt(MainForm.SfGrid(1, SfG_Length).Font.FontStyle).ToString)
 
         sw.WriteLine("~ [Local Column Style - Range Start]")
         sw.WriteLine(MainForm.SfGrid(1, SfG_RangeStart).Font.Facename)
         sw.WriteLine(Int(MainForm.SfGrid(1, SfG_RangeStart).Font.Size).ToString)
-        sw.WriteLine(MainForm.SfGrid(1, SfG_RangeStart).Font.FontStyle.ToString)
+        sw.WriteLine(CInt(MainForm.SfGrid(1, SfG_RangeStart).Font.FontStyle).ToString)
 
         sw.WriteLine("~ [Local Column Style - Range End]")
         sw.WriteLine(MainForm.SfGrid(1, SfG_RangeEnd).Font.Facename)
         sw.WriteLine(Int(MainForm.SfGrid(1, SfG_RangeEnd).Font.Size).ToString)
-        sw.WriteLine(MainForm.SfGrid(1, SfG_RangeEnd).Font.FontStyle.ToString)
+        sw.WriteLine(CInt(MainForm.SfGrid(1, SfG_RangeEnd).Font.FontStyle).ToString)
 
         sw.WriteLine("~ [Local Column Style - Fade In]")
         sw.WriteLine(MainForm.SfGrid(1, SfG_FadeIn).Font.Facename)
         sw.WriteLine(Int(MainForm.SfGrid(1, SfG_FadeIn).Font.Size).ToString)
-        sw.WriteLine(MainForm.SfGrid(1, SfG_FadeIn).Font.FontStyle.ToString)
+        sw.WriteLine(CInt(MainForm.SfGrid(1, SfG_FadeIn).Font.FontStyle).ToString)
 
         sw.WriteLine("~ [Local Column Style - Fade In Curve]")
         sw.WriteLine(MainForm.SfGrid(1, SfG_FadeInCurve).Font.Facename)
         sw.WriteLine(Int(MainForm.SfGrid(1, SfG_FadeInCurve).Font.Size).ToString)
-        sw.WriteLine(MainForm.SfGrid(1, SfG_FadeInCurve).Font.FontStyle.ToString)
+        sw.WriteLine(CInt(MainForm.SfGrid(1, SfG_FadeInCurve).Font.FontStyle).ToString)
 
         sw.WriteLine("~ [Local Column Style - Fade Out]")
         sw.WriteLine(MainForm.SfGrid(1, SfG_FadeOut).Font.Facename)
         sw.WriteLine(Int(MainForm.SfGrid(1, SfG_FadeOut).Font.Size).ToString)
-        sw.WriteLine(MainForm.SfGrid(1, SfG_FadeOut).Font.FontStyle.ToString)
+        sw.WriteLine(CInt(MainForm.SfGrid(1, SfG_FadeOut).Font.FontStyle).ToString)
 
         sw.WriteLine("~ [Local Column Style - Fade Out Curve]")
         sw.WriteLine(MainForm.SfGrid(1, SfG_FadeOutCurve).Font.Facename)
         sw.WriteLine(Int(MainForm.SfGrid(1, SfG_FadeOutCurve).Font.Size).ToString)
-        sw.WriteLine(MainForm.SfGrid(1, SfG_FadeOutCurve).Font.FontStyle.ToString)
+        sw.WriteLine(CInt(MainForm.SfGrid(1, SfG_FadeOutCurve).Font.FontStyle).ToString)
 
         sw.WriteLine("~ [Local Column Style - Output]")
         sw.WriteLine(MainForm.SfGrid(1, SfG_Output).Font.Facename)
         sw.WriteLine(Int(MainForm.SfGrid(1, SfG_Output).Font.Size).ToString)
-        sw.WriteLine(MainForm.SfGrid(1, SfG_Output).Font.FontStyle.ToString)
+        sw.WriteLine(CInt(MainForm.SfGrid(1, SfG_Output).Font.FontStyle).ToString)
 
         sw.WriteLine("~ [Local Column Style - Surround]")
         sw.WriteLine(MainForm.SfGrid(1, SfG_Surround).Font.Facename)
         sw.WriteLine(Int(MainForm.SfGrid(1, SfG_Surround).Font.Size).ToString)
-        sw.WriteLine(MainForm.SfGrid(1, SfG_Surround).Font.FontStyle.ToString)
+        sw.WriteLine(CInt(MainForm.SfGrid(1, SfG_Surround).Font.FontStyle).ToString)
 
         sw.WriteLine("~ [Local Column Style - Volume]")
         sw.WriteLine(MainForm.SfGrid(1, SfG_Volume).Font.Facename)
         sw.WriteLine(Int(MainForm.SfGrid(1, SfG_Volume).Font.Size).ToString)
-        sw.WriteLine(MainForm.SfGrid(1, SfG_Volume).Font.FontStyle.ToString)
+        sw.WriteLine(CInt(MainForm.SfGrid(1, SfG_Volume).Font.FontStyle).ToString)
 
         sw.WriteLine("~ [Local Column Style - Pan]")
         sw.WriteLine(MainForm.SfGrid(1, SfG_Pan).Font.Facename)
         sw.WriteLine(Int(MainForm.SfGrid(1, SfG_Pan).Font.Size).ToString)
-        sw.WriteLine(MainForm.SfGrid(1, SfG_Pan).Font.FontStyle.ToString)
+        sw.WriteLine(CInt(MainForm.SfGrid(1, SfG_Pan).Font.FontStyle).ToString)
 
         sw.WriteLine("~ [Local Column Style - Varispeed]")
         sw.WriteLine(MainForm.SfGrid(1, SfG_Varispeed).Font.Facename)
         sw.WriteLine(Int(MainForm.SfGrid(1, SfG_Varispeed).Font.Size).ToString)
-        sw.WriteLine(MainForm.SfGrid(1, SfG_Varispeed).Font.FontStyle.ToString)
+        sw.WriteLine(CInt(MainForm.SfGrid(1, SfG_Varispeed).Font.FontStyle).ToString)
 
         sw.WriteLine("~ [Local Column Style - Play Group]")
         sw.WriteLine(MainForm.SfGrid(1, SfG_PlayGroup).Font.Facename)
         sw.WriteLine(Int(MainForm.SfGrid(1, SfG_PlayGroup).Font.Size).ToString)
-        sw.WriteLine(MainForm.SfGrid(1, SfG_PlayGroup).Font.FontStyle.ToString)
+        sw.WriteLine(CInt(MainForm.SfGrid(1, SfG_PlayGroup).Font.FontStyle).ToString)
 
         sw.WriteLine("~ [Local Column Style - Stop Group]")
         sw.WriteLine(MainForm.SfGrid(1, SfG_StopGroup).Font.Facename)
         sw.WriteLine(Int(MainForm.SfGrid(1, SfG_StopGroup).Font.Size).ToString)
-        sw.WriteLine(MainForm.SfGrid(1, SfG_StopGroup).Font.FontStyle.ToString)
+        sw.WriteLine(CInt(MainForm.SfGrid(1, SfG_StopGroup).Font.FontStyle).ToString)
 
         sw.WriteLine("~ [Local Column Style - Midi In]")
         sw.WriteLine(MainForm.SfGrid(1, SfG_MidiIn).Font.Facename)
         sw.WriteLine(Int(MainForm.SfGrid(1, SfG_MidiIn).Font.Size).ToString)
-        sw.WriteLine(MainForm.SfGrid(1, SfG_MidiIn).Font.FontStyle.ToString)
+        sw.WriteLine(CInt(MainForm.SfGrid(1, SfG_MidiIn).Font.FontStyle).ToString)
 
         sw.WriteLine("~ [Local Column Style - Midi In Channel]")
         sw.WriteLine(MainForm.SfGrid(1, SfG_MidiInChannel).Font.Facename)
         sw.WriteLine(Int(MainForm.SfGrid(1, SfG_MidiInChannel).Font.Size).ToString)
-        sw.WriteLine(MainForm.SfGrid(1, SfG_MidiInChannel).Font.FontStyle.ToString)
+        sw.WriteLine(CInt(MainForm.SfGrid(1, SfG_MidiInChannel).Font.FontStyle).ToString)
 
         sw.WriteLine("~ [Local Column Style - Midi Out]")
         sw.WriteLine(MainForm.SfGrid(1, SfG_MidiOut).Font.Facename)
         sw.WriteLine(Int(MainForm.SfGrid(1, SfG_MidiOut).Font.Size).ToString)
-        sw.WriteLine(MainForm.SfGrid(1, SfG_MidiOut).Font.FontStyle.ToString)
+        sw.WriteLine(CInt(MainForm.SfGrid(1, SfG_MidiOut).Font.FontStyle).ToString)
 
         sw.WriteLine("~ [Local Column Style - Midi Out Channel]")
         sw.WriteLine(MainForm.SfGrid(1, SfG_MidiOutChannel).Font.Facename)
         sw.WriteLine(Int(MainForm.SfGrid(1, SfG_MidiOutChannel).Font.Size).ToString)
-        sw.WriteLine(MainForm.SfGrid(1, SfG_MidiOutChannel).Font.FontStyle.ToString)
+        sw.WriteLine(CInt(MainForm.SfGrid(1, SfG_MidiOutChannel).Font.FontStyle).ToString)
 
         sw.WriteLine("~ [Local Column Style - GPIO In]")
         sw.WriteLine(MainForm.SfGrid(1, SfG_GPIOIn).Font.Facename)
         sw.WriteLine(Int(MainForm.SfGrid(1, SfG_GPIOIn).Font.Size).ToString)
-        sw.WriteLine(MainForm.SfGrid(1, SfG_GPIOIn).Font.FontStyle.ToString)
+        sw.WriteLine(CInt(MainForm.SfGrid(1, SfG_GPIOIn).Font.FontStyle).ToString)
 
         sw.WriteLine("~ [Local Column Style - GPIO Out]")
         sw.WriteLine(MainForm.SfGrid(1, SfG_GPIOOut).Font.Facename)
         sw.WriteLine(Int(MainForm.SfGrid(1, SfG_GPIOOut).Font.Size).ToString)
-        sw.WriteLine(MainForm.SfGrid(1, SfG_GPIOOut).Font.FontStyle.ToString)
+        sw.WriteLine(CInt(MainForm.SfGrid(1, SfG_GPIOOut).Font.FontStyle).ToString)
 
         sw.WriteLine("~ [Local Column Style - MTC Start]")
         sw.WriteLine(MainForm.SfGrid(1, SfG_MTCStart).Font.Facename)
         sw.WriteLine(Int(MainForm.SfGrid(1, SfG_MTCStart).Font.Size).ToString)
-        sw.WriteLine(MainForm.SfGrid(1, SfG_MTCStart).Font.FontStyle.ToString)
+        sw.WriteLine(CInt(MainForm.SfGrid(1, SfG_MTCStart).Font.FontStyle).ToString)
 
         sw.WriteLine("~ [Local Column Style - MTC Stop]")
         sw.WriteLine(MainForm.SfGrid(1, SfG_MTCStop).Font.Facename)
         sw.WriteLine(Int(MainForm.SfGrid(1, SfG_MTCStop).Font.Size).ToString)
-        sw.WriteLine(MainForm.SfGrid(1, SfG_MTCStop).Font.FontStyle.ToString)
+        sw.WriteLine(CInt(MainForm.SfGrid(1, SfG_MTCStop).Font.FontStyle).ToString)
 
         'End Local Column Styles
 

@@ -1144,27 +1144,27 @@ ErrorHandler:       'General error handler
   End Sub
 
   Public Sub Menu_GridFontColor(ByVal sender As Object, ByVal e As System.EventArgs)
-
+    SfGridSetup.Change_Global_Color_Dialog("Grid Font")
   End Sub
 
   Public Sub Menu_RowColor(ByVal sender As Object, ByVal e As System.EventArgs)
-
+    SfGridSetup.Change_Global_Color_Dialog("Row")
   End Sub
 
   Public Sub Menu_AlternatingRowColor(ByVal sender As Object, ByVal e As System.EventArgs)
-
+    SfGridSetup.Change_Global_Color_Dialog("Alternating Row")
   End Sub
 
   Public Sub Menu_GridBorderColor(ByVal sender As Object, ByVal e As System.EventArgs)
-
+    SfGridSetup.Change_Global_Color_Dialog("Grid Border")
   End Sub
 
   Public Sub Menu_ChannelSelectionColor(ByVal sender As Object, ByVal e As System.EventArgs)
-
+    SfGridSetup.Change_Global_Color_Dialog("Channel Selection")
   End Sub
 
   Public Sub Menu_RowHighlightColor(ByVal sender As Object, ByVal e As System.EventArgs)
-
+    SfGridSetup.Change_Global_Color_Dialog("Row Highlight")
   End Sub
 
 
@@ -1173,11 +1173,11 @@ ErrorHandler:       'General error handler
   End Sub
 
   Public Sub Menu_ColumnHeaderFontColor(ByVal sender As Object, ByVal e As System.EventArgs)
-
+    SfGridSetup.Change_Global_Color_Dialog("Column Header Font")
   End Sub
 
   Public Sub Menu_ColumnHeaderBackColor(ByVal sender As Object, ByVal e As System.EventArgs)
-
+    SfGridSetup.Change_Global_Color_Dialog("Column Header Back")
   End Sub
 
 
@@ -1186,11 +1186,11 @@ ErrorHandler:       'General error handler
   End Sub
 
   Public Sub Menu_RowHeaderFontColor(ByVal sender As Object, ByVal e As System.EventArgs)
-
+    SfGridSetup.Change_Global_Color_Dialog("Row Header Font")
   End Sub
 
   Public Sub Menu_RowHeaderBackColor(ByVal sender As Object, ByVal e As System.EventArgs)
-
+    SfGridSetup.Change_Global_Color_Dialog("Row Header Back")
   End Sub
 
   Public Sub Menu_GlobalStyleReset(ByVal sender As Object, ByVal e As System.EventArgs)
@@ -1198,7 +1198,7 @@ ErrorHandler:       'General error handler
   End Sub
 
   Public Sub Menu_GridBackgroundColor(ByVal sender As Object, ByVal e As System.EventArgs)
-
+    SfGridSetup.Change_Global_Color_Dialog("Grid Background")
   End Sub
 
   Public Sub SfGridContextMenu_ColumnSetup(ByVal sender As Object, ByVal e As System.EventArgs)

@@ -68,10 +68,12 @@ Module SfGridSetup
     Public T4_GrayBlue As Color = Color.FromArgb(212, 219, 228)
     Public T4_HighlightColor As Color = Color.FromArgb(176, 196, 222)
     Public T4_HighlightBrush As Brush = New SolidBrush(Color.FromArgb(255, 176, 196, 222))
+    Public T4_ChannelSelectionColor As Color = Color.SlateGray
 
     ' Visual Styles
     ' ------------------------------------------------------------------------------------
     Public T5_GridDefaultBackColor As Color = Color.GhostWhite
+    Public T5_GridAlternatingBackColor As Color = Color.GhostWhite
     Public T5_GridBorderColor As Color = Color.DarkGray
     Public T5_HeaderBorderColor As Color = Color.DarkGray
 
@@ -1100,8 +1102,8 @@ Module SfGridSetup
 
         Update_Status_Cells_After_Font_Change()
 
-        ' SfGridGlobalGridStyle sets TextColor to black, which also turns the missing-sound cells
-        ' black. Update_Sound_Cells_After_Font_Change has to follow so the red colour is restored
+        ' SfGridGlobalGridStyle sets the grid font colour, which also reaches the missing-sound
+        ' cells. Update_Sound_Cells_After_Font_Change has to follow so the red colour is restored
         ' from the "(?)" text.
         MainForm.SfGrid.ChangeCells(GridRangeInfo.Cells(1, SfG_Sound, MainForm.SfGrid.RowCount, SfG_Sound), SfGridGlobalGridStyle)
         Update_Sound_Cells_After_Font_Change()
@@ -1112,6 +1114,7 @@ Module SfGridSetup
                 ' reaches them. Each one gets its own Font built from the style argument. Both
                 ' callers shown pass SfGridGlobalGridStyle, the object used for the ranges above.
                 .Font = New System.Drawing.Font(style.Font.Facename, style.Font.Size, style.Font.FontStyle)
+                .ForeColor = style.TextColor
             End With
         Next
 
@@ -1189,8 +1192,126 @@ L0:
     End Sub
 
     ''' <summary>
-    ''' Resets cell, progress-bar, column-header and row-header fonts to Segoe UI 9 regular after a
-    ''' confirmation.
+    ''' Shows the colour dialog with the current colour of the grid part named as in
+    ''' Set_Global_Color and applies the chosen colour. Cancel changes nothing.
+    ''' </summary>
+    Public Sub Change_Global_Color_Dialog(ByVal part As String)
+
+        ColorDialog.AllowFullOpen = True
+        ColorDialog.AnyColor = True
+        ColorDialog.FullOpen = True
+
+        Select Case part
+            Case "Grid Font" : ColorDialog.Color = SfGridGlobalGridStyle.TextColor
+            Case "Row" : ColorDialog.Color = T5_GridDefaultBackColor
+            Case "Alternating Row" : ColorDialog.Color = T5_GridAlternatingBackColor
+            Case "Grid Border" : ColorDialog.Color = T5_GridBorderColor
+            Case "Column Header Font" : ColorDialog.Color = SfGridColumnHeaderStyle.TextColor
+            Case "Column Header Back" : ColorDialog.Color = MainForm.SfGrid.BaseStylesMap("Column Header").StyleInfo.BackColor
+            Case "Row Header Font" : ColorDialog.Color = SfGridRowHeaderStyle.TextColor
+            Case "Row Header Back" : ColorDialog.Color = MainForm.SfGrid.BaseStylesMap("Row Header").StyleInfo.BackColor
+            Case "Row Highlight" : ColorDialog.Color = T4_HighlightColor
+            Case "Channel Selection" : ColorDialog.Color = T4_ChannelSelectionColor
+            Case "Grid Background" : ColorDialog.Color = MainForm.SfGrid.Properties.BackgroundColor
+        End Select
+
+        If ColorDialog.ShowDialog() = DialogResult.Cancel Then
+
+            Return
+
+        End If
+
+        Set_Global_Color(part, ColorDialog.Color)
+
+    End Sub
+
+    ''' <summary>
+    ''' Colours one part of the grid: the cell text ("Grid Font"), the odd and even channel rows
+    ''' ("Row", "Alternating Row"), the grid lines, the column and row header text and back, the
+    ''' highlighted soundlist entry, the selected channel's row header or the area outside the cells.
+    ''' </summary>
+    Public Sub Set_Global_Color(ByVal part As String, ByVal newcolor As Color)
+
+        MainForm.SfGrid.BeginUpdate()
+
+        Select Case part
+
+            Case "Grid Font"
+
+                SfGridGlobalGridStyle.TextColor = newcolor
+                Change_Global_Grid_Font(SfGridGlobalGridStyle)
+
+            Case "Row", "Alternating Row"
+
+                If part = "Row" Then T5_GridDefaultBackColor = newcolor Else T5_GridAlternatingBackColor = newcolor
+                MainForm.SfGrid.BaseStylesMap("Standard").StyleInfo.BackColor = T5_GridDefaultBackColor
+
+                ' Odd rows take the row colour and even rows the alternating one, the hosted
+                ' soundlists included.
+                Dim SfG_Temp_RowStyle As New GridStyleInfo
+                For a As Integer = 1 To 64
+                    SfG_Temp_RowStyle.BackColor = If(a Mod 2 = 0, T5_GridAlternatingBackColor, T5_GridDefaultBackColor)
+                    MainForm.SfGrid.ChangeCells(GridRangeInfo.Cells(a, 1, a, MainForm.SfGrid.ColCount), SfG_Temp_RowStyle)
+                    SfGrid_SoundlistArray(a).BackColor = SfG_Temp_RowStyle.BackColor
+                Next
+                ' The status cells take their back colour from their status again.
+                Update_Status_Cells_After_Font_Change()
+
+            Case "Grid Border"
+
+                T5_GridBorderColor = newcolor
+                MainForm.SfGrid.Properties.ResizingCellsLinesColor = T5_GridBorderColor
+                MainForm.SfGrid.Properties.FixedLinesColor = T5_GridBorderColor
+                MainForm.SfGrid.GridLineColor = T5_GridBorderColor
+
+            Case "Column Header Font"
+
+                SfGridColumnHeaderStyle.TextColor = newcolor
+                MainForm.SfGrid.ChangeCells(GridRangeInfo.Cells(0, 0, 0, MainForm.SfGrid.ColCount), SfGridColumnHeaderStyle)
+
+            Case "Column Header Back"
+
+                ' The corner cell takes the "Header" style.
+                MainForm.SfGrid.BaseStylesMap("Header").StyleInfo.BackColor = newcolor
+                MainForm.SfGrid.BaseStylesMap("Column Header").StyleInfo.BackColor = newcolor
+
+            Case "Row Header Font", "Row Header Back", "Channel Selection"
+
+                If part = "Row Header Font" Then SfGridRowHeaderStyle.TextColor = newcolor
+                If part = "Row Header Back" Then MainForm.SfGrid.BaseStylesMap("Row Header").StyleInfo.BackColor = newcolor
+                If part = "Channel Selection" Then T4_ChannelSelectionColor = newcolor
+
+                ' The row headers are painted again in these colours, with the selected channel or
+                ' channel range marked.
+                If SfGrid_RangeIsActive Then
+                    SfGrid_Mark_Grid_Range(SfGrid_EditSelectionStart, SfGrid_EditSelectionEnd)
+                Else
+                    SfGrid_Remove_Grid_Range_Mark()
+                    SfGrid_Mark_Channel(SfGrid_Previous_Row_Selection)
+                End If
+
+            Case "Row Highlight"
+
+                T4_HighlightColor = newcolor
+                T4_HighlightBrush = New SolidBrush(newcolor)
+                For a As Integer = 1 To 64
+                    SfGrid_SoundlistArray(a).Invalidate()
+                Next
+
+            Case "Grid Background"
+
+                MainForm.SfGrid.Properties.BackgroundColor = newcolor
+
+        End Select
+
+        MainForm.SfGrid.EndUpdate()
+        MainForm.SfGrid.Refresh()
+
+    End Sub
+
+    ''' <summary>
+    ''' Resets cell, progress-bar, column-header and row-header fonts to Segoe UI 9 regular and the
+    ''' grid colours to those Setup_Grid starts with, after a confirmation.
     ''' </summary>
     Public Sub Reset_Global_Font_Styles()
 
@@ -1214,6 +1335,7 @@ L0:
             SfGridGlobalGridStyle.Font.Facename = "Segoe UI"
             SfGridGlobalGridStyle.Font.Size = 9
             SfGridGlobalGridStyle.Font.FontStyle = System.Drawing.FontStyle.Regular
+            SfGridGlobalGridStyle.TextColor = Color.Black
 
             Change_Global_Grid_Font(SfGridGlobalGridStyle)
             ' The progress-bar font belongs to no grid style and is reset separately.
@@ -1222,12 +1344,23 @@ L0:
             SfGridColumnHeaderStyle.Font.Facename = "Segoe UI"
             SfGridColumnHeaderStyle.Font.Size = 9
             SfGridColumnHeaderStyle.Font.FontStyle = System.Drawing.FontStyle.Regular
+            SfGridColumnHeaderStyle.TextColor = Color.Black
             MainForm.SfGrid.ChangeCells(GridRangeInfo.Cells(0, 0, 0, MainForm.SfGrid.ColCount), SfGridColumnHeaderStyle)
 
             SfGridRowHeaderStyle.Font.Facename = "Segoe UI"
             SfGridRowHeaderStyle.Font.Size = 9
             SfGridRowHeaderStyle.Font.FontStyle = System.Drawing.FontStyle.Regular
+            SfGridRowHeaderStyle.TextColor = Color.Black
             MainForm.SfGrid.ChangeCells(GridRangeInfo.Cells(1, 0, MainForm.SfGrid.RowCount, 0), SfGridRowHeaderStyle)
+
+            Set_Global_Color("Row", Color.GhostWhite)
+            Set_Global_Color("Alternating Row", Color.GhostWhite)
+            Set_Global_Color("Grid Border", Color.DarkGray)
+            Set_Global_Color("Column Header Back", T4_GrayBlue)
+            Set_Global_Color("Row Header Back", T4_GrayBlue)
+            Set_Global_Color("Channel Selection", Color.SlateGray)
+            Set_Global_Color("Row Highlight", Color.FromArgb(176, 196, 222))
+            Set_Global_Color("Grid Background", SystemColors.Window)
 
         End If
 
@@ -1357,12 +1490,12 @@ L1:
         ' after font change and also at channel recall
 
         For a As Short = 1 To 64
-            ' Sound names containing "(?)" are shown in red and all others in black. The same
-            ' routine runs after a channel recall.
+            ' Sound names containing "(?)" are shown in red and all others in the grid font colour.
+            ' The same routine runs after a channel recall.
             If (MainForm.SfGrid(a, SfG_Sound).Text.Contains("(?)")) Then
                 MainForm.SfGrid(a, SfG_Sound).TextColor = Color.Red
             Else
-                MainForm.SfGrid(a, SfG_Sound).TextColor = Color.Black
+                MainForm.SfGrid(a, SfG_Sound).TextColor = SfGridGlobalGridStyle.TextColor
             End If
         Next
 

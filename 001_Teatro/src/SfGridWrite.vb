@@ -341,16 +341,16 @@ Module SfGridWrite
                 If Preferences.chkShowStatusOnRowheader.Checked Then
                     If SfGrid_RangeIsActive Then
                         If channel >= SfGrid_EditSelectionStart And channel <= SfGrid_EditSelectionEnd Then
-                            MainForm.SfGrid(channel, SfG_Channelnumber).BackColor = Color.SlateGray
+                            MainForm.SfGrid(channel, SfG_Channelnumber).BackColor = T4_ChannelSelectionColor
                             MainForm.SfGrid(channel, SfG_Channelnumber).TextColor = Color.White
                         End If
                     Else
                         If channel = SelectedChannel Then
-                            MainForm.SfGrid(channel, SfG_Channelnumber).BackColor = Color.SlateGray
+                            MainForm.SfGrid(channel, SfG_Channelnumber).BackColor = T4_ChannelSelectionColor
                             MainForm.SfGrid(channel, SfG_Channelnumber).TextColor = Color.White
                         Else
-                            MainForm.SfGrid(channel, SfG_Channelnumber).BackColor = T4_GrayBlue
-                            MainForm.SfGrid(channel, SfG_Channelnumber).TextColor = Color.Black
+                            MainForm.SfGrid(channel, SfG_Channelnumber).BackColor = MainForm.SfGrid.BaseStylesMap("Row Header").StyleInfo.BackColor
+                            MainForm.SfGrid(channel, SfG_Channelnumber).TextColor = SfGridRowHeaderStyle.TextColor
                         End If
                     End If
 
@@ -376,16 +376,16 @@ Module SfGridWrite
                 If Preferences.chkShowStatusOnRowheader.Checked Then
                     If SfGrid_RangeIsActive Then
                         If channel >= SfGrid_EditSelectionStart And channel <= SfGrid_EditSelectionEnd Then
-                            MainForm.SfGrid(channel, SfG_Channelnumber).BackColor = Color.SlateGray
+                            MainForm.SfGrid(channel, SfG_Channelnumber).BackColor = T4_ChannelSelectionColor
                             MainForm.SfGrid(channel, SfG_Channelnumber).TextColor = Color.White
                         End If
                     Else
                         If channel = SelectedChannel Then
-                            MainForm.SfGrid(channel, SfG_Channelnumber).BackColor = Color.SlateGray
+                            MainForm.SfGrid(channel, SfG_Channelnumber).BackColor = T4_ChannelSelectionColor
                             MainForm.SfGrid(channel, SfG_Channelnumber).TextColor = Color.White
                         Else
-                            MainForm.SfGrid(channel, SfG_Channelnumber).BackColor = T4_GrayBlue
-                            MainForm.SfGrid(channel, SfG_Channelnumber).TextColor = Color.Black
+                            MainForm.SfGrid(channel, SfG_Channelnumber).BackColor = MainForm.SfGrid.BaseStylesMap("Row Header").StyleInfo.BackColor
+                            MainForm.SfGrid(channel, SfG_Channelnumber).TextColor = SfGridRowHeaderStyle.TextColor
                         End If
                     End If
 
@@ -914,12 +914,12 @@ Module SfGridWrite
 
         ' Reset the previous selected grid row to the default background colour
         '
-        MainForm.SfGrid(SfGrid_Previous_Row_Selection, 0).BackColor = T4_GrayBlue
-        MainForm.SfGrid(SfGrid_Previous_Row_Selection, 0).TextColor = System.Drawing.Color.Black
+        MainForm.SfGrid(SfGrid_Previous_Row_Selection, 0).BackColor = MainForm.SfGrid.BaseStylesMap("Row Header").StyleInfo.BackColor
+        MainForm.SfGrid(SfGrid_Previous_Row_Selection, 0).TextColor = SfGridRowHeaderStyle.TextColor
         '
         ' Then color the new selected row grid cells
         '
-        MainForm.SfGrid(channel, 0).BackColor = Color.SlateGray
+        MainForm.SfGrid(channel, 0).BackColor = T4_ChannelSelectionColor
         MainForm.SfGrid(channel, 0).TextColor = Color.White
 
         ' Always memorize last row selection
@@ -939,8 +939,8 @@ Module SfGridWrite
         '
         Dim style As New GridStyleInfo
         With style
-            .BackColor = T4_GrayBlue
-            .TextColor = Color.Black
+            .BackColor = MainForm.SfGrid.BaseStylesMap("Row Header").StyleInfo.BackColor
+            .TextColor = SfGridRowHeaderStyle.TextColor
         End With
         ' Resets column 0 of all 64 rows first, so a smaller new range does not leave rows of an
         ' older range highlighted. The same style object is then reused for the new colors.
@@ -949,7 +949,7 @@ Module SfGridWrite
         ' Color new cell selection
         '
         With style
-            .BackColor = Color.SlateGray
+            .BackColor = T4_ChannelSelectionColor
             .TextColor = Color.White
         End With
         MainForm.SfGrid.ChangeCells(GridRangeInfo.Cells(from_row, 0, to_row, 0), style)
@@ -969,8 +969,8 @@ Module SfGridWrite
         '
         Dim style As New GridStyleInfo
         With style
-            .BackColor = T4_GrayBlue
-            .TextColor = Color.Black
+            .BackColor = MainForm.SfGrid.BaseStylesMap("Row Header").StyleInfo.BackColor
+            .TextColor = SfGridRowHeaderStyle.TextColor
         End With
         MainForm.SfGrid.ChangeCells(GridRangeInfo.Cells(1, 0, 64, 0), style)
         MainForm.SfGrid.RefreshRange(GridRangeInfo.Cells(1, 0, 64, 0))

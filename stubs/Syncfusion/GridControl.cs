@@ -369,7 +369,7 @@ namespace Syncfusion.Windows.Forms.Grid
             UpdateScrollBars();
             var g = e.Graphics;
             var area = CellArea;
-            g.Clear(BackColor);
+            g.Clear(Properties.BackgroundColor);
             int fixedW = FixedWidth, headH = RowHeight(0);
             var covered = CoveredRanges.Ranges;
             for (int pass = 0; pass < 4; pass++)

@@ -24,12 +24,15 @@ namespace Syncfusion.Windows.Forms.Grid
         readonly GridControlBase grid;
         Color gridLineColor = Color.FromArgb(208, 215, 229);
         bool rowHeaders = true;
+        Color background;
         internal GridProperties(GridControlBase grid) { this.grid = grid; }
         public bool Buttons3D { get; set; } = true;
         public Color FixedLinesColor { get; set; } = Color.DarkGray;
         public Color ResizingCellsLinesColor { get; set; } = Color.DarkGray;
         public Color GridLineColor { get => gridLineColor; set { gridLineColor = value; grid.Invalidate(); } }
         public bool RowHeaders { get => rowHeaders; set { rowHeaders = value; grid.Invalidate(); } }
+        /// <summary>The colour of the area no cell covers; until set, the control's BackColor.</summary>
+        public Color BackgroundColor { get => background.IsEmpty ? grid.BackColor : background; set { background = value; grid.Invalidate(); } }
     }
 
     public class GridModelOptions
@@ -199,10 +202,10 @@ namespace Syncfusion.Windows.Forms.Grid
         public GridComboBoxListBoxPart ListBoxPart { get; }
     }
 
-    /// <summary>The look of the progress-bar cells; its font is the one they draw their text in.</summary>
+    /// <summary>The look of the progress-bar cells; its font (at first a control's default font) is the one they draw their text in.</summary>
     public class GridProgressBar
     {
-        public Font Font { get; set; }
+        public Font Font { get; set; } = Control.DefaultFont;
     }
 
     public class GridProgressBarCellRenderer : GridCellRendererBase
