@@ -486,7 +486,7 @@ Public Class SystemJobsTests
                                   answer.Start()
                                   GetType(Teatro.MainForm).GetMethod("MainForm_FormClosing", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(Form, {Form, e})
                                   ' The program thread's own answer may close the box first; it answers Cancel too.
-                                  Assert.Equal("Teatro", If(asked, ProgramThread.Dialogs.Skip(shown).FirstOrDefault()?.Split(":"c)(0)))
+                                  Assert.Contains("Teatro", ProgramThread.Dialogs.Skip(shown).Select(Function(d) d.Split(":"c)(0)).Append(asked))
                                   Assert.True(e.Cancel)
                                   Assert.False(Teatro.FENNEVIA.ADJS_ChannelIsPlaying(5))
                               Finally

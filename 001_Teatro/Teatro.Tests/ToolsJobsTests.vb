@@ -287,7 +287,7 @@ Public Class ToolsJobsTests
                               Dim info = Teatro.SfGridWrite.SfG_Info
                               Try
                                   AnswerDialog(Teatro.Main.ColorDialog, "Crimson")
-                                  Teatro.MainMenus.Menu_AlternatingRowColor(Nothing, Nothing)
+                                  Form.mnuAlternatingRowColor.PerformClick()
                                   Assert.Equal({Color.GhostWhite, Color.Crimson, Color.Crimson}, {Form.SfGrid(1, info).BackColor, Form.SfGrid(2, info).BackColor, Teatro.SfGridSetup.SfGrid_SoundlistArray(2).BackColor})
                               Finally
                                   Teatro.SfGridSetup.Set_Global_Color("Alternating Row", Color.GhostWhite)

@@ -320,6 +320,17 @@ Partial Public Class MainForm
     AddHandler mnuGridFont.Click, AddressOf MainMenus.Menu_GridFont
     AddHandler mnuColumnHeaderFont.Click, AddressOf MainMenus.Menu_ColumnHeaderFont
     AddHandler mnuRowHeaderFont.Click, AddressOf MainMenus.Menu_RowHeaderFont
+    AddHandler mnuGridFontColor.Click, AddressOf MainMenus.Menu_GridFontColor
+    AddHandler mnuRowColor.Click, AddressOf MainMenus.Menu_RowColor
+    AddHandler mnuAlternatingRowColor.Click, AddressOf MainMenus.Menu_AlternatingRowColor
+    AddHandler mnuGridBorderColor.Click, AddressOf MainMenus.Menu_GridBorderColor
+    AddHandler mnuColumnHeaderFontColor.Click, AddressOf MainMenus.Menu_ColumnHeaderFontColor
+    AddHandler mnuColumnHeaderBackColor.Click, AddressOf MainMenus.Menu_ColumnHeaderBackColor
+    AddHandler mnuRowHeaderFontColor.Click, AddressOf MainMenus.Menu_RowHeaderFontColor
+    AddHandler mnuRowHeaderBackColor.Click, AddressOf MainMenus.Menu_RowHeaderBackColor
+    AddHandler mnuRowHighlightColor.Click, AddressOf MainMenus.Menu_RowHighlightColor
+    AddHandler mnuChannelSelectionColor.Click, AddressOf MainMenus.Menu_ChannelSelectionColor
+    AddHandler mnuGridBackgroundColor.Click, AddressOf MainMenus.Menu_GridBackgroundColor
 
     AddHandler mnuGlobalStyleReset.Click, AddressOf MainMenus.Menu_GlobalStyleReset
 
