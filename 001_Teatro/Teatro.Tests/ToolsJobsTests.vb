@@ -132,6 +132,12 @@ Public Class ToolsJobsTests
                                   Teatro.MainMenus.Menu_Editor_External(Nothing, Nothing)
                                   PumpUntil(Function() System.IO.File.Exists(received), 5000)
                                   Assert.Equal(wav, System.IO.File.ReadAllText(received).Trim())
+                                  ' An empty channel ("-") starts no editor.
+                                  System.IO.File.Delete(received)
+                                  Teatro.Main.SelectChannel(63)
+                                  Assert.Equal("-", Buffer.LoadedSoundFile(63))
+                                  Teatro.MainMenus.Menu_Editor_External(Nothing, Nothing)
+                                  Assert.False(PumpUntil(Function() System.IO.File.Exists(received), 2000))
                               Finally
                                   Teatro.Main.ExternalWaveEditorPath = kept
                               End Try

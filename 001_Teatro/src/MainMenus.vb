@@ -1306,7 +1306,7 @@ ErrorHandler:       'General error handler
     ' editor.
     If Preset_TempBuffer.IsCaption(SelectedChannel) = True Then Exit Sub
     wavefile = Preset_TempBuffer.LoadedSoundFile(SelectedChannel)
-    If wavefile = "" Then Exit Sub
+    If wavefile = "" Or wavefile = "-" Then Exit Sub
     ' Both the editor path and the sound path are quoted, so paths with spaces reach the editor as
     ' single arguments.
     PID = Shell("""" + ExternalWaveEditorPath + """" + " " + """" + wavefile + """", AppWinStyle.NormalFocus)
