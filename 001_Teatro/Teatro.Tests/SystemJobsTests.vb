@@ -126,6 +126,18 @@ Public Class SystemJobsTests
     End Sub
 
     <Fact>
+    Public Sub MidiInWithNoDeviceShowsTheOpenErrorAndStaysOff()
+        ProgramThread.Start()
+        ProgramThread.Run(Sub()
+                              Dim p = Prefs
+                              p.cmbMidiInDevice.SelectedIndex = 0
+                              Raise(p.chkMidiInEnabled, "OnClick", EventArgs.Empty)
+                              Assert.Equal("Midi-In Error: Midi-In Device could not be opened!" & vbNewLine & "Error: Unknown MIDI error", LastDialog())
+                              Assert.False(p.chkMidiInEnabled.Checked)
+                          End Sub)
+    End Sub
+
+    <Fact>
     Public Sub MidiMatrixShowsAndClearsTheNotesOfTheSelectedChannel()
         ProgramThread.Start()
         ProgramThread.Run(Sub()

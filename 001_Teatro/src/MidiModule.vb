@@ -48,8 +48,8 @@ Module MIDIModule
         Public Declare Auto Function midiStreamStop Lib "winmm.dll" Alias "midiStreamStop" (ByVal StreamHandle As Integer) As Integer
         Public Declare Auto Function midiOutPrepareHeader Lib "winmm.dll" Alias "midiOutPrepareHeader" (ByVal Handle As Integer, ByRef Hdr As MIDIHDR, ByVal Size As Integer) As Integer
         Public Declare Auto Function midiOutUnprepareHeader Lib "winmm.dll" Alias "midiOutUnprepareHeader" (ByVal Handle As Integer, ByRef Hdr As MIDIHDR, ByVal Size As Integer) As Integer
-        Public Declare Auto Function midiInGetErrorText Lib "winmm.dll" Alias "midiInGetErrorText" (ByVal ErrorCode As Integer, ByRef Text As String, ByVal TextLength As Integer) As Integer
-        Public Declare Auto Function midiOutGetErrorText Lib "winmm.dll" Alias "midiOutGetErrorText" (ByVal ErrorCode As Integer, ByRef Text As String, ByVal TextLength As Integer) As Integer
+        Public Declare Auto Function midiInGetErrorText Lib "winmm.dll" Alias "midiInGetErrorText" (ByVal ErrorCode As Integer, ByVal Text As System.Text.StringBuilder, ByVal TextLength As Integer) As Integer
+        Public Declare Auto Function midiOutGetErrorText Lib "winmm.dll" Alias "midiOutGetErrorText" (ByVal ErrorCode As Integer, ByVal Text As System.Text.StringBuilder, ByVal TextLength As Integer) As Integer
 
         ''' <summary>
         ''' Valid device IDs run from 0 to this count minus 1, and 0 means no devices.
@@ -105,11 +105,10 @@ Module MIDIModule
         End Sub
 
         Public Function GetErrorText(ByVal ErrorCode As Integer) As String
-            Dim Text As String
             ' The length passed below must not exceed this 128-character buffer.
-            Text = Space(128)
+            Dim Text As New System.Text.StringBuilder(128)
             MIDI_API.midiInGetErrorText(ErrorCode, Text, 128)
-            Return Text
+            Return Text.ToString()
         End Function
 
     End Class
@@ -138,10 +137,9 @@ Module MIDIModule
         End Sub
 
         Public Function GetErrorText(ByVal ErrorCode As Integer) As String
-            Dim Text As String
-            Text = Space(128)
+            Dim Text As New System.Text.StringBuilder(128)
             MIDI_API.midiOutGetErrorText(ErrorCode, Text, 128)
-            Return Text
+            Return Text.ToString()
         End Function
 
     End Class
@@ -215,10 +213,9 @@ Module MIDIModule
         End Sub
 
         Public Function GetErrorText(ByVal ErrorCode As Integer) As String
-            Dim Text As String
-            Text = Space(128)
+            Dim Text As New System.Text.StringBuilder(128)
             MIDI_API.midiOutGetErrorText(ErrorCode, Text, 128)
-            Return Text
+            Return Text.ToString()
         End Function
 
     End Class

@@ -78,6 +78,13 @@ static int message_length(int status)
     return 1;
 }
 
+/* Hands one message (data[0]) and its time (data[1]) to the midiInOpen callback. */
+static void *deliver(void *data)
+{
+    in.callback(IN_HANDLE, MIM_DATA, in.instance, ((int32_t *)data)[0], ((int32_t *)data)[1]);
+    return NULL;
+}
+
 static void *read_pipe(void *unused)
 {
     unsigned char byte, message[3];
@@ -92,9 +99,14 @@ static void *read_pipe(void *unused)
         have = 0;
         if (in.started) {
             struct timespec now;
+            int32_t data[2];
+            pthread_t deliverer;
             clock_gettime(CLOCK_MONOTONIC, &now);
-            in.callback(IN_HANDLE, MIM_DATA, in.instance, message[0] | message[1] << 8 | message[2] << 16,
-                        (now.tv_sec - in.start.tv_sec) * 1000 + (now.tv_nsec - in.start.tv_nsec) / 1000000);
+            data[0] = message[0] | message[1] << 8 | message[2] << 16;
+            data[1] = (now.tv_sec - in.start.tv_sec) * 1000 + (now.tv_nsec - in.start.tv_nsec) / 1000000;
+            /* A thread of its own, which ends with the call, so the runtime keeps no thread of this
+               reader's and the program can end while the port is open. */
+            if (pthread_create(&deliverer, NULL, deliver, data) == 0) pthread_join(deliverer, NULL);
         }
     }
     return NULL;
@@ -188,18 +200,16 @@ int32_t midiStreamStop(int32_t h) { return MMSYSERR_INVALHANDLE; }
 int32_t midiOutPrepareHeader(int32_t h, void *hdr, int32_t size) { return MMSYSERR_INVALHANDLE; }
 int32_t midiOutUnprepareHeader(int32_t h, void *hdr, int32_t size) { return MMSYSERR_INVALHANDLE; }
 
-/* The caller passes a string of TextLength spaces by reference; the text is written into it. */
-static int32_t error_text(int32_t code, char **text, int32_t length)
+/* The caller passes a buffer of TextLength characters (a StringBuilder); the text is written into it. */
+static int32_t error_text(int32_t code, char *text, int32_t length)
 {
     const char *message = code == MMSYSERR_NOERROR ? "No error"
         : code == MMSYSERR_BADDEVICEID ? "No MIDI device with this ID"
         : code == MMSYSERR_ALLOCATED ? "The MIDI device is already open"
         : code == MMSYSERR_INVALHANDLE ? "Invalid MIDI handle" : "Unknown MIDI error";
-    if (text == NULL || *text == NULL || length <= 0) return MMSYSERR_BADDEVICEID;
-    size_t room = strlen(*text) < (size_t)length - 1 ? strlen(*text) : (size_t)length - 1;
-    strncpy(*text, message, room);
-    (*text)[strlen(message) < room ? strlen(message) : room] = 0;
+    if (text == NULL || length <= 0) return MMSYSERR_BADDEVICEID;
+    snprintf(text, length, "%s", message);
     return MMSYSERR_NOERROR;
 }
-int32_t midiInGetErrorText(int32_t code, char **text, int32_t length) { return error_text(code, text, length); }
-int32_t midiOutGetErrorText(int32_t code, char **text, int32_t length) { return error_text(code, text, length); }
+int32_t midiInGetErrorText(int32_t code, char *text, int32_t length) { return error_text(code, text, length); }
+int32_t midiOutGetErrorText(int32_t code, char *text, int32_t length) { return error_text(code, text, length); }
