@@ -42,9 +42,9 @@ namespace Syncfusion.Windows.Forms.Grid
             }
         }
 
-        /// <summary>Draws rows <paramref name="first"/> to <paramref name="last"/> below a copy of the header row, scaled.</summary>
+        /// <summary>Draws rows <paramref name="first"/> to <paramref name="last"/> below a copy of the header row, scaled; with <paramref name="numbered"/>, headers are numbered as on screen.</summary>
         internal void DrawPage(int first, int last, double left, double top, double scale,
-            Action<Color, double, double, double, double> fill, Action<string, GridStyleInfo, double, double, double, double> text, Action<double, double, double, double> frame)
+            Action<Color, double, double, double, double> fill, Action<string, GridStyleInfo, double, double, double, double> text, Action<double, double, double, double> frame, bool numbered = false)
         {
             double y = top;
             var rows = new List<int> { 0 };
@@ -58,7 +58,7 @@ namespace Syncfusion.Windows.Forms.Grid
                     double w = Width(c) * scale;
                     var back = style.BackColor;
                     if (!back.IsEmpty && back.ToArgb() != Color.White.ToArgb()) fill(back, x, y, w, h);
-                    text(Text(style), style, x, y, w, h);
+                    text(numbered ? Grid.ShownText(row, c, Text(style)) : Text(style), style, x, y, w, h);
                     frame(x, y, w, h);
                     x += w;
                 }
@@ -368,9 +368,8 @@ namespace Syncfusion.GridHelperClasses
             var g = e.Graphics;
             var bounds = e.MarginBounds;
             // Mono places text on a printer's page in points whatever the page unit, so a printed page is drawn
-            // in points scaled to hundredths of an inch, like the preview; the fonts are set larger by that scale.
-            float grow = 1;
-            if (!PrintController.IsPreview) { g.PageUnit = GraphicsUnit.Point; g.ScaleTransform(0.72f, 0.72f); grow = 1 / 0.72f; }
+            // in points scaled to hundredths of an inch, like the preview.
+            if (!PrintController.IsPreview) { g.PageUnit = GraphicsUnit.Point; g.ScaleTransform(0.72f, 0.72f); }
             if (pages == null)
             {
                 scale = Math.Min(1, bounds.Width / Math.Max(1, sheet.TotalWidth));
@@ -384,8 +383,8 @@ namespace Syncfusion.GridHelperClasses
                 }
                 else PrinterSettings.ToPage = last = pages.Count;
             }
-            PrintText(g, HeaderPrintStyleInfo, new Rectangle(bounds.Left, bounds.Top, bounds.Width, HeaderHeight), grow);
-            PrintText(g, FooterPrintStyleInfo, new Rectangle(bounds.Left, bounds.Bottom - FooterHeight, bounds.Width, FooterHeight), grow);
+            PrintText(g, HeaderPrintStyleInfo, new Rectangle(bounds.Left, bounds.Top, bounds.Width, HeaderHeight));
+            PrintText(g, FooterPrintStyleInfo, new Rectangle(bounds.Left, bounds.Bottom - FooterHeight, bounds.Width, FooterHeight));
             var fonts = new Dictionary<string, Font>();
             using (var pen = new Pen(Color.DarkGray))
                 sheet.DrawPage(pages[page].Item1, pages[page].Item2, bounds.Left, bounds.Top + HeaderHeight, scale,
@@ -395,10 +394,11 @@ namespace Syncfusion.GridHelperClasses
                         if (text.Length == 0) return;
                         var f = style.Font;
                         string key = f.Facename + f.Size + f.FontStyle;
-                        if (!fonts.TryGetValue(key, out var font)) fonts[key] = font = new Font(f.Facename, (float)Math.Max(4, f.Size * scale) * grow, f.FontStyle);
+                        // A screen pixel (1/96 inch) is printed as 1/100 inch, so the text shrinks with the columns by 96/100.
+                        if (!fonts.TryGetValue(key, out var font)) fonts[key] = font = new Font(f.Facename, (float)Math.Max(4, f.Size * scale * 0.96), f.FontStyle);
                         DrawString(g, text, font, style, new RectangleF((float)x + 2, (float)y, (float)Math.Max(1, w - 4), (float)h));
                     },
-                    (x, y, w, h) => g.DrawRectangle(pen, (float)x, (float)y, (float)w, (float)h));
+                    (x, y, w, h) => g.DrawRectangle(pen, (float)x, (float)y, (float)w, (float)h), true);
             foreach (var font in fonts.Values) font.Dispose();
             page++;
             e.HasMorePages = page < last;
@@ -406,10 +406,10 @@ namespace Syncfusion.GridHelperClasses
             base.OnPrintPage(e);
         }
 
-        static void PrintText(Graphics g, GridStyleInfo style, Rectangle rect, float grow)
+        static void PrintText(Graphics g, GridStyleInfo style, Rectangle rect)
         {
             if (rect.Height <= 0 || style.Text.Length == 0) return;
-            using (var font = new Font(style.Font.Facename, style.Font.Size * grow, style.Font.FontStyle))
+            using (var font = new Font(style.Font.Facename, style.Font.Size, style.Font.FontStyle))
                 DrawString(g, style.Text, font, style, rect);
         }
 

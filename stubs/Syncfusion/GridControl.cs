@@ -452,8 +452,7 @@ namespace Syncfusion.Windows.Forms.Grid
                 case "Control":
                     break;
                 default:
-                    string text = style.Text;
-                    if (text.Length == 0 && ((r == 0 && c > 0 && NumberedColHeaders) || (c == 0 && r > 0 && NumberedRowHeaders))) text = (r == 0 ? c : r).ToString();
+                    string text = ShownText(r, c, style.Text);
                     if (type == GridCellTypeName.ComboBox && style.ShowButtons == GridShowButtons.Show && inner.Width > 20)
                     {
                         var arrow = Rectangle.FromLTRB(inner.Right - 14, inner.Top, inner.Right, inner.Bottom);
@@ -466,6 +465,10 @@ namespace Syncfusion.Windows.Forms.Grid
             }
             PaintBorders(g, r, c, rect, style);
         }
+
+        /// <summary>A cell's text as shown: an empty header cell shows its number where the grid numbers its headers.</summary>
+        internal string ShownText(int r, int c, string text) =>
+            text.Length == 0 && ((r == 0 && c > 0 && NumberedColHeaders) || (c == 0 && r > 0 && NumberedRowHeaders)) ? (r == 0 ? c : r).ToString() : text;
 
         static void DrawText(Graphics g, string text, Font font, Color color, Rectangle rect, GridHorizontalAlignment h, GridVerticalAlignment v)
         {
