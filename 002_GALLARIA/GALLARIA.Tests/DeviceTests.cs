@@ -62,6 +62,25 @@ namespace GALLARIA.Tests
             Remove("lock", device);
         }
 
+        // An MSR frame that never ends is dropped by its timer, and a query asked after it still
+        // gets its reply.
+        [Fact]
+        public void QueryAfterAnUnfinishedFrameGetsItsReply()
+        {
+            GALLARIA_Class api = Start();
+            USB_HID.AddDevice("frame", 0x53A, 0xB00, 65530);
+            USB_Device device = api.OpenDevice(65530);
+            USB_HID.QueueReport("frame", new byte[] { 0x81, (byte)'1' });
+            new Thread(() =>
+            {
+                if (SpinWait.SpinUntil(() => USB_HID.Written("frame").Any(w => w.SequenceEqual(new byte[] { 0xEF, 0x07 })), 10000))
+                    USB_HID.QueueReport("frame", new byte[] { 0x84, (byte)'2', 0x94 });
+            }).Start();
+
+            Assert.Equal(2, device.GetKeyLockPosition());
+            Remove("frame", device);
+        }
+
         [Fact]
         public void UnpluggedKeyboardIsReportedAsDisconnected()
         {

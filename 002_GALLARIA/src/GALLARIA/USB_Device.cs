@@ -130,11 +130,11 @@ namespace GALLARIA
 
             //initialize timers, which will clear pending data on timeout
             //  to avoid reading old data, when reader does not provide new data...
-            timerTCO.Enabled = true; timerTCO.Elapsed += (o, e) => { readTCO = false; dataTCO = new List<byte>(); timerTCO.Stop(); };
-            timerMSR.Enabled = true; timerMSR.Elapsed += (o, e) => { readMSR = false; dataMSR = new List<byte>(); timerMSR.Stop(); };
-            timerAUX.Enabled = true; timerAUX.Elapsed += (o, e) => { readAUX = false; dataAUX = new List<byte>(); timerAUX.Stop(); };
-            timerOCR.Enabled = true; timerOCR.Elapsed += (o, e) => { readOCR = false; dataOCR = new List<byte>(); timerOCR.Stop(); };
-            timerARINC.Enabled = true; timerARINC.Elapsed += (o, e) => { readARINC = false; dataARINC = new List<byte>(); timerARINC.Stop(); };
+            timerTCO.Enabled = true; timerTCO.Elapsed += (o, e) => { if (readTCO) BufferEmpty = true; readTCO = false; dataTCO = new List<byte>(); timerTCO.Stop(); };
+            timerMSR.Enabled = true; timerMSR.Elapsed += (o, e) => { if (readMSR) BufferEmpty = true; readMSR = false; dataMSR = new List<byte>(); timerMSR.Stop(); };
+            timerAUX.Enabled = true; timerAUX.Elapsed += (o, e) => { if (readAUX) BufferEmpty = true; readAUX = false; dataAUX = new List<byte>(); timerAUX.Stop(); };
+            timerOCR.Enabled = true; timerOCR.Elapsed += (o, e) => { if (readOCR) BufferEmpty = true; readOCR = false; dataOCR = new List<byte>(); timerOCR.Stop(); };
+            timerARINC.Enabled = true; timerARINC.Elapsed += (o, e) => { if (readARINC) BufferEmpty = true; readARINC = false; dataARINC = new List<byte>(); timerARINC.Stop(); };
 
             // Init Device Structure
             HID = new USB_HID(this);
@@ -288,13 +288,13 @@ namespace GALLARIA
                     {
                         // FF D8 is the JPEG start-of-image marker, so the bytes that follow are
                         // collected as an image.
-                        if (dataReceived[0] == 0xFF && dataReceived[1] == 0xD8)
+                        if (dataReceived.Length > 1 && dataReceived[0] == 0xFF && dataReceived[1] == 0xD8)
                         {
                             readScannerPicture = true;
                             dataScannerPicture = new List<byte>();
                             timerScannerPicture.Start();
                         }
-                        else if (dataReceived[0] == 0x02 && dataReceived[2] == 0x5D && dataReceived.Length >= (5 + dataReceived[1]))
+                        else if (dataReceived.Length > 2 && dataReceived[0] == 0x02 && dataReceived[2] == 0x5D && dataReceived.Length >= (5 + dataReceived[1]))
                         {
                             readScanner = true;
                             dataScanner = new List<byte>();
