@@ -1437,10 +1437,8 @@ namespace GALLARIA
             // digit and 0x94, and the digit is converted by subtracting '0'. For example, '2'
             // gives 2.
             if (UsagePage != UsagePageTCO || ProductID >= 2824) return ErrorStatus.InvalidDevice;
-            byte[] ret = null;
-            byte[] ret2 = ReadLocked(new byte[] { 0xEF, 0x07 }, 0x84, 0x94);
-            ret = ret2;
-            if (ret2 != null && ret.Length == 3)
+            byte[] ret = ReadLocked(new byte[] { 0xEF, 0x07 }, 0x84, 0x94);
+            if (ret != null && ret.Length == 3)
             {
                 USB_HID.WriteLog(8, "Got key lock position", "");
                 return ret[1] - 48;
