@@ -797,9 +797,9 @@ namespace GALLARIA
                     {
                         byte read_checksum = ret[ret.Length - 1];
                         byte calc_checksum = 0;
-                        for (int i12 = 0; i12 < ret.Length - 1; i12++)
+                        for (int j = 0; j < ret.Length - 1; j++)
                         {
-                            calc_checksum += ret[i12];
+                            calc_checksum += ret[j];
                         }
                         if (read_checksum != calc_checksum) ret = null;
                     }
