@@ -1642,9 +1642,9 @@ namespace GALLARIA
 
         public int SetLCDTextAt(string text, int position)
         {
-            char[] ztext = new char[text.Length];
-            for (int i = 0; i < text.Length; i++) ztext[i] = text[i];
-            return setLCDTextAt(ztext, position);
+            char[] ctext = new char[text.Length];
+            for (int i = 0; i < text.Length; i++) ctext[i] = text[i];
+            return setLCDTextAt(ctext, position);
         }
         public int SetLCDTextAt(byte[] text, int position)
         {
