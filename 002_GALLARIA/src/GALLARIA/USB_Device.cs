@@ -1409,7 +1409,7 @@ namespace GALLARIA
             if (UsagePage != UsagePageTCO) return ErrorStatus.InvalidDevice;
 
             byte cmd = (byte)(Active ? 0x0B : 0x0C);
-            if (WriteData(new byte[] { 0xEF, (byte)cmd, 0xF4 }) > 0)
+            if (WriteData(new byte[] { 0xEF, cmd, 0xF4 }) > 0)
             {
                 USB_HID.WriteLog(8, "FN Layer " + (Active ? "activated" : "deactivated"), "");
                 return ErrorStatus.Succeeded;
@@ -1423,7 +1423,7 @@ namespace GALLARIA
             //EF08 Enable / Disable
 
             byte cmd = (byte)(Enabled ? 0x08 : 0x09);
-            if (WriteData(new byte[] { 0xEF, (byte)cmd }) > 0)
+            if (WriteData(new byte[] { 0xEF, cmd }) > 0)
             {
                 USB_HID.WriteLog(8, "Key lock " + (Enabled ? "enabled" : "disabled"), "");
                 return ErrorStatus.Succeeded;
@@ -1452,7 +1452,7 @@ namespace GALLARIA
             //EF18 Enable / Disable
 
             byte cmd = (byte)(Enabled ? 0x18 : 0x19);
-            if (WriteData(new byte[] { 0xEF, (byte)cmd }) > 0)
+            if (WriteData(new byte[] { 0xEF, cmd }) > 0)
             {
                 USB_HID.WriteLog(8, "MSR " + (Enabled ? "enabled" : "disabled"), "");
                 return ErrorStatus.Succeeded;
@@ -1501,7 +1501,7 @@ namespace GALLARIA
             //EF32 Enable / Disable
 
             byte cmd = (byte)(Active ? 0x33 : 0x32);
-            if (WriteData(new byte[] { 0xEF, (byte)cmd }) > 0)
+            if (WriteData(new byte[] { 0xEF, cmd }) > 0)
             {
                 USB_HID.WriteLog(8, "FAT finger alarm " + (Active ? "activated" : "deactivated"), "");
                 return ErrorStatus.Succeeded;
