@@ -31,7 +31,7 @@ namespace GALLARIA
             StringBuilder Ret = new StringBuilder(28000);
             // A relative mIniFile is made absolute against the current directory here, since the
             // profile API would otherwise look it up in the Windows folder.
-            int ok = GetPrivateProfileString(Section, Key, Default, Ret, 28000, new FileInfo(mIniFile).FullName.ToString());
+            int ok = GetPrivateProfileString(Section, Key, Default, Ret, 28000, new FileInfo(mIniFile).FullName);
             // The buffer is larger than any value read back; trailing nulls are stripped so
             // callers get the plain text.
             return Ret.ToString().Replace("\0", "");
@@ -49,7 +49,7 @@ namespace GALLARIA
             {
                 return ErrorStatus.InvalidValue;
             }
-            long check = WritePrivateProfileString(Section, Key, Value, new FileInfo(mIniFile).FullName.ToString());
+            long check = WritePrivateProfileString(Section, Key, Value, new FileInfo(mIniFile).FullName);
             // The profile API result is not checked, so any file that passes CheckFile reports
             // success.
             return ErrorStatus.Succeeded;
@@ -99,11 +99,11 @@ namespace GALLARIA
                 {
                     System.IO.Directory.CreateDirectory(NewFilePath);
                 }
-                if (!File.Exists(new FileInfo(mIniFile).FullName.ToString()))
+                if (!File.Exists(new FileInfo(mIniFile).FullName))
                 {
                     // The file gets one text line when first made, so the profile API finds an
                     // existing file to edit.
-                    using (StreamWriter m_streamWriter = new StreamWriter(new FileInfo(mIniFile).FullName.ToString(), true))
+                    using (StreamWriter m_streamWriter = new StreamWriter(new FileInfo(mIniFile).FullName, true))
                     {
                         m_streamWriter.WriteLine("Auto created ObreLio " + mIniFile + " file");
                         m_streamWriter.Close();
