@@ -119,14 +119,14 @@ namespace GALLARIA
             public static byte[] RTS_DTR_ON = { SOT, (byte)'R', (byte)'1', (byte)'1', EOT };
             public static byte[] RTS_DTR_OFF = { SOT, (byte)'R', (byte)'0', (byte)'0', EOT };
 
-            public static byte[] VERS = { SOT, (byte)'I', (byte)"5.1.0.13"[0],
-                (byte)"5.1.0.13"[1],
-                (byte)"5.1.0.13"[2],
-                (byte)"5.1.0.13"[3],
-                (byte)"5.1.0.13"[4],
-                (byte)"5.1.0.13"[5],
-                (byte)"5.1.0.13"[6],
-                (byte)"5.1.0.13"[7], EOT };
+            public static byte[] VERS = { SOT, (byte)'I', (byte)GALLARIA_Class.ASSEMBLYVERSION[0],
+                (byte)GALLARIA_Class.ASSEMBLYVERSION[1],
+                (byte)GALLARIA_Class.ASSEMBLYVERSION[2],
+                (byte)GALLARIA_Class.ASSEMBLYVERSION[3],
+                (byte)GALLARIA_Class.ASSEMBLYVERSION[4],
+                (byte)GALLARIA_Class.ASSEMBLYVERSION[5],
+                (byte)GALLARIA_Class.ASSEMBLYVERSION[6],
+                (byte)GALLARIA_Class.ASSEMBLYVERSION[7], EOT };
 
             // Header TCO
             public static byte HeaderTCO = 0x86;
