@@ -1129,13 +1129,13 @@ namespace GALLARIA
             int ret;
             switch (Tone)
             {
-                case 0:
+                case Constants.TONE_ACCEPTANCE:
                     if ((ret = InitSound(1000, 1000, 1000, Volume, Volume, Volume)) != ErrorStatus.Succeeded) return ret;
                     if ((ret = PlayTone1_Duration(100)) != ErrorStatus.Succeeded) return ret;
                     System.Threading.Thread.Sleep(100);
                     USB_HID.WriteLog(8, "Played tone acceptance", "");
                     return ErrorStatus.Succeeded;
-                case 1:
+                case Constants.TONE_ATTENTION:
                     if ((ret = InitSound(1000, 1000, 1000, Volume, Volume, Volume)) != ErrorStatus.Succeeded) return ret;
                     for (int i = 0; i < 2; i++)
                     {
@@ -1148,7 +1148,7 @@ namespace GALLARIA
                     }
                     USB_HID.WriteLog(8, "Played tone attention", "");
                     return ErrorStatus.Succeeded;
-                case 2:
+                case Constants.TONE_CALL:
                     if ((ret = InitSound(2000, 2000, 2000, Volume, Volume, Volume)) != ErrorStatus.Succeeded) return ret;
                     for (int i = 0; i < 4; i++)
                     {
@@ -1157,7 +1157,7 @@ namespace GALLARIA
                     }
                     USB_HID.WriteLog(8, "Played tone call", "");
                     return ErrorStatus.Succeeded;
-                case 3:
+                case Constants.TONE_ERROR:
                     if ((ret = InitSound(2000, 1000, 2000, Volume, Volume, Volume)) != ErrorStatus.Succeeded) return ret;
                     for (int i = 0; i < 4; i++)
                     {
