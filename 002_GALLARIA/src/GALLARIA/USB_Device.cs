@@ -1236,31 +1236,31 @@ namespace GALLARIA
         {
             switch (powerLED)
             {
-                case 0: if (WriteData(Constants.INTERN.PowerOff) <= 0) { return ErrorStatus.WriteFailed; } break;
-                case 1: if (WriteData(Constants.INTERN.PowerGreen) <= 0) { return ErrorStatus.WriteFailed; } break;
-                case 2: if (WriteData(Constants.INTERN.PowerOrange) <= 0) { return ErrorStatus.WriteFailed; } break;
-                case 3: if (WriteData(Constants.INTERN.PowerRed) <= 0) { return ErrorStatus.WriteFailed; } break;
+                case Constants.LED_OFF: if (WriteData(Constants.INTERN.PowerOff) <= 0) { return ErrorStatus.WriteFailed; } break;
+                case Constants.LED_GREEN: if (WriteData(Constants.INTERN.PowerGreen) <= 0) { return ErrorStatus.WriteFailed; } break;
+                case Constants.LED_ORANGE: if (WriteData(Constants.INTERN.PowerOrange) <= 0) { return ErrorStatus.WriteFailed; } break;
+                case Constants.LED_RED: if (WriteData(Constants.INTERN.PowerRed) <= 0) { return ErrorStatus.WriteFailed; } break;
             }
             switch (scannerLED)
             {
-                case 0: if (WriteData(Constants.INTERN.ScannerOff) <= 0) { return ErrorStatus.WriteFailed; } break;
-                case 1: if (WriteData(Constants.INTERN.ScannerGreen) <= 0) { return ErrorStatus.WriteFailed; } break;
-                case 2: if (WriteData(Constants.INTERN.ScannerOrange) <= 0) { return ErrorStatus.WriteFailed; } break;
-                case 3: if (WriteData(Constants.INTERN.ScannerRed) <= 0) { return ErrorStatus.WriteFailed; } break;
+                case Constants.LED_OFF: if (WriteData(Constants.INTERN.ScannerOff) <= 0) { return ErrorStatus.WriteFailed; } break;
+                case Constants.LED_GREEN: if (WriteData(Constants.INTERN.ScannerGreen) <= 0) { return ErrorStatus.WriteFailed; } break;
+                case Constants.LED_ORANGE: if (WriteData(Constants.INTERN.ScannerOrange) <= 0) { return ErrorStatus.WriteFailed; } break;
+                case Constants.LED_RED: if (WriteData(Constants.INTERN.ScannerRed) <= 0) { return ErrorStatus.WriteFailed; } break;
             }
             switch (msrLED)
             {
-                case 0: if (WriteData(Constants.INTERN.MSROff) <= 0) { return ErrorStatus.WriteFailed; } break;
-                case 1: if (WriteData(Constants.INTERN.MSRGreen) <= 0) { return ErrorStatus.WriteFailed; } break;
-                case 2: if (WriteData(Constants.INTERN.MSROrange) <= 0) { return ErrorStatus.WriteFailed; } break;
-                case 3: if (WriteData(Constants.INTERN.MSRRed) <= 0) { return ErrorStatus.WriteFailed; } break;
+                case Constants.LED_OFF: if (WriteData(Constants.INTERN.MSROff) <= 0) { return ErrorStatus.WriteFailed; } break;
+                case Constants.LED_GREEN: if (WriteData(Constants.INTERN.MSRGreen) <= 0) { return ErrorStatus.WriteFailed; } break;
+                case Constants.LED_ORANGE: if (WriteData(Constants.INTERN.MSROrange) <= 0) { return ErrorStatus.WriteFailed; } break;
+                case Constants.LED_RED: if (WriteData(Constants.INTERN.MSRRed) <= 0) { return ErrorStatus.WriteFailed; } break;
             }
             switch (rfidLED)
             {
-                case 0: if (WriteData(Constants.INTERN.RFIDOff) <= 0) { return ErrorStatus.WriteFailed; } break;
-                case 1: if (WriteData(Constants.INTERN.RFIDGreen) <= 0) { return ErrorStatus.WriteFailed; } break;
-                case 2: if (WriteData(Constants.INTERN.RFIDOrange) <= 0) { return ErrorStatus.WriteFailed; } break;
-                case 3: if (WriteData(Constants.INTERN.RFIDRed) <= 0) { return ErrorStatus.WriteFailed; } break;
+                case Constants.LED_OFF: if (WriteData(Constants.INTERN.RFIDOff) <= 0) { return ErrorStatus.WriteFailed; } break;
+                case Constants.LED_GREEN: if (WriteData(Constants.INTERN.RFIDGreen) <= 0) { return ErrorStatus.WriteFailed; } break;
+                case Constants.LED_ORANGE: if (WriteData(Constants.INTERN.RFIDOrange) <= 0) { return ErrorStatus.WriteFailed; } break;
+                case Constants.LED_RED: if (WriteData(Constants.INTERN.RFIDRed) <= 0) { return ErrorStatus.WriteFailed; } break;
             }
             return ErrorStatus.Succeeded;
         }
