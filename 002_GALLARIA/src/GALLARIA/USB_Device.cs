@@ -1185,9 +1185,9 @@ namespace GALLARIA
         public int SetLEDAcceptOnly(int AcceptColor, int AcceptFlash)
         {
             if (!IsLedAllowed()) return ErrorStatus.InvalidDevice;
-            bool ledR = AcceptColor == 3;
-            bool ledG = AcceptColor == 1;
-            bool ledO = AcceptColor == 2;
+            bool ledR = AcceptColor == Constants.ACCEPT_RED;
+            bool ledG = AcceptColor == Constants.ACCEPT_GREEN;
+            bool ledO = AcceptColor == Constants.ACCEPT_ORANGE;
 
             bool flashR = AcceptFlash == 1;
             bool flashG = AcceptFlash == 2;
@@ -1208,9 +1208,9 @@ namespace GALLARIA
         public int SetLEDs(bool NumLock, bool CapsLock, bool ScrollLock, int AcceptColor, int AcceptFlash)
         {
             if (!IsLedAllowed()) return ErrorStatus.InvalidDevice;
-            bool ledR = AcceptColor == 3;
-            bool ledG = AcceptColor == 1;
-            bool ledO = AcceptColor == 2;
+            bool ledR = AcceptColor == Constants.ACCEPT_RED;
+            bool ledG = AcceptColor == Constants.ACCEPT_GREEN;
+            bool ledO = AcceptColor == Constants.ACCEPT_ORANGE;
 
             bool flashR = AcceptFlash == 1;
             bool flashG = AcceptFlash == 2;
