@@ -2181,7 +2181,7 @@ namespace GALLARIA
                         if (sendResult == ErrorStatus.Succeeded) break;
                         USB_HID.WriteLog(2, ("sendBlockMWX failed (result=" + sendResult.ToString() + ")! Try again ") + j.ToString(), "");
                     }
-                    if (sendResult != 0)
+                    if (sendResult != ErrorStatus.Succeeded)
                     {
                         // After a block fails for good, 0xF4 is sent before reporting -17.
                         WriteData(new byte[] { 0xF4 });
