@@ -581,7 +581,7 @@ Init_OtherEngine:
                     found = found + 1
                     If found = last Then Exit Sub
                 End While
-                ChangeOutputDevice(channel, CStr(ZENNENO_ChannelPairName(found + 1)), False)
+                ChangeOutputDevice(channel, ZENNENO_ChannelPairName(found + 1), False)
             End If
 
             If state = False And found > 0 Then
@@ -589,7 +589,7 @@ Init_OtherEngine:
                     found = found - 1
                     If found = 0 Then Exit Sub
                 End While
-                ChangeOutputDevice(channel, CStr(ZENNENO_ChannelPairName(found - 1)), False)
+                ChangeOutputDevice(channel, ZENNENO_ChannelPairName(found - 1), False)
             End If
         End If
 
@@ -602,7 +602,7 @@ Init_OtherEngine:
                     found = found + 1
                     If found = last Then Exit Sub
                 End While
-                ChangeOutputDevice(channel, CStr(ROSWDM_SoundDeviceName(found + 1)), False)
+                ChangeOutputDevice(channel, ROSWDM_SoundDeviceName(found + 1), False)
             End If
 
             If state = False And found > 0 Then
@@ -610,7 +610,7 @@ Init_OtherEngine:
                     found = found - 1
                     If found = 0 Then Exit Sub
                 End While
-                ChangeOutputDevice(channel, CStr(ROSWDM_SoundDeviceName(found - 1)), False)
+                ChangeOutputDevice(channel, ROSWDM_SoundDeviceName(found - 1), False)
             End If
         End If
 
@@ -623,7 +623,7 @@ Init_OtherEngine:
                     found = found + 1
                     If found = last Then Exit Sub
                 End While
-                ChangeOutputDevice(channel, CStr(ROSWASAPI_SoundDeviceName(found + 1)), False)
+                ChangeOutputDevice(channel, ROSWASAPI_SoundDeviceName(found + 1), False)
             End If
 
             If state = False And found > 0 Then
@@ -631,7 +631,7 @@ Init_OtherEngine:
                     found = found - 1
                     If found = 0 Then Exit Sub
                 End While
-                ChangeOutputDevice(channel, CStr(ROSWASAPI_SoundDeviceName(found - 1)), False)
+                ChangeOutputDevice(channel, ROSWASAPI_SoundDeviceName(found - 1), False)
             End If
         End If
 
@@ -1111,7 +1111,7 @@ pickrandom:
                     ' Clearing the selection first makes the following assignment a change even
                     ' when the random pick equals the current index.
                     MainForm.lstSounds.SelectedIndex = -1
-                    MainForm.lstSounds.SelectedIndex = CInt(Preset_TempBuffer.PathlistIndex(channel))
+                    MainForm.lstSounds.SelectedIndex = Preset_TempBuffer.PathlistIndex(channel)
                     SetVisibleEntry()
                 End If
             End If
@@ -1140,7 +1140,7 @@ pickrandom:
             ADJS_ReadSoundInfo(MainForm.lvwSoundInfo, channel)
             If channel = SelectedChannel Then
                 MainForm.lstSounds.ClearSelected()
-                MainForm.lstSounds.SelectedIndex = CInt(Preset_TempBuffer.PathlistIndex(channel))
+                MainForm.lstSounds.SelectedIndex = Preset_TempBuffer.PathlistIndex(channel)
                 SetVisibleEntry()
             End If
         End If
