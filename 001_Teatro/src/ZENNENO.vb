@@ -146,7 +146,7 @@ Module ZENNENO
 			For asiochannelcounter = 0 To ZENNENO_SoundDeviceChannelsCount(asiodevicecounter) - 1
 
 				ReDim Preserve ZENNENO_SoundDeviceChannelName(channelnum)
-				ZENNENO_SoundDeviceChannelName(channelnum) = CStr(MainForm.ADJS.ASIO.DeviceGetChannelDesc(CShort(asiodevicecounter), CShort(asiochannelcounter), False))
+				ZENNENO_SoundDeviceChannelName(channelnum) = MainForm.ADJS.ASIO.DeviceGetChannelDesc(CShort(asiodevicecounter), CShort(asiochannelcounter), False)
 
 				' Für späteren Vergleich
 				hash = hash + StringValue(ZENNENO_SoundDeviceChannelName(channelnum))
