@@ -424,7 +424,7 @@ Partial Public Class AudioEditor
       Try
         ' Any exception from Move is swallowed, so a failed resize leaves the old analyzer size
         ' without telling the user.
-        ASE.DisplayWaveformAnalyzer.Move(0, 0, CInt(pboxWaveform.Width) - (0), pboxWaveform.Height)
+        ASE.DisplayWaveformAnalyzer.Move(0, 0, pboxWaveform.Width, pboxWaveform.Height)
       Catch ex As Exception
       End Try
     End If
