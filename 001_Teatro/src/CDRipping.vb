@@ -449,11 +449,11 @@ L0:	' Wenn beim lesen des CD Inhalts ein Fehler auftritt
 		End If
 		SfGridCDTracks.RowCount = 0
 
-		Dim nNumTracks As Short = MainForm.ADJS.GetCdNumTracks(Fix(nCdDriveIndex))
+		Dim nNumTracks As Short = MainForm.ADJS.GetCdNumTracks(nCdDriveIndex)
 		If nNumTracks <= 0 Then
 			' Only -36 gets a message; any other non-positive count leaves the grid empty without
 			' notice.
-			If nNumTracks = Fix(-36) Then
+			If nNumTracks = -36 Then
 				If UILanguage = "english" Then
 					MessageBox.Show("CD Drive not ready!", "CD Error", MessageBoxButtons.OK, MessageBoxIcon.Error)
 				Else
@@ -463,14 +463,14 @@ L0:	' Wenn beim lesen des CD Inhalts ein Fehler auftritt
 		Else
 			For i As Short = 1 To nNumTracks
 				SfGridCDTracks.RowCount += 1
-				Dim album As String = MainForm.ADJS.CddbGetAlbumInfo(CType(nCdDriveIndex, Short), AudioDjStudio.enumCddbAlbumInfo.cddbalbumTitle)
+				Dim album As String = MainForm.ADJS.CddbGetAlbumInfo(nCdDriveIndex, AudioDjStudio.enumCddbAlbumInfo.cddbalbumTitle)
 				' These characters cannot appear in Windows file names. The album and the title
 				' are both stripped of them because the row text is later used as a file name.
 				Dim AllowedChars() As Char = "\/:*?""<>|".ToCharArray
 				For Each c As Char In AllowedChars
 					album = album.Replace(c.ToString, "")
 				Next
-				Dim TrackTitle As String = MainForm.ADJS.CddbGetTrackTitle(CType(nCdDriveIndex, Short), i)
+				Dim TrackTitle As String = MainForm.ADJS.CddbGetTrackTitle(nCdDriveIndex, i)
 				' The fallback title starts with "Track", so a missing title for track 1 makes
 				' CDRippingLoop ask for a single file name instead of a folder.
 				If TrackTitle = "" Then
