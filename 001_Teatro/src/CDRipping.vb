@@ -466,8 +466,8 @@ L0:	' Wenn beim lesen des CD Inhalts ein Fehler auftritt
 				Dim album As String = MainForm.ADJS.CddbGetAlbumInfo(nCdDriveIndex, AudioDjStudio.enumCddbAlbumInfo.cddbalbumTitle)
 				' These characters cannot appear in Windows file names. The album and the title
 				' are both stripped of them because the row text is later used as a file name.
-				Dim AllowedChars() As Char = "\/:*?""<>|".ToCharArray
-				For Each c As Char In AllowedChars
+				Dim ForbiddenChars() As Char = "\/:*?""<>|".ToCharArray
+				For Each c As Char In ForbiddenChars
 					album = album.Replace(c.ToString, "")
 				Next
 				Dim TrackTitle As String = MainForm.ADJS.CddbGetTrackTitle(nCdDriveIndex, i)
@@ -476,7 +476,7 @@ L0:	' Wenn beim lesen des CD Inhalts ein Fehler auftritt
 				If TrackTitle = "" Then
 					TrackTitle = "Track " & i.ToString & " (no info received)"
 				End If
-				For Each c As Char In AllowedChars
+				For Each c As Char In ForbiddenChars
 					TrackTitle = TrackTitle.Replace(c.ToString, "")
 				Next
 				' The "artist" option inserts the value read with cddbalbumTitle. Track 3 with
