@@ -314,9 +314,9 @@ Init_OtherEngine:
         ' The preference value is multiplied by 1000 before it is compared with millisecond
         ' values, so it counts in seconds. For example, 5 with a 60000 ms sound returns True once
         ' the position passes 55000 ms. A sound no longer than the window always returns True.
-        Dim EndSignalTimeMS As Integer = Convert.ToInt32(Preferences.updEndSignalRange.Value)
-        If ADJS_GetSoundLengthMSec(channel) > EndSignalTimeMS * 1000 Then
-            If ADJS_GetPlaybackPositionMSec(channel) > ADJS_GetSoundLengthMSec(channel) - EndSignalTimeMS * 1000 Then
+        Dim EndSignalTimeSec As Integer = Convert.ToInt32(Preferences.updEndSignalRange.Value)
+        If ADJS_GetSoundLengthMSec(channel) > EndSignalTimeSec * 1000 Then
+            If ADJS_GetPlaybackPositionMSec(channel) > ADJS_GetSoundLengthMSec(channel) - EndSignalTimeSec * 1000 Then
                 Return True
             Else
                 Return False
