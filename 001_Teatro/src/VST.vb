@@ -141,13 +141,13 @@ Module VST
         End If
     End Sub
     Public Sub VSTEffect2Load(ByVal sender As Object, ByVal e As EventArgs)
-        Dim key As String, i As Int16
+        Dim path_info As String, i As Int16
         'Select Vst effect With file dialog
-        key = Load_VST_Dialog()
+        path_info = Load_VST_Dialog()
         ' The error handler is armed only after the dialog. Any runtime error from here on ends
         ' the handler with a system message, and steps already done stay done.
         On Error GoTo ErrorHandler
-        If key = "" Then Exit Sub 'user hit cancel
+        If path_info = "" Then Exit Sub 'user hit cancel
         'Remove existing VST effect 2
         If VST_ID_FX2(SelectedChannel) > 0 Then
             If VST_Editor(SelectedChannel + 64) IsNot Nothing Then
@@ -157,13 +157,13 @@ Module VST
             EnableVSTEffect(SelectedChannel, VST_ID_FX2(SelectedChannel), False, 1)
             Unload_VSTEffect2(SelectedChannel)
         End If
-        If LoadVSTEffect2(SelectedChannel, key) = True Then
+        If LoadVSTEffect2(SelectedChannel, path_info) = True Then
             MainForm.lblVSTEffect2Name.Text = GetVSTInfo(SelectedChannel, VST_ID_FX2(SelectedChannel), 0) 'VST Name
 
             EnableVSTEffect(SelectedChannel, VST_ID_FX2(SelectedChannel), True, 1)
             MainForm.chkVSTEffect2Enable.Checked = True
             Preset_TempBuffer.VST2Enabled(SelectedChannel) = True
-            Preset_TempBuffer.VST2PathInfo(SelectedChannel) = key
+            Preset_TempBuffer.VST2PathInfo(SelectedChannel) = path_info
             Preset_TempBuffer.VST2ParameterCount(SelectedChannel) = GetVSTParameterCount(SelectedChannel, VST_ID_FX2(SelectedChannel))
             Preset_TempBuffer.VST2CurrentProgram(SelectedChannel) = GetCurrentVSTProgram(SelectedChannel, VST_ID_FX2(SelectedChannel))
             Preset_TempBuffer.Redim_VSTParameterList(SelectedChannel, Preset_TempBuffer.VST2ParameterCount(SelectedChannel), Enum_VST_Effect.vst_effect_2)
