@@ -49,13 +49,10 @@ Module ROSWASAPI
         ' user has edited. They hold 100 entries, indices 0 to 99.
         If ROSWASAPI_SoundDeviceDisplayName(0) <> "" Then Exit Sub
 
-        Dim kk As Integer
-        kk = 0
         For i = 0 To ROSWASAPI_SoundDeviceName.Count - 1
-            ROSWASAPI_SoundDeviceOriginalName(kk) = ROSWASAPI_SoundDeviceName(i)
-            ROSWASAPI_SoundDeviceDisplayName(kk) = ROSWASAPI_SoundDeviceName(i)
-            ROSWASAPI_SoundDeviceDisplayState(kk) = True
-            kk = kk + 1
+            ROSWASAPI_SoundDeviceOriginalName(i) = ROSWASAPI_SoundDeviceName(i)
+            ROSWASAPI_SoundDeviceDisplayName(i) = ROSWASAPI_SoundDeviceName(i)
+            ROSWASAPI_SoundDeviceDisplayState(i) = True
         Next
 
         Exit Sub
