@@ -508,7 +508,6 @@ GotoRangeEndBeforeRangeStart:
 
     ' Paste range
     Private Sub mnuPaste_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles mnuPaste.Click
-        Dim soundIsAvailable As Boolean = True
         Dim Selection As Boolean = False
         Dim SelectionPosStart As Integer = Nothing
         Dim SelectionPosEnd As Integer = Nothing
@@ -536,7 +535,7 @@ GotoRangeEndBeforeRangeStart:
 
         ' Sound is available for pasting
 
-        If soundAvailable = soundIsAvailable Then
+        If soundAvailable = True Then
             ' A selection starting at 0 counts as no position. That is the same insert point as
             ' the sound start, so nothing is lost. The Selection flag is not consulted, only the
             ' start value.
