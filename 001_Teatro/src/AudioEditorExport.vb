@@ -2,8 +2,6 @@ Public Class AudioEditorExport
 
     Private Sub AudioEditorExport_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
 
-        Dim FullSel As Boolean = True
-
         Dim strBitRate As String = AudioEditor.ASE.GetFileInfo(AudioSoundEditor.enumEditorSoundInfo.esiBitsPerSample)
         Dim strStereo As String = AudioEditor.ASE.GetFileInfo(AudioSoundEditor.enumEditorSoundInfo.esiFileChannels)
         Dim strSampleRate As String = AudioEditor.ASE.GetFileInfo(AudioSoundEditor.enumEditorSoundInfo.esiSampleRate)
@@ -26,7 +24,7 @@ Public Class AudioEditorExport
             rbtnExportSelection.Enabled = False
             rbtnExportFull.Checked = True
         Else
-            If bParameter = FullSel Then
+            If bParameter = True Then
                 ' select selection
                 rbtnExportSelection.Enabled = True
                 rbtnExportSelection.Checked = True
