@@ -2,11 +2,11 @@ Public Class AudioEditorExport
 
     Private Sub AudioEditorExport_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
 
-        Dim strBitRate As String = AudioEditor.ASE.GetFileInfo(AudioSoundEditor.enumEditorSoundInfo.esiBitsPerSample)
+        Dim strBitsPerSample As String = AudioEditor.ASE.GetFileInfo(AudioSoundEditor.enumEditorSoundInfo.esiBitsPerSample)
         Dim strStereo As String = AudioEditor.ASE.GetFileInfo(AudioSoundEditor.enumEditorSoundInfo.esiFileChannels)
         Dim strSampleRate As String = AudioEditor.ASE.GetFileInfo(AudioSoundEditor.enumEditorSoundInfo.esiSampleRate)
 
-        Dim bParameter As Boolean = False
+        Dim bSelection As Boolean = False
         Dim iStart As Integer = 0
         Dim iEnd As Integer = 0
 
@@ -15,16 +15,16 @@ Public Class AudioEditorExport
         Me.Left = CInt(AudioEditor.Left + (AudioEditor.Width / 2) - (Me.Width / 2))
 
         ' set selection range
-        AudioEditor.ASE.DisplayWaveformAnalyzer.GetSelection(bParameter, iStart, iEnd)
+        AudioEditor.ASE.DisplayWaveformAnalyzer.GetSelection(bSelection, iStart, iEnd)
         ' A zero-length selection counts as no selection, so only the full-range export is
         ' offered.
-        If iStart = iEnd Then bParameter = False
-        If bParameter = False Then
+        If iStart = iEnd Then bSelection = False
+        If bSelection = False Then
             ' set to full selection
             rbtnExportSelection.Enabled = False
             rbtnExportFull.Checked = True
         Else
-            If bParameter = True Then
+            If bSelection = True Then
                 ' select selection
                 rbtnExportSelection.Enabled = True
                 rbtnExportSelection.Checked = True
@@ -32,7 +32,7 @@ Public Class AudioEditorExport
         End If
 
         ' set output format
-        Select Case strBitRate.Substring(0)
+        Select Case strBitsPerSample.Substring(0)
             ' The whole info string is matched. Any value other than "32" or "24", including an
             ' empty one, preselects 16 bits.
             Case "32"
