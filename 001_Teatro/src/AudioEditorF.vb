@@ -271,9 +271,9 @@ Partial Public Class AudioEditor
     End Sub
     Private Sub Save_Sound_Based_On_Format()
 
-        Dim bmat As String = ASE.GetFileInfo(AudioSoundEditor.enumEditorSoundInfo.SoundBitDepth)
-        Dim bch As String = ASE.GetFileInfo(AudioSoundEditor.enumEditorSoundInfo.SoundChannelMode)
-        Dim brates As String = ASE.GetFileInfo(AudioSoundEditor.enumEditorSoundInfo.SoundSampleRate)
+        Dim strBitDepth As String = ASE.GetFileInfo(AudioSoundEditor.enumEditorSoundInfo.SoundBitDepth)
+        Dim strChannelMode As String = ASE.GetFileInfo(AudioSoundEditor.enumEditorSoundInfo.SoundChannelMode)
+        Dim strSampleRate As String = ASE.GetFileInfo(AudioSoundEditor.enumEditorSoundInfo.SoundSampleRate)
         Dim nSamplerate As Integer
         Dim nChannels As Short
         Dim bselection As Boolean = False
@@ -281,7 +281,7 @@ Partial Public Class AudioEditor
         Dim nEndSample As Integer = 0
 
         ' Only "32" and "24" are matched; any other bit depth the file reports is saved as 16 bit.
-        Select Case bmat.Substring(0)
+        Select Case strBitDepth.Substring(0)
             Case "32"
                 ASE.EncodeFormats.WAV.EncodeMode = AudioSoundEditor.enumWavEncodeModes.e32Bit
             Case "24"
@@ -291,7 +291,7 @@ Partial Public Class AudioEditor
         End Select
 
         ' Any channel mode other than "1" is written as stereo.
-        Select Case bch.Substring(0)
+        Select Case strChannelMode.Substring(0)
             Case "1"
                 nChannels = 1
             Case Else
@@ -300,7 +300,7 @@ Partial Public Class AudioEditor
 
         ' Only 48000 and 96000 are kept; any other rate is exported at 44100, e.g. a 22050 Hz file
         ' is saved at 44100.
-        Select Case brates.Substring(0)
+        Select Case strSampleRate.Substring(0)
             Case "48000"
                 nSamplerate = 48000
             Case "96000"
