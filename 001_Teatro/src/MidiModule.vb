@@ -120,7 +120,7 @@ Module MIDIModule
         Public Function Open(ByVal DeviceId As Integer) As Integer
             MIDI_API.midiOutGetDevCaps(DeviceId, Info, Marshal.SizeOf(Info))
             ' Opened with no callback, so this port gets no open, close or done notifications.
-            Return MIDI_API.midiOutOpen(DeviceHandle, DeviceId, 0, 0, 0)
+            Return MIDI_API.midiOutOpen(DeviceHandle, DeviceId, 0, 0, CALLBACK_NULL)
         End Function
 
         Public Sub Close()
