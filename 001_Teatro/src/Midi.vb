@@ -726,7 +726,7 @@ Err_Handler:
     ''' </summary>
     Private Sub MakeMidiNoteStrings(octoffset As Boolean)
 
-        Dim i1, i2, i3 As Integer
+        Dim octave, semitone, notenumber As Integer
 
         Dim note(11) As String
 
@@ -743,28 +743,28 @@ Err_Handler:
         note(10) = "A#"
         note(11) = "B"
 
-        i3 = 0
+        notenumber = 0
 
         If octoffset = True Then
-            i1 = -2
+            octave = -2
         Else
-            i1 = 0
+            octave = 0
         End If
 
-        For i1 = i1 To 10
+        For octave = octave To 10
 
-            For i2 = 0 To 11
+            For semitone = 0 To 11
 
-                MidiNoteString(i3) = note(i2) & CStr(i1) & " (" & CStr(i3) & ")"
-                i3 += 1
+                MidiNoteString(notenumber) = note(semitone) & CStr(octave) & " (" & CStr(notenumber) & ")"
+                notenumber += 1
 
-                If i3 = 128 Then
+                If notenumber = 128 Then
                     Exit Sub
                 End If
 
-            Next i2
+            Next semitone
 
-        Next i1
+        Next octave
     End Sub
 
 
@@ -1761,7 +1761,7 @@ ErrHandler:
 
     Public Sub MakeCueListMidiNoteStrings(octoffset As Boolean)
 
-        Dim i1, i2, i3 As Integer
+        Dim octave, semitone, notenumber As Integer
 
         Dim note(11) As String
 
@@ -1778,28 +1778,28 @@ ErrHandler:
         note(10) = "A#"
         note(11) = "B"
 
-        i3 = 0
+        notenumber = 0
 
         If octoffset = True Then
-            i1 = -2
+            octave = -2
         Else
-            i1 = 0
+            octave = 0
         End If
 
-        For i1 = i1 To 10
+        For octave = octave To 10
 
-            For i2 = 0 To 11
+            For semitone = 0 To 11
 
-                CueListMidiNoteString(i3) = note(i2) & CStr(i1) & " (" & CStr(i3) & ")"
-                i3 += 1
+                CueListMidiNoteString(notenumber) = note(semitone) & CStr(octave) & " (" & CStr(notenumber) & ")"
+                notenumber += 1
 
-                If i3 = 128 Then
+                If notenumber = 128 Then
                     Exit Sub
                 End If
 
-            Next i2
+            Next semitone
 
-        Next i1
+        Next octave
     End Sub
 
     Public Function CueList_Midi_Out_Note(midinote As String) As Byte
@@ -1823,7 +1823,7 @@ ErrHandler:
 
     Public Sub MakePreferencesMidiNoteStrings(octoffset As Boolean)
 
-        Dim i1, i2, i3 As Integer
+        Dim octave, semitone, notenumber As Integer
 
         Dim note(11) As String
 
@@ -1840,30 +1840,30 @@ ErrHandler:
         note(10) = "A#"
         note(11) = "B"
 
-        i3 = 0
+        notenumber = 0
 
         If octoffset = True Then
-            i1 = -2
+            octave = -2
         Else
-            i1 = 0
+            octave = 0
         End If
 
-        For i1 = i1 To 10
+        For octave = octave To 10
 
-            For i2 = 0 To 11
+            For semitone = 0 To 11
 
-                CueListMidiNoteString(i3) = note(i2) & CStr(i1) & " (" & CStr(i3) & ")"
+                CueListMidiNoteString(notenumber) = note(semitone) & CStr(octave) & " (" & CStr(notenumber) & ")"
                 ' Items are appended without clearing, so a second call doubles the list.
-                Preferences.cmbMIDIAllStopNote.Items.Add(note(i2) & CStr(i1) & " (" & CStr(i3) & ")")
-                i3 += 1
+                Preferences.cmbMIDIAllStopNote.Items.Add(note(semitone) & CStr(octave) & " (" & CStr(notenumber) & ")")
+                notenumber += 1
 
-                If i3 = 128 Then
+                If notenumber = 128 Then
                     Exit Sub
                 End If
 
-            Next i2
+            Next semitone
 
-        Next i1
+        Next octave
     End Sub
 
     Public Function ConvertNoteStringToByteValue(note As String) As Byte
