@@ -1595,10 +1595,10 @@ Err_ExitSub:
         Dim vFramesOfMin As Integer
         Dim vFramesOfHour As Integer
         Dim value As Integer
-        Dim retval1 As String
-        Dim retval2 As String
-        Dim retval3 As String
-        Dim retval4 As String
+        Dim framesText As String
+        Dim secondsText As String
+        Dim minutesText As String
+        Dim hoursText As String
 
         vFramesOfHour = MTCFrameRate * 3600
 
@@ -1627,15 +1627,15 @@ Err_ExitSub:
 
         vFrames = value
 
-        retval1 = Format(vFrames, "00")
+        framesText = Format(vFrames, "00")
 
-        retval2 = Format(vSeconds, "00")
+        secondsText = Format(vSeconds, "00")
 
-        retval3 = Format(vMinutes, "00")
+        minutesText = Format(vMinutes, "00")
 
-        retval4 = Format(vHours, "00")
+        hoursText = Format(vHours, "00")
 
-        ConvertFramesToTimeString = retval4 & ":" & retval3 & ":" & retval2 & ":" & retval1
+        ConvertFramesToTimeString = hoursText & ":" & minutesText & ":" & secondsText & ":" & framesText
 
         Exit Function
 
