@@ -1686,7 +1686,7 @@ ErrHandler:
         Try
             ' Example: 441000 samples at 44100 Hz give 10000 ms. A sample rate of 0 returns 0
             ' through the handler.
-            ConvertSamplesToMSec = CInt(CDbl(samples / samplerate) * 1000)
+            ConvertSamplesToMSec = CInt((samples / samplerate) * 1000)
         Catch ex As Exception
             Return 0
         End Try
