@@ -54,15 +54,15 @@ Module Registry
       My.Computer.Registry.SetValue("HKEY_CURRENT_USER\Software\BribeRix\Teatro 5\Interface", "MainWindowState", CStr(MainForm.WindowState))
     End If
 
-    My.Computer.Registry.SetValue("HKEY_CURRENT_USER\Software\BribeRix\Teatro 5\Interface", "PresetListFontName", CStr(MainForm.lstPresets.Font.Name.ToString))
+    My.Computer.Registry.SetValue("HKEY_CURRENT_USER\Software\BribeRix\Teatro 5\Interface", "PresetListFontName", MainForm.lstPresets.Font.Name)
     ' The size is written with the current culture's decimal separator and read back by CSng under
     ' the current culture, so "9.75" or "9,75" round-trips while the culture stays the same.
-    My.Computer.Registry.SetValue("HKEY_CURRENT_USER\Software\BribeRix\Teatro 5\Interface", "PresetListFontSize", CStr(MainForm.lstPresets.Font.Size.ToString))
+    My.Computer.Registry.SetValue("HKEY_CURRENT_USER\Software\BribeRix\Teatro 5\Interface", "PresetListFontSize", MainForm.lstPresets.Font.Size.ToString)
     ' The style is stored as the integer of the FontStyle flags. Example: Bold + Italic = 1 + 2 =
     ' "3".
     My.Computer.Registry.SetValue("HKEY_CURRENT_USER\Software\BribeRix\Teatro 5\Interface", "PresetListFontStyle", CInt(MainForm.lstPresets.Font.Style).ToString)
-    My.Computer.Registry.SetValue("HKEY_CURRENT_USER\Software\BribeRix\Teatro 5\Interface", "SoundListFontName", CStr(MainForm.lstSounds.Font.Name.ToString))
-    My.Computer.Registry.SetValue("HKEY_CURRENT_USER\Software\BribeRix\Teatro 5\Interface", "SoundListFontSize", CStr(MainForm.lstSounds.Font.Size.ToString))
+    My.Computer.Registry.SetValue("HKEY_CURRENT_USER\Software\BribeRix\Teatro 5\Interface", "SoundListFontName", MainForm.lstSounds.Font.Name)
+    My.Computer.Registry.SetValue("HKEY_CURRENT_USER\Software\BribeRix\Teatro 5\Interface", "SoundListFontSize", MainForm.lstSounds.Font.Size.ToString)
     My.Computer.Registry.SetValue("HKEY_CURRENT_USER\Software\BribeRix\Teatro 5\Interface", "SoundListFontStyle", CInt(MainForm.lstSounds.Font.Style).ToString)
     My.Computer.Registry.SetValue("HKEY_CURRENT_USER\Software\BribeRix\Teatro 5\Interface", "MenuShowSoundInfo", CStr(MainForm.mnuShowSoundInfo.Checked))
     My.Computer.Registry.SetValue("HKEY_CURRENT_USER\Software\BribeRix\Teatro 5\Interface", "SoundInfoSplitter", CStr(MainForm.splSoundlist.SplitterDistance))
@@ -77,11 +77,11 @@ Module Registry
     My.Computer.Registry.CurrentUser.CreateSubKey("Software\BribeRix\Teatro 5\Options")
     ' Menu texts carry the "n " prefix added in ReadSettings_RecentFilelist, and Mid(..., 3)
     ' strips it. Example: "2 Act1" is stored as "Act1".
-    My.Computer.Registry.SetValue("HKEY_CURRENT_USER\Software\BribeRix\Teatro 5\Options", "RecentPlaylist1", CStr(Mid(MainForm.mnuRecentPlaylist1.Text, 3)))
-    My.Computer.Registry.SetValue("HKEY_CURRENT_USER\Software\BribeRix\Teatro 5\Options", "RecentPlaylist2", CStr(Mid(MainForm.mnuRecentPlaylist2.Text, 3)))
-    My.Computer.Registry.SetValue("HKEY_CURRENT_USER\Software\BribeRix\Teatro 5\Options", "RecentPlaylist3", CStr(Mid(MainForm.mnuRecentPlaylist3.Text, 3)))
-    My.Computer.Registry.SetValue("HKEY_CURRENT_USER\Software\BribeRix\Teatro 5\Options", "RecentPlaylist4", CStr(Mid(MainForm.mnuRecentPlaylist4.Text, 3)))
-    My.Computer.Registry.SetValue("HKEY_CURRENT_USER\Software\BribeRix\Teatro 5\Options", "RecentPlaylist5", CStr(Mid(MainForm.mnuRecentPlaylist5.Text, 3)))
+    My.Computer.Registry.SetValue("HKEY_CURRENT_USER\Software\BribeRix\Teatro 5\Options", "RecentPlaylist1", Mid(MainForm.mnuRecentPlaylist1.Text, 3))
+    My.Computer.Registry.SetValue("HKEY_CURRENT_USER\Software\BribeRix\Teatro 5\Options", "RecentPlaylist2", Mid(MainForm.mnuRecentPlaylist2.Text, 3))
+    My.Computer.Registry.SetValue("HKEY_CURRENT_USER\Software\BribeRix\Teatro 5\Options", "RecentPlaylist3", Mid(MainForm.mnuRecentPlaylist3.Text, 3))
+    My.Computer.Registry.SetValue("HKEY_CURRENT_USER\Software\BribeRix\Teatro 5\Options", "RecentPlaylist4", Mid(MainForm.mnuRecentPlaylist4.Text, 3))
+    My.Computer.Registry.SetValue("HKEY_CURRENT_USER\Software\BribeRix\Teatro 5\Options", "RecentPlaylist5", Mid(MainForm.mnuRecentPlaylist5.Text, 3))
 
   End Sub
 
@@ -968,7 +968,7 @@ Module Registry
         ASIOSoundDeviceArray = CType(My.Computer.Registry.GetValue(KeyPath, "ASIO Device " & CStr(Counter), New String() {"-"}), String())
         If (ASIOSoundDeviceArray(0) <> "-") Then
           ZENNENO_SoundDeviceDisplayState(Counter) = CBool(ASIOSoundDeviceArray(0))
-          ZENNENO_SoundDeviceDisplayName(Counter) = CStr(ASIOSoundDeviceArray(1))
+          ZENNENO_SoundDeviceDisplayName(Counter) = ASIOSoundDeviceArray(1)
         End If
       Next Counter
 
@@ -988,8 +988,8 @@ Module Registry
         WDMSoundDeviceArray = CType(My.Computer.Registry.GetValue(KeyPath, "WDM Device " & CStr(Counter), New String() {"-"}), String())
         If (WDMSoundDeviceArray(0) <> "-") Then
           ROSWDM_SoundDeviceDisplayState(Counter) = CBool(WDMSoundDeviceArray(0))
-          ROSWDM_SoundDeviceOriginalName(Counter) = CStr(WDMSoundDeviceArray(1))
-          ROSWDM_SoundDeviceDisplayName(Counter) = CStr(WDMSoundDeviceArray(2))
+          ROSWDM_SoundDeviceOriginalName(Counter) = WDMSoundDeviceArray(1)
+          ROSWDM_SoundDeviceDisplayName(Counter) = WDMSoundDeviceArray(2)
         End If
       Next Counter
     End If
@@ -1007,8 +1007,8 @@ Module Registry
         WASAPISoundDeviceArray = CType(My.Computer.Registry.GetValue(KeyPath, "WASAPI Device " & CStr(Counter), New String() {"-"}), String())
         If (WASAPISoundDeviceArray(0) <> "-") Then
           ROSWASAPI_SoundDeviceDisplayState(Counter) = CBool(WASAPISoundDeviceArray(0))
-          ROSWASAPI_SoundDeviceOriginalName(Counter) = CStr(WASAPISoundDeviceArray(1))
-          ROSWASAPI_SoundDeviceDisplayName(Counter) = CStr(WASAPISoundDeviceArray(2))
+          ROSWASAPI_SoundDeviceOriginalName(Counter) = WASAPISoundDeviceArray(1)
+          ROSWASAPI_SoundDeviceDisplayName(Counter) = WASAPISoundDeviceArray(2)
         End If
       Next Counter
 
