@@ -593,9 +593,9 @@ Module Main
                 If UILanguage = "english" Then
                     ' This branch does not assign SelectedAudioEditorChannel, so the title uses
                     ' whatever value it holds after LoadSoundFromSelectedChannel.
-                    CType(AudioEditor, Form).Text = "Range Editor - Channel " & SelectedAudioEditorChannel.ToString & ": " & Presets.Preset_TempBuffer.LoadedSoundFile(SelectedAudioEditorChannel)
+                    AudioEditor.Text = "Range Editor - Channel " & SelectedAudioEditorChannel.ToString & ": " & Presets.Preset_TempBuffer.LoadedSoundFile(SelectedAudioEditorChannel)
                 Else
-                    CType(AudioEditor, Form).Text = "Bereich Editor - Kanal " & SelectedAudioEditorChannel.ToString & ": " & Presets.Preset_TempBuffer.LoadedSoundFile(SelectedAudioEditorChannel)
+                    AudioEditor.Text = "Bereich Editor - Kanal " & SelectedAudioEditorChannel.ToString & ": " & Presets.Preset_TempBuffer.LoadedSoundFile(SelectedAudioEditorChannel)
                 End If
 
             Else
@@ -625,9 +625,9 @@ Module Main
 
                 'Update the header
                 If UILanguage = "english" Then
-                    CType(AudioEditor, Form).Text = "Range Editor - Channel " & SelectedAudioEditorChannel.ToString & ": No sound loaded!"
+                    AudioEditor.Text = "Range Editor - Channel " & SelectedAudioEditorChannel.ToString & ": No sound loaded!"
                 Else
-                    CType(AudioEditor, Form).Text = "Bereich Editor - Kanal " & SelectedAudioEditorChannel.ToString & ": Kein Sound geladen!"
+                    AudioEditor.Text = "Bereich Editor - Kanal " & SelectedAudioEditorChannel.ToString & ": Kein Sound geladen!"
                 End If
 
             End If
