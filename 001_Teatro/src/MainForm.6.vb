@@ -186,7 +186,7 @@ L0:
 
         Dim LocationPoint As Point
         LocationPoint = lstSounds.PointToClient(System.Windows.Forms.Cursor.Position)
-        Dim sCurrIndex As Integer = CInt(lstSounds.IndexFromPoint(LocationPoint))
+        Dim sCurrIndex As Integer = lstSounds.IndexFromPoint(LocationPoint)
         Dim bIsOnline As Boolean = False
 
         ' A drop below the last item gives -1 from IndexFromPoint, so dropped files are inserted
@@ -647,7 +647,7 @@ L0:
 
         ' The request always uses the first server in the list, the same one named in the status
         ' text.
-        ADJS.CddbRequestAlbumInfo(Fix(CDRipping.cmbCDDrives.SelectedIndex), 0)
+        ADJS.CddbRequestAlbumInfo(CDRipping.cmbCDDrives.SelectedIndex, 0)
 
 L0:
 
