@@ -260,12 +260,12 @@ L1:
                 ' Backgrounds from the imported file are replaced with the grid's own colour in
                 ' columns 1 to 6.
                 For i = 1 To MainForm.SfGridLogging.RowCount
-                    MainForm.SfGridLogging.Item(i, 1).BackColor = MainForm.SfGridLogging.BackColor
-                    MainForm.SfGridLogging.Item(i, 2).BackColor = MainForm.SfGridLogging.BackColor
-                    MainForm.SfGridLogging.Item(i, 3).BackColor = MainForm.SfGridLogging.BackColor
-                    MainForm.SfGridLogging.Item(i, 4).BackColor = MainForm.SfGridLogging.BackColor
-                    MainForm.SfGridLogging.Item(i, 5).BackColor = MainForm.SfGridLogging.BackColor
-                    MainForm.SfGridLogging.Item(i, 6).BackColor = MainForm.SfGridLogging.BackColor
+                    MainForm.SfGridLogging.Item(i, ArtistColumn).BackColor = MainForm.SfGridLogging.BackColor
+                    MainForm.SfGridLogging.Item(i, TitleColumn).BackColor = MainForm.SfGridLogging.BackColor
+                    MainForm.SfGridLogging.Item(i, DateColumn).BackColor = MainForm.SfGridLogging.BackColor
+                    MainForm.SfGridLogging.Item(i, TimeColumn).BackColor = MainForm.SfGridLogging.BackColor
+                    MainForm.SfGridLogging.Item(i, LengthColumn).BackColor = MainForm.SfGridLogging.BackColor
+                    MainForm.SfGridLogging.Item(i, NotesColumn).BackColor = MainForm.SfGridLogging.BackColor
                 Next
             End If
         End If
@@ -333,21 +333,21 @@ L1:
                     GridToPDF.Margins.Top = 30
                     GridToPDF.Margins.Left = 30
                     ' Hides the number column during export and shows it again afterwards.
-                    MainForm.SfGridLogging.Cols.Hidden(0) = True
+                    MainForm.SfGridLogging.Cols.Hidden(NumberColumn) = True
                     GridToPDF.ExportToPdf(SaveFileDialog_Filename, MainForm.SfGridLogging)
-                    MainForm.SfGridLogging.Cols.Hidden(0) = False
+                    MainForm.SfGridLogging.Cols.Hidden(NumberColumn) = False
                     MainForm.SfGridLogging.EndUpdate()
                     Message.Hide()
                 Case "doc"
                     Dim GridToWord As New Syncfusion.GridHelperClasses.GridWordConverter()
                     ' Stores the corner header text, blanks it for the Word export and then puts
                     ' it back.
-                    Dim tmp As String = MainForm.SfGridLogging(0, 0).Text
-                    MainForm.SfGridLogging(0, 0).Text = ""
-                    MainForm.SfGridLogging.Cols.Hidden(0) = True
+                    Dim tmp As String = MainForm.SfGridLogging(0, NumberColumn).Text
+                    MainForm.SfGridLogging(0, NumberColumn).Text = ""
+                    MainForm.SfGridLogging.Cols.Hidden(NumberColumn) = True
                     GridToWord.GridToWord(SaveFileDialog_Filename, MainForm.SfGridLogging)
-                    MainForm.SfGridLogging.Cols.Hidden(0) = False
-                    MainForm.SfGridLogging(0, 0).Text = tmp
+                    MainForm.SfGridLogging.Cols.Hidden(NumberColumn) = False
+                    MainForm.SfGridLogging(0, NumberColumn).Text = tmp
                     MainForm.SfGridLogging.EndUpdate()
                     Message.Hide()
                 Case "xls"
@@ -456,7 +456,7 @@ L1:
     ''' </summary>
     Public Sub Print_Loglist()
         MainForm.SfGridLogging.BeginUpdate()
-        MainForm.SfGridLogging.Cols.Hidden(0) = True
+        MainForm.SfGridLogging.Cols.Hidden(NumberColumn) = True
         With MainForm
 
 
@@ -468,12 +468,12 @@ L1:
                 End If
             Next
             For i = 1 To .SfGridLogging.RowCount
-                .SfGridLogging.Item(i, 1).BackColor = Color.White
-                .SfGridLogging.Item(i, 2).BackColor = Color.White
-                .SfGridLogging.Item(i, 3).BackColor = Color.White
-                .SfGridLogging.Item(i, 4).BackColor = Color.White
-                .SfGridLogging.Item(i, 5).BackColor = Color.White
-                .SfGridLogging.Item(i, 6).BackColor = Color.White
+                .SfGridLogging.Item(i, ArtistColumn).BackColor = Color.White
+                .SfGridLogging.Item(i, TitleColumn).BackColor = Color.White
+                .SfGridLogging.Item(i, DateColumn).BackColor = Color.White
+                .SfGridLogging.Item(i, TimeColumn).BackColor = Color.White
+                .SfGridLogging.Item(i, LengthColumn).BackColor = Color.White
+                .SfGridLogging.Item(i, NotesColumn).BackColor = Color.White
             Next
         End With
         Try
@@ -520,14 +520,14 @@ L1:
 
         End Try
         For i = 1 To MainForm.SfGridLogging.RowCount
-            MainForm.SfGridLogging.Item(i, 1).BackColor = MainForm.SfGridLogging.BackColor
-            MainForm.SfGridLogging.Item(i, 2).BackColor = MainForm.SfGridLogging.BackColor
-            MainForm.SfGridLogging.Item(i, 3).BackColor = MainForm.SfGridLogging.BackColor
-            MainForm.SfGridLogging.Item(i, 4).BackColor = MainForm.SfGridLogging.BackColor
-            MainForm.SfGridLogging.Item(i, 5).BackColor = MainForm.SfGridLogging.BackColor
-            MainForm.SfGridLogging.Item(i, 6).BackColor = MainForm.SfGridLogging.BackColor
+            MainForm.SfGridLogging.Item(i, ArtistColumn).BackColor = MainForm.SfGridLogging.BackColor
+            MainForm.SfGridLogging.Item(i, TitleColumn).BackColor = MainForm.SfGridLogging.BackColor
+            MainForm.SfGridLogging.Item(i, DateColumn).BackColor = MainForm.SfGridLogging.BackColor
+            MainForm.SfGridLogging.Item(i, TimeColumn).BackColor = MainForm.SfGridLogging.BackColor
+            MainForm.SfGridLogging.Item(i, LengthColumn).BackColor = MainForm.SfGridLogging.BackColor
+            MainForm.SfGridLogging.Item(i, NotesColumn).BackColor = MainForm.SfGridLogging.BackColor
         Next
-        MainForm.SfGridLogging.Cols.Hidden(0) = False
+        MainForm.SfGridLogging.Cols.Hidden(NumberColumn) = False
         MainForm.SfGridLogging.EndUpdate()
     End Sub
 
@@ -603,10 +603,10 @@ L1:
     ''' </summary>
     Public Sub Select_Log_Row_Header(ByVal row As Integer, col As Integer)
         If row > 0 Then
-            MainForm.SfGridLogging.Item(Log_previous_row_selection, 0).BackColor = T4_GrayBlue
-            MainForm.SfGridLogging.Item(Log_previous_row_selection, 0).TextColor = Color.Black
-            MainForm.SfGridLogging.Item(row, 0).BackColor = Color.SlateGray
-            MainForm.SfGridLogging.Item(row, 0).TextColor = Color.White
+            MainForm.SfGridLogging.Item(Log_previous_row_selection, NumberColumn).BackColor = T4_GrayBlue
+            MainForm.SfGridLogging.Item(Log_previous_row_selection, NumberColumn).TextColor = Color.Black
+            MainForm.SfGridLogging.Item(row, NumberColumn).BackColor = Color.SlateGray
+            MainForm.SfGridLogging.Item(row, NumberColumn).TextColor = Color.White
             Log_previous_row_selection = row
             Log_current_row_selection = row
             MainForm.SfGrid.Item(SfGrid_Previous_Row_Selection, 0).BackColor = T4_GrayBlue
