@@ -50,7 +50,7 @@ Partial Module File_ReadWrite
                     .SoundDeviceName(ChannelCount) = SR.ReadLine() ' Reads channel's soundcardname.
                     ' This format does not store the surround speaker, so it is reset without
                     ' consuming a line.
-                    .SurroundSpeaker(ChannelCount) = CInt(0) ' Resets surroundspeaker.
+                    .SurroundSpeaker(ChannelCount) = 0 ' Resets surroundspeaker.
                     .CueInPoint(ChannelCount) = CInt(SR.ReadLine()) ' Reads channels cue in point.
                     .Volume(ChannelCount) = CSng(SR.ReadLine()) ' Reads channels Volume.
                     .Pan(ChannelCount) = CInt(SR.ReadLine()) ' Reads channels Pan.
@@ -110,7 +110,7 @@ Partial Module File_ReadWrite
                         ' The resize must come before the loop, which writes up to index count -
                         ' 1.
                         .Redim_VSTParameterList(ChannelCount, .VST1ParameterCount(ChannelCount), 1) ' Redimensions array before filling.
-                        For ParameterNumber As Integer = 0 To CInt(.VST1ParameterCount(ChannelCount) - 1)
+                        For ParameterNumber As Integer = 0 To .VST1ParameterCount(ChannelCount) - 1
                             .VST1ParameterList(ChannelCount, ParameterNumber) = CSng(SR.ReadLine()) ' Reads channels VST1 parameter.
                         Next
                     End If
@@ -121,7 +121,7 @@ Partial Module File_ReadWrite
                     .VST2ParameterCount(ChannelCount) = CShort(SR.ReadLine()) ' Reads channels VST2nrofparameters.
                     If .VST2ParameterCount(ChannelCount) > 0 Then
                         .Redim_VSTParameterList(ChannelCount, .VST2ParameterCount(ChannelCount), 2) ' Redimensions array before filling.
-                        For ParameterNumber As Integer = 0 To CInt(.VST2ParameterCount(ChannelCount) - 1)
+                        For ParameterNumber As Integer = 0 To .VST2ParameterCount(ChannelCount) - 1
                             .VST2ParameterList(ChannelCount, ParameterNumber) = CSng(SR.ReadLine()) ' Reads channels VST2 parameter.
                         Next
                     End If
@@ -288,7 +288,7 @@ Err_Renamed:
                     .SoundDeviceName(ChannelCount) = SR.ReadLine() ' Reads channel's soundcardname.
                     ' This format does not store the surround speaker either, so it is reset
                     ' without consuming a line.
-                    .SurroundSpeaker(ChannelCount) = CInt(0) ' Resets surroundspeaker.
+                    .SurroundSpeaker(ChannelCount) = 0 ' Resets surroundspeaker.
                     .CueInPoint(ChannelCount) = CInt(SR.ReadLine()) ' Reads channels cue in point.
                     .Volume(ChannelCount) = CSng(SR.ReadLine()) ' Reads channels Volume.
                     .Pan(ChannelCount) = CInt(SR.ReadLine()) ' Reads channels Pan.
@@ -349,7 +349,7 @@ Err_Renamed:
                     ' are consumed. A count of 3 reads indices 0 to 2.
                     If (.VST1ParameterCount(ChannelCount) > 0) Then
                         .Redim_VSTParameterList(ChannelCount, .VST1ParameterCount(ChannelCount), 1) ' Redimensions array before filling.
-                        For ParameterNumber As Integer = 0 To CInt(.VST1ParameterCount(ChannelCount) - 1)
+                        For ParameterNumber As Integer = 0 To .VST1ParameterCount(ChannelCount) - 1
                             .VST1ParameterList(ChannelCount, ParameterNumber) = CSng(SR.ReadLine()) ' Reads channels VST1 parameter.
                         Next
                     End If
@@ -360,7 +360,7 @@ Err_Renamed:
                     .VST2ParameterCount(ChannelCount) = CShort(SR.ReadLine()) ' Reads channels VST2nrofparameters.
                     If .VST2ParameterCount(ChannelCount) > 0 Then
                         .Redim_VSTParameterList(ChannelCount, .VST2ParameterCount(ChannelCount), 2) ' Redimensions array before filling.
-                        For ParameterNumber As Integer = 0 To CInt(.VST2ParameterCount(ChannelCount) - 1)
+                        For ParameterNumber As Integer = 0 To .VST2ParameterCount(ChannelCount) - 1
                             .VST2ParameterList(ChannelCount, ParameterNumber) = CSng(SR.ReadLine()) ' Reads channels VST2 parameter.
                         Next
                     End If
