@@ -1158,7 +1158,7 @@ errorhandler:
 
             For Each drv As DriveInfo In serverDrives
 
-                currentDrive = drv.Name.ToString
+                currentDrive = drv.Name
                 ' Checked before each drive, so Escape pressed during one drive skips the rest.
                 If StopSearch = True Then GoTo SearchCancelled
                 GetFiles(currentDrive, searchpattern)
@@ -1194,19 +1194,19 @@ errorhandler:
 
         For i As Long = 0 To SearchResults.Count - 1
 
-            currentFile = New FileInfo(SearchResults.Item(i).ToString)
+            currentFile = New FileInfo(SearchResults.Item(i))
 
             With currentFile
                 Dim lvwitem As ListViewItem
-                lvwitem = lvwSearchFiles.Items.Add(currentFile.Name.ToString)
-                lvwitem.SubItems.Add(currentFile.DirectoryName.ToString)
+                lvwitem = lvwSearchFiles.Items.Add(currentFile.Name)
+                lvwitem.SubItems.Add(currentFile.DirectoryName)
                 ' Below 1048576 bytes the size is shown in whole kilobytes, otherwise in megabytes
                 ' with one decimal. For example, 524288 bytes shows "512KB" and 3145728 bytes
                 ' shows "3.0MB". The decimal separator follows the current culture.
                 If .Length < 1048576 Then
-                    lvwitem.SubItems.Add(CStr((.Length / 1024).ToString("0")) + "KB")
+                    lvwitem.SubItems.Add((.Length / 1024).ToString("0") + "KB")
                 Else
-                    lvwitem.SubItems.Add(CStr((.Length / 1048576).ToString("0.0")) + "MB")
+                    lvwitem.SubItems.Add((.Length / 1048576).ToString("0.0") + "MB")
                 End If
                 lvwitem.SubItems.Add(currentFile.CreationTime.ToString)
             End With
