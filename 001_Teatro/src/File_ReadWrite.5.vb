@@ -16,7 +16,7 @@ Partial Module File_ReadWrite
         Dim Fs As FileStream
         Dim Sr As StreamReader
         Dim StrLine As String
-        Dim FileList As Integer = 1
+        Dim PresetCount As Integer = 1
         Dim ChannelSubFileCount As Integer = 0
         Dim ChannelM3UIndex As Short = 0
 
@@ -37,13 +37,13 @@ Partial Module File_ReadWrite
         Sr.ReadLine()
         ' Preset count, converted from text. A non-numeric value goes to Error_Handler, and 0 or
         ' less skips all presets and reads the global PIO block next.
-        FileList = Sr.ReadLine
+        PresetCount = Sr.ReadLine
 
         ' Every field is read by position, so adding, removing or reordering any ReadLine shifts
         ' all later values and must match the writer line for line. One channel block in this
         ' layout is 183 lines plus the VST1 and VST2 parameter counts: with 4 and 6 parameters it
         ' is 193 lines. A preset holds 64 such blocks, then the PIO block, then the file lists.
-        For SupportPresetIndex As Integer = 1 To FileList
+        For SupportPresetIndex As Integer = 1 To PresetCount
 
             'Preset#
             Sr.ReadLine()
@@ -307,7 +307,7 @@ Error_Handler:
         Dim Fs As FileStream
         Dim Sr As StreamReader
         Dim StrLine As String
-        Dim FileList As Integer = 1
+        Dim PresetCount As Integer = 1
         Dim ChannelSubFileCount As Integer = 0
         Dim ChannelM3UIndex As Short = 0
 
@@ -325,9 +325,9 @@ Error_Handler:
         Sr.ReadLine()
         ' Preset count. A non-numeric value goes to Error_Handler, and 0 or less skips all
         ' presets.
-        FileList = Sr.ReadLine
+        PresetCount = Sr.ReadLine
 
-        For SupportPresetIndex As Integer = 1 To FileList
+        For SupportPresetIndex As Integer = 1 To PresetCount
 
             'Preset#
             Sr.ReadLine()
