@@ -60,8 +60,7 @@ Partial Module File_ReadWrite
                 ' Info is stored on one line with "|" standing for each line break, so the text is
                 ' split back into lines here. At end of file ReadLine returns Nothing, Replace
                 ' then throws, and control lands in Error_Handler.
-                Dim line As String = StrLine.Replace("|", vbCrLf)
-                Presets.Preset(SupportPresetIndex).Info(SupportChannel) = line
+                Presets.Preset(SupportPresetIndex).Info(SupportChannel) = StrLine.Replace("|", vbCrLf)
                 Presets.Preset(SupportPresetIndex).LoadedSoundFile(SupportChannel) = Sr.ReadLine()
                 Presets.Preset(SupportPresetIndex).PathlistIndex(SupportChannel) = Sr.ReadLine()
                 Presets.Preset(SupportPresetIndex).SoundDeviceName(SupportChannel) = Sr.ReadLine()
@@ -341,8 +340,7 @@ Error_Handler:
                 StrLine = Sr.ReadLine
                 ' "|" in the stored text stands for a line break, and a missing line at end of
                 ' file throws here.
-                Dim line As String = StrLine.Replace("|", vbCrLf)
-                Presets.Preset(SupportPresetIndex).Info(SupportChannel) = line
+                Presets.Preset(SupportPresetIndex).Info(SupportChannel) = StrLine.Replace("|", vbCrLf)
                 Presets.Preset(SupportPresetIndex).LoadedSoundFile(SupportChannel) = Sr.ReadLine()
                 Presets.Preset(SupportPresetIndex).PathlistIndex(SupportChannel) = Sr.ReadLine()
                 Presets.Preset(SupportPresetIndex).SoundDeviceName(SupportChannel) = Sr.ReadLine()
