@@ -317,8 +317,7 @@ Partial Module File_ReadWrite
 			' "/home/show/". Without any separator, LastIndexOfAny is -1, Substring(0, 0) applies
 			' and the result is "".
 			Dim backslash As Integer = fullpath.LastIndexOfAny({"\"c, "/"c})
-			Dim filepath As String = fullpath.Substring(0, backslash + 1)
-			Return filepath
+			Return fullpath.Substring(0, backslash + 1)
 		End If
 	End Function
 	''' <summary>
