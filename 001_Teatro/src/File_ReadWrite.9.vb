@@ -401,11 +401,11 @@ NoSave:
                     If File.Exists(filename) = False Then
                         Exit Sub
                     Else
-                        Dim LoadPlaylist As Object
+                        Dim ProcessId As Object
                         ' Both paths are quoted so spaces in them survive the command line. With
                         ' Wait False, Shell returns at once and does not wait for the spreadsheet
                         ' application.
-                        LoadPlaylist = Shell("""" & ExternalExcelAppPath & """" & " """ & filename & """", AppWinStyle.NormalFocus, False, -1)
+                        ProcessId = Shell("""" & ExternalExcelAppPath & """" & " """ & filename & """", AppWinStyle.NormalFocus, False, -1)
                     End If
                 End If
             End If
