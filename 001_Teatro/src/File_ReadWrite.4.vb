@@ -28,7 +28,7 @@ Partial Module File_ReadWrite
         Dim spacerline As String
         Dim NumberOfEffects As Integer = 1
         Dim Channel As Short = 0
-        Dim Fle As Integer = 0
+        Dim FileIndex As Integer = 0
         Dim s As String = ""
 
         ' Spacer lines are read only to keep the position; their text is never used.
@@ -192,12 +192,12 @@ Partial Module File_ReadWrite
                         ' channel and restarts the file index at 0.
                         If Left(s, 16) = "{ChannelFileList" Then
                             Channel += 1
-                            Fle = 0
+                            FileIndex = 0
                         Else
                             ' Paths are numbered from 0 within a channel in file order. A path
                             ' that comes before the first header of a preset lands in channel 0.
-                            .ChannelFileList_FilePath(Channel, Fle) = s
-                            Fle += 1
+                            .ChannelFileList_FilePath(Channel, FileIndex) = s
+                            FileIndex += 1
                         End If
 
                     End If
@@ -269,7 +269,7 @@ Err_Renamed:
         Dim spacerline As String
         Dim NumberOfEffects As Integer = 1
         Dim Channel As Short = 0
-        Dim Fle As Integer = 0
+        Dim FileIndex As Integer = 0
         Dim s As String = ""
 
         ' Spacer lines are read only to keep the position.
@@ -426,12 +426,12 @@ Err_Renamed:
                         ' It moves to the next channel and restarts the file index at 0.
                         If Left(s, 16) = "{ChannelFileList" Then
                             Channel += 1
-                            Fle = 0
+                            FileIndex = 0
                         Else
                             ' A path that comes before the first header of a preset lands in
                             ' channel 0.
-                            .ChannelFileList_FilePath(Channel, Fle) = s
-                            Fle += 1
+                            .ChannelFileList_FilePath(Channel, FileIndex) = s
+                            FileIndex += 1
                         End If
 
                     End If
