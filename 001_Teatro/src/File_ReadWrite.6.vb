@@ -323,7 +323,7 @@ Partial Module File_ReadWrite
 
         '-- Pathes
         On Error Resume Next
-        Dim ch2 As Int32 = 0
+        Dim pathindex As Int32 = 0
         Dim channels As Int16 = 1
 
         While Not EOF(fnum)
@@ -339,20 +339,20 @@ Partial Module File_ReadWrite
             If Left$(s, 7) = "Channel" Then
                 channels = Val(Right$(s, 2))
                 channels = channels + 1
-                ch2 = 0
+                pathindex = 0
             Else
-                ' Each path line is copied to every slot read above that has a name. ch2 counts
+                ' Each path line is copied to every slot read above that has a name. pathindex counts
                 ' from 0, so PathlistIndex is 0-based and selects which path becomes the loaded
                 ' sound file.
                 For c As Integer = 1 To uc
                     If Presets.Preset(c).Name <> "" Then
-                        Presets.Preset(c).ChannelFileList_FilePath(channels, ch2) = s
-                        If Presets.Preset(c).PathlistIndex(channels) = ch2 Then
+                        Presets.Preset(c).ChannelFileList_FilePath(channels, pathindex) = s
+                        If Presets.Preset(c).PathlistIndex(channels) = pathindex Then
                             Presets.Preset(c).LoadedSoundFile(channels) = s
                         End If
                     End If
                 Next c
-                ch2 = ch2 + 1
+                pathindex = pathindex + 1
             End If
 
         End While
