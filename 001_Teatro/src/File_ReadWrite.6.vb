@@ -36,7 +36,7 @@ Partial Module File_ReadWrite
     Public Sub ReadPlaylistFormatT3_6(ByVal filename As String)
         On Error GoTo MyError
 
-        Dim s As String = "", uc As Integer = 0
+        Dim s As String = "", slotcount As Integer = 0
         Dim fnum As Integer = FreeFile()
         '-- store all data to vars
         FileOpen(fnum, filename, OpenMode.Input)
@@ -50,9 +50,9 @@ Partial Module File_ReadWrite
             Dim p As ClassPreset = Presets.Preset(slot)
 
             s = LineInput(fnum)
-            ' A "~" line ends the preset section. uc counts the slots read and limits which slots
+            ' A "~" line ends the preset section. slotcount counts the slots read and limits which slots
             ' receive paths.
-            If s = "~" Then Exit While Else uc = uc + 1
+            If s = "~" Then Exit While Else slotcount = slotcount + 1
             p.Name = s
 
             ' Every channel block must be read in full and in this order, because each field is
@@ -344,7 +344,7 @@ Partial Module File_ReadWrite
                 ' Each path line is copied to every slot read above that has a name. pathindex counts
                 ' from 0, so PathlistIndex is 0-based and selects which path becomes the loaded
                 ' sound file.
-                For c As Integer = 1 To uc
+                For c As Integer = 1 To slotcount
                     If Presets.Preset(c).Name <> "" Then
                         Presets.Preset(c).ChannelFileList_FilePath(channels, pathindex) = s
                         If Presets.Preset(c).PathlistIndex(channels) = pathindex Then
