@@ -11,15 +11,15 @@ Partial Module File_ReadWrite
 
         On Error GoTo ErrorHandler
 
-        Dim AudioIO As FileStream
+        Dim PlaylistStream As FileStream
         Dim PlaylistFile As StreamReader
         Dim Buffer As String
         Dim PresetCount As Integer
         Dim FileListChannel As Short
         Dim FileListCount As Integer
 
-        AudioIO = New FileStream(FileName, FileMode.Open, FileAccess.Read)
-        PlaylistFile = New StreamReader(AudioIO)
+        PlaylistStream = New FileStream(FileName, FileMode.Open, FileAccess.Read)
+        PlaylistFile = New StreamReader(PlaylistStream)
 
         PresetCount = 1
         FileListChannel = 0
@@ -168,15 +168,15 @@ Partial Module File_ReadWrite
 
         'CLOSE FILE
         PlaylistFile.Close()
-        AudioIO.Close()
-        AudioIO.Dispose()
+        PlaylistStream.Close()
+        PlaylistStream.Dispose()
 
         Exit Sub
 
 ErrorHandler:
         PlaylistFile.Close()
-        AudioIO.Close()
-        AudioIO.Dispose()
+        PlaylistStream.Close()
+        PlaylistStream.Dispose()
         ReportError("ReadPlaylistFormat_4_4")
 
     End Sub
@@ -185,15 +185,15 @@ ErrorHandler:
 
         On Error GoTo ErrorHandler
 
-        Dim AudioIO As FileStream
+        Dim PlaylistStream As FileStream
         Dim PlaylistFile As StreamReader
         Dim Buffer As String
         Dim PresetCount As Integer
         Dim FileListChannel As Short
         Dim FileListCount As Integer
 
-        AudioIO = New FileStream(FileName, FileMode.Open, FileAccess.Read)
-        PlaylistFile = New StreamReader(AudioIO)
+        PlaylistStream = New FileStream(FileName, FileMode.Open, FileAccess.Read)
+        PlaylistFile = New StreamReader(PlaylistStream)
 
         PresetCount = 1
         FileListChannel = 0
@@ -380,15 +380,15 @@ ErrorHandler:
 
         'CLOSE FILE
         PlaylistFile.Close()
-        AudioIO.Close()
-        AudioIO.Dispose()
+        PlaylistStream.Close()
+        PlaylistStream.Dispose()
 
         Exit Sub
 
 ErrorHandler:
         PlaylistFile.Close()
-        AudioIO.Close()
-        AudioIO.Dispose()
+        PlaylistStream.Close()
+        PlaylistStream.Dispose()
         ReportError("ReadPlaylistFormat_4_5")
 
     End Sub
