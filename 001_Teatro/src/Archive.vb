@@ -594,7 +594,7 @@ Err:
         Dim i As Integer
         Dim f As String
         Dim IncrementStep As Double
-        Dim errcount As Short
+        Dim playlistcount As Short
 
         ' Callers refuse an empty list, so this never divides by zero from the menu. The bar
         ' starts at 0 per file and the last file shows 100*(n-1)/n (4 files: 0, 25, 50, 75), hence
@@ -671,9 +671,9 @@ Err:
 
         ' Add playlist file if there is one
         If lblPlaylistName.Text <> "" Then
-            ' Here errcount is 1 when a playlist file is written, so the reported total includes
+            ' Here playlistcount is 1 when a playlist file is written, so the reported total includes
             ' it.
-            errcount = 1
+            playlistcount = 1
             Try
                 z.Entries.Add(lblPlaylistName.Text)
             Catch
@@ -685,13 +685,13 @@ Err:
                 GoTo CloseZip
             End Try
         Else
-            errcount = 0
+            playlistcount = 0
         End If
 
         If UILanguage = "english" Then
-            stbStatus.Text = (lstFilelist.Items.Count + errcount) & " files written to archive file!"
+            stbStatus.Text = (lstFilelist.Items.Count + playlistcount) & " files written to archive file!"
         Else
-            stbStatus.Text = (lstFilelist.Items.Count + errcount) & " Dateien in Archivdatei geschrieben!"
+            stbStatus.Text = (lstFilelist.Items.Count + playlistcount) & " Dateien in Archivdatei geschrieben!"
         End If
 
         ' close the zip file
@@ -713,7 +713,7 @@ CloseZip:
         ' Same progress scheme as CreateZipFile. An empty list is refused by mnuBackupToFolder
         ' before this is called.
         Dim IncrementStep As Double = 100 / lstFilelist.Items.Count
-        Dim errcount As Short
+        Dim playlistcount As Short
 
         ArchiveRestoreInProgress = True
 
@@ -762,16 +762,16 @@ CloseZip:
 
         ' Add playlist file if there is one
         If lblPlaylistName.Text <> "" Then
-            errcount = 1
+            playlistcount = 1
             My.Computer.FileSystem.CopyFile(lblPlaylistName.Text, foldername & ExtractFilename(lblPlaylistName.Text, True), True)
         Else
-            errcount = 0
+            playlistcount = 0
         End If
 
         If UILanguage = "english" Then
-            stbStatus.Text = (lstFilelist.Items.Count + errcount) & " files copied to folder!"
+            stbStatus.Text = (lstFilelist.Items.Count + playlistcount) & " files copied to folder!"
         Else
-            stbStatus.Text = (lstFilelist.Items.Count + errcount) & " Dateien in Ordner kopiert!"
+            stbStatus.Text = (lstFilelist.Items.Count + playlistcount) & " Dateien in Ordner kopiert!"
         End If
 
 CloseProgress:
