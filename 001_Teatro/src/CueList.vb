@@ -910,10 +910,10 @@ InputError:
 
     Private Sub SfCueListGrid_MouseDown(sender As Object, e As MouseEventArgs) Handles SfCueListGrid.MouseDown
         Dim point As New Point(e.X, e.Y)
-        Dim rcIndex, relIndex As Integer
-        SfCueListGrid.PointToRowCol(point, rcIndex, relIndex)
-        SfGridCuelist_Selected_Row = rcIndex
-        SfCuelistGrid_Mark_Channel(rcIndex)
+        Dim rowIndex, colIndex As Integer
+        SfCueListGrid.PointToRowCol(point, rowIndex, colIndex)
+        SfGridCuelist_Selected_Row = rowIndex
+        SfCuelistGrid_Mark_Channel(rowIndex)
     End Sub
 
     Private Sub SfCueListGrid_MouseWheel(sender As Object, e As MouseEventArgs) Handles SfCueListGrid.MouseWheel
@@ -924,21 +924,21 @@ InputError:
 
         Dim curcell As GridCurrentCell = SfCueListGrid.CurrentCell
         Dim point As New Point(e.X, e.Y)
-        Dim rcIndex, relIndex As Integer
-        SfCueListGrid.PointToRowCol(point, rcIndex, relIndex)
+        Dim rowIndex, colIndex As Integer
+        SfCueListGrid.PointToRowCol(point, rowIndex, colIndex)
 
         ' Header cells (row or column 0) and points outside the grid are ignored. Only the
         ' timecode cell of a used row reacts to the wheel.
-        If rcIndex < 1 Or relIndex < 1 Then Exit Sub
+        If rowIndex < 1 Or colIndex < 1 Then Exit Sub
 
-        Select Case relIndex
+        Select Case colIndex
             Case TimecodeColumn
                 ' Rows without a function, and rows whose time follows the end of the sound, keep
                 ' their time. This matches the editing lock in CurrentCellActivating.
-                If SfCueListGrid(rcIndex, FunctionColumn).Text = "-" Then Exit Sub
-                If SfCueListGrid(rcIndex, AutoCueColumn).Text <> "-" Then Exit Sub
+                If SfCueListGrid(rowIndex, FunctionColumn).Text = "-" Then Exit Sub
+                If SfCueListGrid(rowIndex, AutoCueColumn).Text <> "-" Then Exit Sub
 
-                Cueline_row = rcIndex
+                Cueline_row = rowIndex
                 Cuelist_cellvalue = Preset_TempBuffer.ChannelCueList_Time(SelectedChannel, Cueline_row)
 
                 ' The most selective key combination is checked last
@@ -984,9 +984,9 @@ InputError:
                 ' This runs even when stepwidth is 0, so turning the wheel without Ctrl rewrites
                 ' the same time and re-registers the cue point unchanged.
                 Preset_TempBuffer.ChannelCueList_Time(SelectedChannel, Cueline_row) = Cuelist_cellvalue
-                SfCueListGrid(rcIndex, TimecodeColumn).Text = ConvertMillisecondsToTimeString(Cuelist_cellvalue, False)
+                SfCueListGrid(rowIndex, TimecodeColumn).Text = ConvertMillisecondsToTimeString(Cuelist_cellvalue, False)
                 Update_Existing_CuePoint(SelectedChannel, Cueline_row, Preset_TempBuffer.ChannelCueList_Time(SelectedChannel, Cueline_row))
-                SfCueListGrid_Update_Marker_In_Range_Editor(rcIndex)
+                SfCueListGrid_Update_Marker_In_Range_Editor(rowIndex)
 
             Case Else
         End Select
