@@ -636,7 +636,7 @@ CatchError:
     ' Start CueList Grid Events ---------------------------------------'
     Private Sub SfCueListGrid_CurrentCellActivating(sender As Object, e As GridCurrentCellActivatingEventArgs) Handles SfCueListGrid.CurrentCellActivating
         ' Header cells are never edited.
-        If e.RowIndex = 0 Or e.ColIndex = 0 Then
+        If e.RowIndex = ColumnHeader Or e.ColIndex = RowHeader Then
             Exit Sub
         End If
         ' Read the old value
