@@ -484,11 +484,8 @@ CatchError:
 
     ' Puts 00:00:000 in the timecode field
     Private Sub ClearSoundEndTCInTimeField(row As Integer)
-        Dim Result_MS As Integer = 0
-        Dim Result As String
-        Result = "00:00:000"
-        SfCueListGrid(row, TimecodeColumn).Text = Result
-        Preset_TempBuffer.ChannelCueList_Time(SelectedChannel, row) = Result_MS
+        SfCueListGrid(row, TimecodeColumn).Text = "00:00:000"
+        Preset_TempBuffer.ChannelCueList_Time(SelectedChannel, row) = 0
         Update_Existing_CuePoint(SelectedChannel, row, 0)
     End Sub
 
