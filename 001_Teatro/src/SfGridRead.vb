@@ -1041,9 +1041,7 @@ Module SfGridRead
 
     Sub SfGrid_Static_Textboxes_Delegate(ByVal tag As String)
 
-        Dim databasevariable As String = tag
-
-        Select Case databasevariable
+        Select Case tag
             Case "Time"
                 LocateTime.Show()
             Case "GPIO In", "GPIO Out"
