@@ -986,8 +986,6 @@ Module SfGridWrite
 
         ' Copy the setting of channel 'sourcechannel' to channel range startchannel to endchannel
         '
-        Dim i, c As Short
-        '
         ' If no range is defined, then exit the call
         '
         If Not SfGrid_RangeIsActive Then Exit Sub
@@ -1000,12 +998,10 @@ Module SfGridWrite
         ' but skip the one that matches the 'sourcechannel' setting.
         ' As this is the source of the copy operation, it is not affected.
         '
-        c = startchannel
-        i = endchannel
 
         ' If startchannel is greater than endchannel, the loop does not run. A sourcechannel
         ' outside the range is never skipped, so every channel in the range is written.
-        For channel As Short = c To i
+        For channel As Short = startchannel To endchannel
             If channel = sourcechannel Then Continue For
             '
             ' If a matching parameter is found, copy it to all other channels of the selected channel range
