@@ -1784,15 +1784,14 @@ bye:
 
     Private Function InitializeResourceFont(ByVal resourceFont As Byte()) As Font
 
-        Dim fontBuffer() As Byte = resourceFont
         Dim mem As IntPtr
         ' The relative path resolves against the process working directory. If the file is not
         ' there, AddFontFile throws.
         fonts.AddFontFile("..\..\Resources\BravaRia.ttf")
 
         ' Save the font to memory.
-        mem = Runtime.InteropServices.Marshal.AllocCoTaskMem(fontBuffer.Length)
-        Runtime.InteropServices.Marshal.Copy(fontBuffer, 0, mem, fontBuffer.Length)
+        mem = Runtime.InteropServices.Marshal.AllocCoTaskMem(resourceFont.Length)
+        Runtime.InteropServices.Marshal.Copy(resourceFont, 0, mem, resourceFont.Length)
         Syncfusion.Drawing.FontUtil.AddMemoryFont(mem, resourceFont.Length)
         Runtime.InteropServices.Marshal.FreeCoTaskMem(mem)
 
