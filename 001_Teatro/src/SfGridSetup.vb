@@ -1596,14 +1596,13 @@ L1:
         Dim ProgressbarRenderer As Syncfusion.Windows.Forms.Grid.GridProgressBarCellRenderer =
             CType(MainForm.SfGrid.GetCellRenderer(1, SfG_Progress), GridProgressBarCellRenderer)
 
-        ' Uses the same reflection path as Set_Progressbar_Font. The argument is overwritten, so
+        ' Uses the same reflection path as Set_Progressbar_Font. The argument is not used, so
         ' the result is always the font currently on the progress-bar renderer.
         Dim Field = ProgressbarRenderer.GetType().GetField("progressBar", System.Reflection.BindingFlags.Instance Or System.Reflection.BindingFlags.NonPublic)
 
         Dim progress As GridProgressBar = CType(Field.GetValue(ProgressbarRenderer), GridProgressBar)
 
-        fnt = progress.Font
-        Return fnt
+        Return progress.Font
 
     End Function
 
