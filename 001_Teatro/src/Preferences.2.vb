@@ -141,7 +141,7 @@ Partial Public Class Preferences
         ' Channels 1 to 64 get the volume in both the audio engine and the grid cell. The knob of
         ' the selected channel is refreshed afterwards.
         For x As Short = 1 To 64
-            Audio.SetVolume(CShort(x), CSng(updDefaultVolume.Value))
+            Audio.SetVolume(x, CSng(updDefaultVolume.Value))
             SfGridWrite.Set_Volume(x, CSng(updDefaultVolume.Value))
         Next
 
