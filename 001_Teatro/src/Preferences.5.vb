@@ -68,16 +68,14 @@ Partial Public Class Preferences
             End Select
 
 
-            ' These case numbers and the SfPIOGrid_*Column constants used in the stores name the
-            ' same columns, so keep them in step. The invert column is handled in
-            ' CurrentCellChanged, not here.
+            ' The invert column is handled in CurrentCellChanged, not here.
             Select Case CurCell.ColIndex
 
 
                 '
                 ' If the column is the PIO Direction
                 '
-                Case 2
+                Case SfPIOGrid_DirectionColumn
 
                     ' The direction stores below read from the port's first row (1, 9 or 17), not
                     ' from the edited row. This call must therefore run first. If the user edits
@@ -191,7 +189,7 @@ Partial Public Class Preferences
                     '
                     ' If the column is the PIO Function
                     '
-                Case 3
+                Case SfPIOGrid_FunctionColumn
 
                     ' Function, interval and duration are stored per line. The grid row number is
                     ' used directly as the array index and as the registry suffix. For example,
@@ -226,7 +224,7 @@ Partial Public Class Preferences
                     '
                     ' If the column is the PIO Interval
                     '
-                Case 5
+                Case SfPIOGrid_IntervalColumn
 
                     ' Runs before the cell text is read, so what gets stored is the cell's text
                     ' after this call.
@@ -258,7 +256,7 @@ Partial Public Class Preferences
                     '
                     ' If the column is the PIO Duration
                     '
-                Case 6
+                Case SfPIOGrid_DurationColumn
 
                     ' Runs before the cell text is read, so what gets stored is the cell's text
                     ' after this call.
