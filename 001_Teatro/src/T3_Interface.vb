@@ -1619,7 +1619,7 @@ out_of_range_error:
                 End If
             End If
         End If
-        If SoundlistToolTip.GetToolTip(lst_T3_Soundlist(ch)) = tt Then Exit Sub ' #453 Verhindert permanentes Feuern des MouseMove-Events bei Laden über Netzwerkpfad, wenn der Cursor reglos über dem Listeneintrag stehen bleibt.
+        If SoundlistToolTip.GetToolTip(lst_T3_Soundlist(ch)) = tt Then Exit Sub ' Verhindert permanentes Feuern des MouseMove-Events bei Laden über Netzwerkpfad, wenn der Cursor reglos über dem Listeneintrag stehen bleibt.
         SoundlistToolTip.SetToolTip(lst_T3_Soundlist(ch), tt)
     End Sub
 
