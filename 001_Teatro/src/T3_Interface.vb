@@ -322,64 +322,56 @@ Module T3_Interface
     ''' written back.
     ''' </summary>
     Public Sub T3_Set_Restart(ByVal channel As Short, ByVal state As Boolean)
-        ' STATE_OUT_OF_RANGE equals True, so the second Case is the checked branch. The same holds
-        ' in the setters below.
-        Const STATE_OUT_OF_RANGE As Boolean = True
         If Not T3_Interface_range_check(channel) Then Exit Sub
         channel -= T3_channel_offset
         Select Case state
             Case False : chk_T3_Restart(channel).Checked = False
-            Case STATE_OUT_OF_RANGE : chk_T3_Restart(channel).Checked = True
+            Case True : chk_T3_Restart(channel).Checked = True
         End Select
     End Sub
 
     Public Sub T3_Set_Loop(ByVal channel As Short, ByVal state As Boolean)
-        Const STATE_OUT_OF_RANGE As Boolean = True
         If Not T3_Interface_range_check(channel) Then Exit Sub
         channel -= T3_channel_offset
         Select Case state
             Case False : chk_T3_Loop(channel).Checked = False
-            Case STATE_OUT_OF_RANGE : chk_T3_Loop(channel).Checked = True
+            Case True : chk_T3_Loop(channel).Checked = True
         End Select
     End Sub
 
     Public Sub T3_Set_Pause(ByVal channel As Short, ByVal state As Boolean)
-        Const STATE_OUT_OF_RANGE As Boolean = True
         If Not T3_Interface_range_check(channel) Then Exit Sub
         channel -= T3_channel_offset
         Select Case state
             Case False : chk_T3_Pause(channel).Checked = False
-            Case STATE_OUT_OF_RANGE : chk_T3_Pause(channel).Checked = True
+            Case True : chk_T3_Pause(channel).Checked = True
         End Select
     End Sub
 
     Public Sub T3_Set_Hold(ByVal channel As Short, ByVal state As Boolean)
-        Const STATE_OUT_OF_RANGE As Boolean = True
         If Not T3_Interface_range_check(channel) Then Exit Sub
         channel -= T3_channel_offset
         Select Case state
             Case False : chk_T3_Hold(channel).Checked = False
-            Case STATE_OUT_OF_RANGE : chk_T3_Hold(channel).Checked = True
+            Case True : chk_T3_Hold(channel).Checked = True
         End Select
     End Sub
 
     Public Sub T3_Set_Jump(ByVal channel As Short, ByVal state As Boolean)
-        Const STATE_OUT_OF_RANGE As Boolean = True
         If Not T3_Interface_range_check(channel) Then Exit Sub
         channel -= T3_channel_offset
         Select Case state
             Case False : chk_T3_Jump(channel).Checked = False
-            Case STATE_OUT_OF_RANGE : chk_T3_Jump(channel).Checked = True
+            Case True : chk_T3_Jump(channel).Checked = True
         End Select
     End Sub
 
     Public Sub T3_Set_Autostart(ByVal channel As Short, ByVal state As Boolean)
-        Const STATE_OUT_OF_RANGE As Boolean = True
         If Not T3_Interface_range_check(channel) Then Exit Sub
         channel -= T3_channel_offset
         Select Case state
             Case False : chk_T3_Autostart(channel).Checked = False
-            Case STATE_OUT_OF_RANGE : chk_T3_Autostart(channel).Checked = True
+            Case True : chk_T3_Autostart(channel).Checked = True
         End Select
     End Sub
 
@@ -398,12 +390,11 @@ Module T3_Interface
     End Sub
 
     Public Sub T3_Set_Range(ByVal channel As Short, ByVal state As Boolean)
-        Const STATE_OUT_OF_RANGE As Boolean = True
         If Not T3_Interface_range_check(channel) Then Exit Sub
         channel -= T3_channel_offset
         Select Case state
             Case False : chk_T3_Range(channel).Checked = False
-            Case STATE_OUT_OF_RANGE : chk_T3_Range(channel).Checked = True
+            Case True : chk_T3_Range(channel).Checked = True
         End Select
     End Sub
 
