@@ -243,7 +243,7 @@ Module T3_Interface
         ' screen.
         For ch_index = 1 To 64
             ' Meter ids are absolute channels 1 to 64, the same numbers passed to Create.
-            MainForm.ADJS.DisplayVUMeter.Show(CShort(ch_index), False)
+            MainForm.ADJS.DisplayVUMeter.Show(ch_index, False)
             lbl_T3_LevelIndicator(ch_index).Visible = False
         Next
         '*************************************************************************************************************************************
@@ -505,7 +505,7 @@ Module T3_Interface
         On Error GoTo out_of_range_error
         '*************************************************************************************************************************************
         If Not T3_Interface_range_check(channel) Then Exit Sub
-        list = CShort(channel - T3_channel_offset)
+        list = channel - T3_channel_offset
         '*************************************************************************************************************************************
         With lst_T3_Soundlist(list)
             .BeginUpdate()
@@ -693,9 +693,9 @@ out_of_range_error:
         Dim ctr_offset As Integer = 0
         With MainForm
             For iterator As Short = 1 To 64
-                lbl_T3_LevelIndicator(CShort(iterator)) = New Label
+                lbl_T3_LevelIndicator(iterator) = New Label
                 ' The panel index is iterator - ctr_offset, which always stays within 1 to 8.
-                pnl_T3_Channel(iterator - ctr_offset).Controls.Add(lbl_T3_LevelIndicator(CShort(iterator)))
+                pnl_T3_Channel(iterator - ctr_offset).Controls.Add(lbl_T3_LevelIndicator(iterator))
                 lbl_T3_LevelIndicator(iterator).Top = .lbl_T3_LevelIndicator_Template.Top
                 lbl_T3_LevelIndicator(iterator).Left = .lbl_T3_LevelIndicator_Template.Left
                 lbl_T3_LevelIndicator(iterator).Width = .lbl_T3_LevelIndicator_Template.Width
@@ -1568,8 +1568,8 @@ out_of_range_error:
     ''' </summary>
     Private Sub Listbox_T3_Soundlist_MouseDown(ByVal sender As System.Object, ByVal e As System.EventArgs)
         Dim ch As Short = CShort(CType(sender, ListBox).Tag)
-        If SelectedChannel <> CType(ch + T3_channel_offset, Short) Then
-            SelectChannel(CType(ch + T3_channel_offset, Short))
+        If SelectedChannel <> ch + T3_channel_offset Then
+            SelectChannel(ch + T3_channel_offset)
         End If
         ' Kept in a public field so code outside this handler can read the list last clicked.
         T3_SelectedListbox = CType(sender, ListBox)
@@ -1698,8 +1698,8 @@ out_of_range_error:
         Dim ch As Short = CType(trb_Sender.Tag, Short)
         Dim val As Short = CType(trb_Sender.Value, Short)
         '*************************************************************************************************************************************
-        If FENNEVIA.ADJS_ChannelIsPlaying(CType(ch + T3_channel_offset, Short)) Then
-            FENNEVIA.ADJS_SetPlaybackPositionPercent(CType(ch + T3_channel_offset, Short), val)
+        If FENNEVIA.ADJS_ChannelIsPlaying(ch + T3_channel_offset) Then
+            FENNEVIA.ADJS_SetPlaybackPositionPercent(ch + T3_channel_offset, val)
         End If
         ' Must run on every release, or the slider would stay frozen against engine updates.
         slider_update_prohibited = 0
@@ -1713,11 +1713,11 @@ out_of_range_error:
         Dim trb_Sender As TrackBar = CType(sender, TrackBar)
         Dim ch As Short = CType(trb_Sender.Tag, Short)
         Dim val As Short = CType(trb_Sender.Value, Short)
-        Dim sound_length As Integer = FENNEVIA.ADJS_GetSoundLengthMSec(CType(ch + T3_channel_offset, Short))
+        Dim sound_length As Integer = FENNEVIA.ADJS_GetSoundLengthMSec(ch + T3_channel_offset)
         '*************************************************************************************************************************************
         If val = 100 Then trb_Sender.Value = 99
         Try
-            If FENNEVIA.ADJS_ChannelIsPlaying(CType(ch + T3_channel_offset, Short)) Then
+            If FENNEVIA.ADJS_ChannelIsPlaying(ch + T3_channel_offset) Then
                 ' sound_length / 100 is a floating-point division. The product is rounded by CInt.
                 Dim preview_time_position_ms As Integer = CInt((sound_length / 100) * val)
                 lbl_T3_Position(ch).Text = FENNEVIA.ADJS_ConvertMSToTimeString(preview_time_position_ms, True, False)
@@ -1739,8 +1739,8 @@ out_of_range_error:
         Dim val As Short = CType(trb_Sender.Value, Short)
         '*************************************************************************************************************************************
         If val = 100 Then trb_Sender.Value = 99
-        If FENNEVIA.ADJS_ChannelIsPlaying(CType(ch + T3_channel_offset, Short)) Then
-            FENNEVIA.ADJS_SetPlaybackPositionPercent(CType(ch + T3_channel_offset, Short), val)
+        If FENNEVIA.ADJS_ChannelIsPlaying(ch + T3_channel_offset) Then
+            FENNEVIA.ADJS_SetPlaybackPositionPercent(ch + T3_channel_offset, val)
         End If
     End Sub
 
