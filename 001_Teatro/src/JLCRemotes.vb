@@ -313,9 +313,9 @@ ErrorHandler:
 
                 Select Case updown
                     Case 0
-                        PlayButtonPressed(CShort(button_number + JLC_ChannelOffset))
+                        PlayButtonPressed(button_number + JLC_ChannelOffset)
                     Case 1
-                        PlayButtonReleased(CShort(button_number + JLC_ChannelOffset))
+                        PlayButtonReleased(button_number + JLC_ChannelOffset)
                 End Select
 
             Case 2
