@@ -77,9 +77,9 @@ Partial Module GPIO
 
         For i = 1 To 24
 
-            My.Computer.Registry.SetValue("HKEY_CURRENT_USER\Software\TELLAVO Software\Teatro 5\GPIO", "PIOFunctionDevice1Line" & CStr(i), CStr(PIOFunctionDevice1Line_Buffer(i)))
-            My.Computer.Registry.SetValue("HKEY_CURRENT_USER\Software\TELLAVO Software\Teatro 5\GPIO", "PIOFunctionDevice2Line" & CStr(i), CStr(PIOFunctionDevice2Line_Buffer(i)))
-            My.Computer.Registry.SetValue("HKEY_CURRENT_USER\Software\TELLAVO Software\Teatro 5\GPIO", "PIOFunctionDevice3Line" & CStr(i), CStr(PIOFunctionDevice3Line_Buffer(i)))
+            My.Computer.Registry.SetValue("HKEY_CURRENT_USER\Software\TELLAVO Software\Teatro 5\GPIO", "PIOFunctionDevice1Line" & CStr(i), PIOFunctionDevice1Line_Buffer(i))
+            My.Computer.Registry.SetValue("HKEY_CURRENT_USER\Software\TELLAVO Software\Teatro 5\GPIO", "PIOFunctionDevice2Line" & CStr(i), PIOFunctionDevice2Line_Buffer(i))
+            My.Computer.Registry.SetValue("HKEY_CURRENT_USER\Software\TELLAVO Software\Teatro 5\GPIO", "PIOFunctionDevice3Line" & CStr(i), PIOFunctionDevice3Line_Buffer(i))
 
             ' Invert flags are written as the literal strings "True" and "False", matching the
             ' text form of the Active flags and of the registry reset.
