@@ -515,7 +515,7 @@ ErrorHandler:
     End Sub
     'soundname einblenden
     Public Sub EA408DrawSoundName(ByVal sname As String, ByVal channel As Int16, ByVal flash As Boolean)
-        Dim zz As String = ""
+        Dim nameField As String = ""
         Dim displayLength As Integer = 0
         ' Names are drawn only while EA408ActiveScreen is 1, so callers must call EA408MainScreen
         ' before EA408DrawAllSoundnames. EA408DrawAllSoundnames sets screen 1 only after its loop.
@@ -545,22 +545,22 @@ ErrorHandler:
         ' 35, and the time uses 36 to 40.
         Select Case Len(nameOut)
             Case 0
-                zz = Space(displayLength + 1)
+                nameField = Space(displayLength + 1)
             Case Is < displayLength
-                zz = Space(displayLength + 1)
-                zz = LSet(nameOut, displayLength + 1)
+                nameField = Space(displayLength + 1)
+                nameField = LSet(nameOut, displayLength + 1)
             Case displayLength
-                zz = nameOut
+                nameField = nameOut
             Case Is > displayLength
-                zz = Left(nameOut, displayLength) & "~"
+                nameField = Left(nameOut, displayLength) & "~"
         End Select
         FillComQueue(ESC & "O1," & channel)
         ' ESC B and ESC N around the name keep flashing to this row.
         If flash Then FillComQueue(ESC & "B")
         If EA408ChannelCursor = channel Then  'show cursor
-            FillComQueue(Trim(Str(channel)) & Chr(16) & zz) 'add soundname
+            FillComQueue(Trim(Str(channel)) & Chr(16) & nameField) 'add soundname
         Else
-            FillComQueue(Trim(Str(channel)) & ":" & zz) 'add soundname
+            FillComQueue(Trim(Str(channel)) & ":" & nameField) 'add soundname
         End If
         If flash Then FillComQueue(ESC & "N")
     End Sub
@@ -580,26 +580,26 @@ ErrorHandler:
     End Sub
     'alle namen einblenden
     Public Sub EA408DrawAllSoundnames()
-        Dim zz As String
+        Dim soundname As String
         Dim i As Int16
         For i = 1 To 8
             If Preset_TempBuffer.IsCaption(i) Then    'Caption?
-                zz = Preset_TempBuffer.ChannelFileList_FilePath(i, Preset_TempBuffer.PathlistIndex(i))
+                soundname = Preset_TempBuffer.ChannelFileList_FilePath(i, Preset_TempBuffer.PathlistIndex(i))
             Else
                 If ADJS_SoundIsLoaded(i) = True Then
-                    zz = ExtractFilename(Preset_TempBuffer.LoadedSoundFile(i), False)
+                    soundname = ExtractFilename(Preset_TempBuffer.LoadedSoundFile(i), False)
                 Else
                     If UILanguage = "english" Then
-                        zz = "***File not found***"
+                        soundname = "***File not found***"
                     Else
-                        zz = "***Datei nicht gefunden***"
+                        soundname = "***Datei nicht gefunden***"
                     End If
                 End If
             End If
             If ADJS_ChannelIsPlaying(i) = True Then                    'playing?
-                EA408DrawSoundName(zz, i, True)     'draw name
+                EA408DrawSoundName(soundname, i, True)     'draw name
             Else                                                                 'not playing?
-                EA408DrawSoundName(zz, i, False)    'draw name
+                EA408DrawSoundName(soundname, i, False)    'draw name
             End If
             If ADJS_SoundIsLoaded(i) = True Then                       'Sound loaded?
                 EA408DrawSoundTime(ADJS_GetSoundLengthStringShort(i), i) 'draw time
