@@ -237,11 +237,11 @@ Errorhandler:
         End If
     End Sub
 
-    Public Sub TR2_ComDispatcher(ByVal v1 As Integer, ByVal v2 As Integer)
-        If v2 = 1 Then
-            GCK972_KeyMessages(v1)
+    Public Sub TR2_ComDispatcher(ByVal keyCode As Integer, ByVal pressed As Integer)
+        If pressed = 1 Then
+            GCK972_KeyMessages(keyCode)
         Else
-            GCK972_PlayWhileHold(v1)
+            GCK972_PlayWhileHold(keyCode)
         End If
     End Sub
 
