@@ -221,20 +221,19 @@ Partial Module GPIO
         Preferences.SfPIOGrid2(17, SfPIOGrid_PortColumn).Text = "3"
         Preferences.SfPIOGrid3(17, SfPIOGrid_PortColumn).Text = "3"
 
-        ' The covered ranges merge column 0 over each group of eight rows. This makes the port
-        ' numbers written at rows 1, 9 and 17 span their lines. The ranges use 0 directly, not
-        ' SfPIOGrid_PortColumn, so changing that constant would not move them.
-        Preferences.SfPIOGrid1.CoveredRanges.Add(GridRangeInfo.Cells(1, 0, 8, 0))
-        Preferences.SfPIOGrid1.CoveredRanges.Add(GridRangeInfo.Cells(9, 0, 16, 0))
-        Preferences.SfPIOGrid1.CoveredRanges.Add(GridRangeInfo.Cells(17, 0, 24, 0))
+        ' The covered ranges merge the port column over each group of eight rows. This makes the
+        ' port numbers written at rows 1, 9 and 17 span their lines.
+        Preferences.SfPIOGrid1.CoveredRanges.Add(GridRangeInfo.Cells(1, SfPIOGrid_PortColumn, 8, SfPIOGrid_PortColumn))
+        Preferences.SfPIOGrid1.CoveredRanges.Add(GridRangeInfo.Cells(9, SfPIOGrid_PortColumn, 16, SfPIOGrid_PortColumn))
+        Preferences.SfPIOGrid1.CoveredRanges.Add(GridRangeInfo.Cells(17, SfPIOGrid_PortColumn, 24, SfPIOGrid_PortColumn))
 
-        Preferences.SfPIOGrid2.CoveredRanges.Add(GridRangeInfo.Cells(1, 0, 8, 0))
-        Preferences.SfPIOGrid2.CoveredRanges.Add(GridRangeInfo.Cells(9, 0, 16, 0))
-        Preferences.SfPIOGrid2.CoveredRanges.Add(GridRangeInfo.Cells(17, 0, 24, 0))
+        Preferences.SfPIOGrid2.CoveredRanges.Add(GridRangeInfo.Cells(1, SfPIOGrid_PortColumn, 8, SfPIOGrid_PortColumn))
+        Preferences.SfPIOGrid2.CoveredRanges.Add(GridRangeInfo.Cells(9, SfPIOGrid_PortColumn, 16, SfPIOGrid_PortColumn))
+        Preferences.SfPIOGrid2.CoveredRanges.Add(GridRangeInfo.Cells(17, SfPIOGrid_PortColumn, 24, SfPIOGrid_PortColumn))
 
-        Preferences.SfPIOGrid3.CoveredRanges.Add(GridRangeInfo.Cells(1, 0, 8, 0))
-        Preferences.SfPIOGrid3.CoveredRanges.Add(GridRangeInfo.Cells(9, 0, 16, 0))
-        Preferences.SfPIOGrid3.CoveredRanges.Add(GridRangeInfo.Cells(17, 0, 24, 0))
+        Preferences.SfPIOGrid3.CoveredRanges.Add(GridRangeInfo.Cells(1, SfPIOGrid_PortColumn, 8, SfPIOGrid_PortColumn))
+        Preferences.SfPIOGrid3.CoveredRanges.Add(GridRangeInfo.Cells(9, SfPIOGrid_PortColumn, 16, SfPIOGrid_PortColumn))
+        Preferences.SfPIOGrid3.CoveredRanges.Add(GridRangeInfo.Cells(17, SfPIOGrid_PortColumn, 24, SfPIOGrid_PortColumn))
 
     End Sub
 
