@@ -1,7 +1,7 @@
 Imports AudioDjStudio
 Imports Teatro
 
-''' <summary>Channel playback (jobs 1-4, 11, 12): F-keys, grid buttons, groups, locate, settings, cue list and cue-in.</summary>
+''' <summary>Channel playback: F-keys, grid buttons, groups, locate, settings, cue list and cue-in.</summary>
 Public Class AudioJobsTests
 
     Private Shared Function Status(channel As Short) As enumPlayerStatus

@@ -1,6 +1,6 @@
 Imports Teatro
 
-''' <summary>Channel clipboards, playlists, presets, sound lists, loading and preview (jobs 5-10).</summary>
+''' <summary>Channel clipboards, playlists, presets, sound lists, loading and preview.</summary>
 Public Class FileJobsTests
 
     ''' <summary>Drops files on the sound list as the Explorer does.</summary>
@@ -53,7 +53,7 @@ Public Class FileJobsTests
         Assert.DoesNotContain(Shown(), Function(d) d.StartsWith("Error"))
     End Sub
 
-    '  Job 5: channel clipboard
+    '  Channel clipboard
 
     <Fact>
     Public Sub CutChannelMovesTheRestUpAndInsertPutsItBackWhileCopyPasteDuplicates()
@@ -154,7 +154,7 @@ Public Class FileJobsTests
                   End Sub)
     End Sub
 
-    '  Job 6: playlists
+    '  Playlists
 
     ''' <summary>Every per-channel field that the 5.0 format stores, with a value unlike its default.</summary>
     Private Shared ReadOnly ChannelFields As New Dictionary(Of String, Object) From {
@@ -350,7 +350,7 @@ Public Class FileJobsTests
                   End Sub)
     End Sub
 
-    '  Job 7: presets
+    '  Presets
 
     <Fact>
     Public Sub RecallPresetRestoresWhatWasKept()
@@ -411,7 +411,7 @@ Public Class FileJobsTests
                   End Sub)
     End Sub
 
-    '  Job 8: sound list
+    '  Sound list
 
     <Fact>
     Public Sub SoundListAddsNextLoadsAfterTheDelayAndRemoveLoadsTheNeighbour()
@@ -477,7 +477,7 @@ Public Class FileJobsTests
                   End Sub)
     End Sub
 
-    '  Job 9: loading a sound
+    '  Loading a sound
 
     <Fact>
     Public Sub OpenedSoundShowsItsNameAndLengthAndAMissingFileIsReported()
@@ -496,7 +496,7 @@ Public Class FileJobsTests
                   End Sub)
     End Sub
 
-    '  Job 10: preview and favourites
+    '  Preview and favourites
 
     <Fact>
     Public Sub PreviewCellPlaysTheChannelsSoundOnThePreviewPlayerAndStopsIt()

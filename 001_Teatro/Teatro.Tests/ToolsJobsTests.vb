@@ -1,7 +1,7 @@
 Imports System.Reflection
 Imports Teatro
 
-''' <summary>Tools, grid layout, tracksheet and play log (jobs 13 to 19).</summary>
+''' <summary>Tools, grid layout, tracksheet and play log.</summary>
 Public Class ToolsJobsTests
 
     Private Shared ReadOnly Folder As String = Path.Combine(Path.GetTempPath(), "teatro-tools-" & Guid.NewGuid().ToString("N"))
@@ -55,7 +55,7 @@ Public Class ToolsJobsTests
         editor.Close()
     End Sub
 
-    ' ---- Job 13: audio editor -------------------------------------------------------------
+    ' ---- Audio editor ---------------------------------------------------------------------
 
     <Fact>
     Public Sub AudioEditorDeletesARangeUndoesItAndSavesTheEdit()
@@ -114,7 +114,7 @@ Public Class ToolsJobsTests
                           End Sub)
     End Sub
 
-    ' ---- Job 14: external wave editor -----------------------------------------------------
+    ' ---- External wave editor -------------------------------------------------------------
 
     <Fact>
     Public Sub ExternalEditorIsStartedWithTheChannelsSound()
@@ -162,7 +162,7 @@ Public Class ToolsJobsTests
                           End Sub)
     End Sub
 
-    ' ---- Job 15: CD ripping ---------------------------------------------------------------
+    ' ---- CD ripping -----------------------------------------------------------------------
 
     <Fact>
     Public Sub CdRippingWithoutADriveListsNoDriveAndNoTracks()
@@ -212,7 +212,7 @@ Public Class ToolsJobsTests
                           End Sub)
     End Sub
 
-    ' ---- Job 16: backup, test and restore of an archive ------------------------------------
+    ' ---- Backup, test and restore of an archive --------------------------------------------
 
     <Fact>
     Public Sub ArchiveBacksUpAPlaylistAndRestoresItWithConformedPaths()
@@ -264,7 +264,7 @@ Public Class ToolsJobsTests
                           End Sub)
     End Sub
 
-    ' ---- Job 17: grid layout and columns --------------------------------------------------
+    ' ---- Grid layout and columns ----------------------------------------------------------
 
     <Fact>
     Public Sub GridLayoutKeepsHiddenColumnsWidthsAndFrozenColumns()
@@ -355,7 +355,7 @@ Public Class ToolsJobsTests
                           End Sub)
     End Sub
 
-    ' ---- Job 18: tracksheet ---------------------------------------------------------------
+    ' ---- Tracksheet -----------------------------------------------------------------------
 
     <Fact>
     Public Sub TracksheetIsSavedAsASheetOfInfoSoundAndLength()
@@ -377,7 +377,7 @@ Public Class ToolsJobsTests
                           End Sub)
     End Sub
 
-    ' ---- Job 19: play log -----------------------------------------------------------------
+    ' ---- Play log -------------------------------------------------------------------------
 
     <Fact>
     Public Sub PlayLogRecordsAPlaySavesAndLoadsItBack()
