@@ -506,21 +506,21 @@ Public Class FileJobsTests
                       Main.SelectChannel(11)
                       File_ReadWrite.OpenSoundSilent(11, Wav("Teatro Preview", 3000))
                       Try
-                          SfGridRead.SfGrid_PushButtons_Evaluate(11, 13, True)
+                          SfGridRead.SfGrid_PushButtons_Evaluate(11, SfGridWrite.SfG_Previewbutton, True)
                           Assert.True(FENNEVIA.ADJS_ChannelIsPlaying(0))
                           Assert.Equal(Buffer.LoadedSoundFile(11), Buffer.LoadedSoundFile(0))
                           Assert.True(preview.Visible)
                           Assert.Equal("Teatro Preview", preview.lblPreviewSoundname.Text)
                           Assert.Equal("Preview Channel 11", preview.Text)
                           Assert.False(FENNEVIA.ADJS_ChannelIsPlaying(11))
-                          SfGridRead.SfGrid_PushButtons_Evaluate(11, 13, True)
+                          SfGridRead.SfGrid_PushButtons_Evaluate(11, SfGridWrite.SfG_Previewbutton, True)
                           Assert.False(FENNEVIA.ADJS_ChannelIsPlaying(0))
                           Assert.False(preview.Visible)
                           Assert.False(FENNEVIA.ADJS_SoundIsLoaded(0))
                           Main.UILanguage = "deutsch"
-                          SfGridRead.SfGrid_PushButtons_Evaluate(11, 13, True)
+                          SfGridRead.SfGrid_PushButtons_Evaluate(11, SfGridWrite.SfG_Previewbutton, True)
                           Assert.Equal("Vorhören Kanal 11", preview.Text)
-                          SfGridRead.SfGrid_PushButtons_Evaluate(11, 13, True)
+                          SfGridRead.SfGrid_PushButtons_Evaluate(11, SfGridWrite.SfG_Previewbutton, True)
                       Finally
                           If preview.Visible Then preview.Close()
                       End Try
