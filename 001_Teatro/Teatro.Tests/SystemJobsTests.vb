@@ -367,8 +367,8 @@ Public Class SystemJobsTests
                               Try
                                   messages.mnuEnabled.Checked = True
                                   messages.mnuSystem.Checked = True
-                                  messages.AddSystemMessage("job 32", "System")
-                                  Assert.EndsWith(": job 32", CStr(messages.lstSystemMessages.Items(messages.lstSystemMessages.Items.Count - 1)))
+                                  messages.AddSystemMessage("test message", "System")
+                                  Assert.EndsWith(": test message", CStr(messages.lstSystemMessages.Items(messages.lstSystemMessages.Items.Count - 1)))
                               Finally
                                   messages.mnuEnabled.Checked = kept
                               End Try
@@ -481,12 +481,12 @@ Public Class SystemJobsTests
                                   Next
                                   Dim failure As Exception
                                   Try
-                                      Throw New InvalidOperationException("job 35 crash")
+                                      Throw New InvalidOperationException("test crash")
                                   Catch ex As Exception
                                       failure = ex
                                   End Try
                                   Application.OnThreadException(failure)
-                                  Assert.Contains("job 35 crash", File.ReadAllText(log))
+                                  Assert.Contains("test crash", File.ReadAllText(log))
                                   Assert.StartsWith("Error: Unexpected Application Error:", LastDialog())
                                   Assert.False(main.IsDisposed)
                               Finally
