@@ -1,6 +1,6 @@
 Module Audio
 
-    Public Declare Auto Function waveOutGetNumDevs Lib "winmm.dll" () As Long
+    Public Declare Auto Function waveOutGetNumDevs Lib "winmm.dll" () As Integer
 
     ''' <summary>
     ''' VB bounds are inclusive, so these arrays hold indexes 0 to 64. CreateVUSurfaces fills 1 to
@@ -39,9 +39,9 @@ Module Audio
 
     Public RandomPlayEnabled As Boolean = False
     ''' <summary>
-    ''' Indexed by play group number. Initialize_AudioSystem clears 1 to 16.
+    ''' Indexed by play group number. Initialize_AudioSystem clears 1 to 32.
     ''' </summary>
-    Public PlayGroupIsInPlay(16) As Boolean
+    Public PlayGroupIsInPlay(32) As Boolean
     Public UsedRandomNumbers() As Integer
 
     ''' <summary>
@@ -227,7 +227,7 @@ Init_OtherEngine:
 
             ' This covers indexes 0 to 64, so the preview channel 0 is reset too.
             For chan = 0 To 64
-                ADJS_SoundIsLoaded(64) = False
+                ADJS_SoundIsLoaded(chan) = False
                 ADJS_ChannelIsFadingIn(chan) = False
                 ADJS_ChannelIsFadingOut(chan) = False
                 ADJS_StopChannelAfterFade(chan) = False
@@ -247,7 +247,7 @@ Init_OtherEngine:
                 VST_EditorTop(chan) = 0
             Next
 
-            For chan = 1 To 16
+            For chan = 1 To 32
                 PlayGroupIsInPlay(chan) = False
             Next
 
@@ -346,9 +346,9 @@ Init_OtherEngine:
                 MainForm.ADJS.GraphicBarsManager.Show(hWnd_VuMeterLeft(chan), True)
                 MainForm.ADJS.GraphicBarsManager.Show(hWnd_VuMeterRight(chan), True)
                 MainForm.lblVULeft.Visible = False
-                MainForm.lblVULeft.Visible = False
+                MainForm.lblVURight.Visible = False
                 MainForm.ADJS.DisplayVUMeter.Create(chan, MainForm.lblVULeft.Handle)
-                MainForm.ADJS.DisplayVUMeter.Create(chan, MainForm.lblVULeft.Handle)
+                MainForm.ADJS.DisplayVUMeter.Create(chan, MainForm.lblVURight.Handle)
             Next
         ElseIf style = 2 Then
         End If
@@ -741,6 +741,8 @@ Init_OtherEngine:
             SystemMessages.AddSystemMessage("Channel: " & channel.ToString & " WAV Info read for: " & filepath, "Audio Engine")
 
         Catch ex As Exception
+            If Reader IsNot Nothing Then Reader.Close()
+            If fStream IsNot Nothing Then fStream.Close()
             SystemMessages.AddSystemMessage("Channel: " & channel.ToString & " Error while reading WAV Info for: " & filepath, "Audio Engine")
         End Try
         Exit Sub
