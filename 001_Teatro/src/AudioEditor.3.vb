@@ -39,7 +39,7 @@ Partial Public Class AudioEditor
             ' Positions are milliseconds, so playback starts one second before the range end. For
             ' example, RangeEnd 12500 starts at 11500. The position is set after PlaySound_Chain
             ' has started the chain.
-            ADJS_SetPlaybackPosition(SelectedAudioEditorChannel, CUInt(Preset_TempBuffer.RangeEnd(SelectedAudioEditorChannel) - 1000), 0)
+            ADJS_SetPlaybackPosition(SelectedAudioEditorChannel, CUInt(Math.Max(0, Preset_TempBuffer.RangeEnd(SelectedAudioEditorChannel) - 1000)), 0)
             ' This moves the waveform cursor to the same start point at once, so it does not lag
             ' until the cursor timer's first tick.
             ASE.DisplayWaveformAnalyzer.GraphicItemHorzPositionSet(UID_PlaybackCursor, Preset_TempBuffer.RangeEnd(SelectedAudioEditorChannel) - 1000, 0)
