@@ -360,15 +360,16 @@ Partial Public Class AudioEditor
         ' The export-done handler reloads the file named in the save dialog: here the sound's own.
         SaveFileDialog.FileName = ASE_LoadedSoundPath
 
-        ' Only an exception stops the save; the progress dialog is shown after ExportToFile
-        ' returns, and the unsaved flag is cleared once that dialog closes.
+        ' An exception or a nonzero return stops the save; the progress dialog is shown after
+        ' ExportToFile returns, and the unsaved flag is cleared once that dialog closes.
         Try
             exret = ASE.ExportToFile(nSamplerate, nChannels, 0, nStartSample, nEndSample, ASE_LoadedSoundPath)
+            If exret <> 0 Then Throw New IOException(exret.ToString)
         Catch ex As Exception
             If UILanguage = "english" Then
-                MessageBox.Show("Export to file was not possible and returned Error " & exret, "Audio Editor Fehler", MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
+                MessageBox.Show("Export to file was not possible and returned Error " & ex.Message, "Audio Editor Fehler", MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
             Else
-                MessageBox.Show("Export in Datei war nicht möglich und ergab den Fehler :" & exret, "Audio Editor Fehler", MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
+                MessageBox.Show("Export in Datei war nicht möglich und ergab den Fehler :" & ex.Message, "Audio Editor Fehler", MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
             End If
             Return
         End Try
