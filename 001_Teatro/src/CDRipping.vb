@@ -330,7 +330,7 @@ L0:	' Wenn beim lesen des CD Inhalts ein Fehler auftritt
 		If MainForm.ADJS.GetCdStatus(CType(cmbCDDrives.SelectedIndex, Short)) <> AudioDjStudio.enumCdStatus.cdsReady And MainForm.ADJS.GetCdStatus(CType(cmbCDDrives.SelectedIndex, Short)) <> AudioDjStudio.enumCdStatus.cdsOccupied Then
 			Exit Sub
 		End If
-		If ADJS_ChannelIsPlaying(0) Then
+		If ADJS_ChannelIsPlaying(0) Or ADJS_ChannelIsPaused(0) Then
 			ADJS_StopSound(0, ClickFix)
 		End If
 		txtPosition.Text = "00:00:00"
@@ -595,9 +595,11 @@ L0:	' Wenn beim lesen des CD Inhalts ein Fehler auftritt
 
 	Private Sub mnuAllTracks_Click(sender As Object, e As EventArgs) Handles mnuAllTracks.Click
 
-		' Sets the range directly; it is marked in the grid only when ripping ends.
+		' Sets the range directly and marks it in the grid, so the marks match the range even if
+		' no ripping follows.
 		SfGridCDTracks_EditSelectionStart = 1
 		SfGridCDTracks_EditSelectionEnd = SfGridCDTracks.RowCount
+		If SfGridCDTracks.RowCount > 0 Then SfGridCDTracks_Mark_Grid_Range(1, SfGridCDTracks.RowCount)
 		CDRippingLoop()
 
 	End Sub
@@ -701,11 +703,10 @@ L0:	' Wenn beim lesen des CD Inhalts ein Fehler auftritt
 			'--------------------------------------------------
 			If end_track > start_track Then
 				If Not filename = "" Then
-					' With several tracks and one chosen name, the last four characters are
+					' With several tracks and one chosen name, the extension, if any, is
 					' replaced by a two-digit track suffix. For example, "C:\Sounds\show.wav" for
-					' tracks 3 to 5 gives "show 03.wav", "show 04.wav" and "show 05.wav". The name
-					' is assumed to end in a four-character extension such as ".wav".
-					outputfilepathname = filename.Substring(0, filename.Length - 4) & " " & Format(track_iterator, "0#") & ".wav"
+					' tracks 3 to 5 gives "show 03.wav", "show 04.wav" and "show 05.wav".
+					outputfilepathname = System.IO.Path.Combine(System.IO.Path.GetDirectoryName(filename), System.IO.Path.GetFileNameWithoutExtension(filename)) & " " & Format(track_iterator, "0#") & ".wav"
 				Else
 					' savepath is joined to the row text with no separator added here, so it has
 					' to end with one.
