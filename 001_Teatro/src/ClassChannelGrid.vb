@@ -111,12 +111,12 @@ Public Class ClassChannelGrid
                         If My.Computer.Keyboard.CtrlKeyDown And My.Computer.Keyboard.ShiftKeyDown Then TimerAdjustment = MTCFrameRate * 60 * 60
 
                         'Change the timer with the mouse wheel
-                        If e.Delta > 1 Then
+                        If Me.MouseRow > 0 AndAlso e.Delta > 1 Then
                             ' The row under the pointer is passed as the channel number. The step
                             ' size comes from the modifier ladder above, and the direction from
                             ' the sign of Delta.
                             Midi.Inc_Dec_MTC_Start(CShort(Me.MouseRow), True, TimerAdjustment)
-                        ElseIf e.Delta < -1 Then
+                        ElseIf Me.MouseRow > 0 AndAlso e.Delta < -1 Then
                             Midi.Inc_Dec_MTC_Start(CShort(Me.MouseRow), False, TimerAdjustment)
                         End If
 
@@ -141,11 +141,11 @@ Public Class ClassChannelGrid
                         If My.Computer.Keyboard.CtrlKeyDown And My.Computer.Keyboard.ShiftKeyDown Then TimerAdjustment = MTCFrameRate * 60 * 60
 
                         'Change the timer with the mouse wheel
-                        If e.Delta > 1 Then
+                        If Me.MouseRow > 0 AndAlso e.Delta > 1 Then
                             ' Only the direction depends on Delta. An event carrying several
                             ' notches still moves by a single TimerAdjustment.
                             Midi.Inc_Dec_MTC_Stop(CShort(Me.MouseRow), True, TimerAdjustment)
-                        ElseIf e.Delta < -1 Then
+                        ElseIf Me.MouseRow > 0 AndAlso e.Delta < -1 Then
                             Midi.Inc_Dec_MTC_Stop(CShort(Me.MouseRow), False, TimerAdjustment)
                         End If
 
