@@ -682,7 +682,7 @@ ErrorHandler:
 
         End If
 
-        ' The prefix counts toward the width. Names up to 19 characters are padded to 21 so the
+        ' The prefix counts toward the width. Names up to 20 characters are padded to 21 so the
         ' rest of a longer earlier name is overwritten. Longer names are cut to 20 characters plus
         ' "~".
         Select Case Len(tmpname)
@@ -698,7 +698,7 @@ ErrorHandler:
 
             Case Is = 20
 
-                comtext2 = tmpname
+                comtext2 = LSet(tmpname, 21)
 
             Case Is > 20
 
@@ -890,9 +890,9 @@ ErrorHandler:
 
         End Select
 
-        ' Both values are scaled by 1000 before the ratio is taken, so the scaling cancels out.
-        pos = FENNEVIA.ADJS_GetPlaybackPositionMSec(channel) * 1000
-        length = FENNEVIA.ADJS_GetSoundLengthMSec(channel) * 1000
+        ' Both values are in milliseconds, and only their ratio is used.
+        pos = FENNEVIA.ADJS_GetPlaybackPositionMSec(channel)
+        length = FENNEVIA.ADJS_GetSoundLengthMSec(channel)
 
         If pos > 0 Then
 
@@ -1814,13 +1814,13 @@ ErrorHandler:
 
         If state = 2 Then
 
-            pos = FENNEVIA.ADJS_GetPlaybackPositionMSec(channel) * 1000
+            pos = FENNEVIA.ADJS_GetPlaybackPositionMSec(channel)
 
         End If
 
         If state = 3 Then pos = secpos
 
-        length = FENNEVIA.ADJS_GetSoundLengthMSec(channel) * 1000
+        length = FENNEVIA.ADJS_GetSoundLengthMSec(channel)
 
         If pos > 0 Then
 
@@ -3595,12 +3595,14 @@ ErrorHandler:
             EA9710FileList(i) = fName.Substring(fPath.Length)
 
             ' The loaded playlist becomes the current row if found. Otherwise EA9710FileListIndex
-            ' keeps its earlier value.
+            ' keeps its earlier value while that is still within the list.
             If ExtractFilename(LoadedPlaylistFile, False) & ".tea" = EA9710FileList(i) Then EA9710FileListIndex = i
 
             i += 1
 
         Next
+
+        If EA9710FileListIndex > EA9710FileList.Count() - 1 Then EA9710FileListIndex = 0
 
     End Sub
 
