@@ -5,6 +5,9 @@ Imports C1.C1Zip
 
 Partial Module File_ReadWrite
 
+    ' Set by a playlist reader when it stops on an error, so Open_Playlist does not use the data.
+    Private PlaylistReadFailed As Boolean
+
     ''' <summary>
     ''' Shows a wait message, reads the playlist whose layout matches its first line, then points
     ''' the main window, remotes and recent list at the new presets. The wait message is closed on
@@ -31,6 +34,7 @@ Partial Module File_ReadWrite
         Message.Refresh()
 
         FileFormat = ""
+        PlaylistReadFailed = False
         ' The format is the file's first line only. An empty file gives Nothing, which matches no
         ' Case and reaches Case Else.
         FileFormat = ReadFileformat(FileName)
@@ -106,6 +110,10 @@ Partial Module File_ReadWrite
                 Exit Sub
         End Select
 
+        If PlaylistReadFailed Then
+            Message.Close()
+            Exit Sub
+        End If
 
         LoadedPlaylistName = ExtractFilename(FileName, False)
         MainForm.lblPlaylist.Text = LoadedPlaylistName
@@ -253,7 +261,7 @@ UnknownPreasetFormat2:
     ''' </summary>
     Public Sub ReadPlaylistFormat_4_2(ByVal FileName As String)
         ' After an error the streams are closed and it is reported, but control returns normally.
-        ' The caller then goes on with whatever presets were read before the failure.
+        ' The caller then sees the failure flag and stops before using the partly read presets.
         On Error GoTo Error_Handler
 
         Dim FileStream As New FileStream(FileName, FileMode.Open, FileAccess.Read)
@@ -349,6 +357,7 @@ Error_Handler:
         ProjectReader.Close()
         FileStream.Close()
         FileStream.Dispose()
+        PlaylistReadFailed = True
         ReportError("ReadPlaylistFormat_4_2")
     End Sub
 
@@ -505,6 +514,7 @@ Error_Handler:
         ProjectReader.Close()
         FileStream.Close()
         FileStream.Dispose()
+        PlaylistReadFailed = True
         ReportError("ReadPlaylistFormat_4_3")
     End Sub
 
