@@ -33,6 +33,7 @@ Partial Module File_ReadWrite
         Dim ControlFacename As String
         Dim ControlFSize As Single
         Dim ControlFStyle As FontStyle
+        Dim UpdateStarted As Boolean = False
 
         ' The four header lines are only skipped, not checked, so the caller must already have
         ' chosen this reader for a 4.7 file.
@@ -43,6 +44,7 @@ Partial Module File_ReadWrite
         ' Every exit path must reach EndUpdate, on both the success and the error path, or the
         ' grid stays frozen.
         MainForm.SfGrid.BeginUpdate()
+        UpdateStarted = True
 
         ' Reads exactly 51 triplets of name, visible and width. The Nth triplet decides which
         ' column ends up at position N.
@@ -718,13 +720,15 @@ Partial Module File_ReadWrite
 
 ' Only a generic error line is logged; the error text itself is not recorded.
 Open_Error:
-        RS.Close()
-        FS.Close()
-        FS.Dispose()
+        If RS IsNot Nothing Then RS.Close()
+        If FS IsNot Nothing Then
+            FS.Close()
+            FS.Dispose()
+        End If
 
         ' Same grid and cursor restore as the success path, so the UI is usable after a failed
         ' load.
-        MainForm.SfGrid.EndUpdate()
+        If UpdateStarted Then MainForm.SfGrid.EndUpdate()
         MainForm.SfGrid.Refresh()
         Cursor.Current = Cursors.Default
 
