@@ -365,6 +365,8 @@ NoSave:
 
             MainForm.SfGrid.BeginUpdate()
 
+            Try
+
             ' Columns are hidden before export so that the DoNotExport mode below leaves them out
             ' of the sheet.
             SfGrid_Save_Tracksheet_Hide_Columns()
@@ -380,6 +382,8 @@ NoSave:
 
             GridExcelConverter.GridToExcel(MainForm.SfGrid.Model, filename)
 
+            Finally
+
             ' This restores column visibility from the user's checkboxes, undoing the export-only
             ' hiding. It must run before EndUpdate so the grid repaints once with the final
             ' columns.
@@ -388,6 +392,8 @@ NoSave:
             MainForm.SfGrid.EndUpdate()
 
             Message.Hide()
+
+            End Try
 
             If Preferences.chkOpenExcelAppAfterTracksheetExport.Checked = True Then
                 If Not File.Exists(ExternalExcelAppPath) Then
