@@ -2,6 +2,8 @@ Imports System.IO
 
 Partial Module File_ReadWrite
 
+    Private PlaylistSaveSucceeded As Boolean
+
 #Region " Open SoundWithDialog, OpenSoundSilent "
 
     ''' <summary>
@@ -204,6 +206,7 @@ Partial Module File_ReadWrite
         FileName = SaveFileDialog.FileName
 
         SavePlaylist(FileName)
+        If PlaylistSaveSucceeded = False Then Exit Sub
 
         MainForm.lblPlaylist.Text = ExtractFilename(FileName, False)
         Add_RecentPlaylist(FileName)
@@ -225,6 +228,8 @@ Partial Module File_ReadWrite
         Dim result As DialogResult = DialogResult.Cancel
 
         Dim fileformatinfo As String = ""
+
+        PlaylistSaveSucceeded = False
 
         ' Runs before any cancel path, so it happens even when the user cancels the overwrite
         ' warning.
@@ -273,9 +278,9 @@ Partial Module File_ReadWrite
 
         ' SavePlaylist_Format_5_0 opens with FileMode.CreateNew, which throws if the file still
         ' exists, so the old file must be gone first.
-        If DeleteFile(FileName, False) = True Then
+        If DeleteFile(FileName, False) = True Then SavePlaylist_Format_5_0(FileName)
 
-            SavePlaylist_Format_5_0(FileName)
+        If PlaylistSaveSucceeded = True Then
 
             Wait(500)
             Message.Close()
@@ -568,6 +573,7 @@ Partial Module File_ReadWrite
         fs.Close()
         fs.Dispose()
 
+        PlaylistSaveSucceeded = True
         Exit Sub
 
 GeneralError:
