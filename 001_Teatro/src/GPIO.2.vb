@@ -303,8 +303,7 @@ ErrorHandler:
             Wait(100)
 
             ' The timers are restarted for every device, not just this one. On a failed open or a
-            ' missing serial they stay disabled, which also stops polling for boards that are
-            ' already open.
+            ' missing serial they are restarted only if another board is still open.
             MainForm.GPITimer.Interval = PIOPollingInMS
             MainForm.GPITimer.Enabled = True
             MainForm.GPOTimer.Interval = 50
@@ -324,6 +323,10 @@ ErrorHandler:
         Exit Sub
 
 ErrorHandler:
+        If PIOIsOpen1 Or PIOIsOpen2 Or PIOIsOpen3 Then
+            MainForm.GPITimer.Enabled = True
+            MainForm.GPOTimer.Enabled = True
+        End If
         If UILanguage = "english" Then
             Select Case device
                 Case 1
@@ -348,6 +351,10 @@ ErrorHandler:
         Exit Sub
 
 NoSerial:
+        If PIOIsOpen1 Or PIOIsOpen2 Or PIOIsOpen3 Then
+            MainForm.GPITimer.Enabled = True
+            MainForm.GPOTimer.Enabled = True
+        End If
         If UILanguage = "english" Then
             MessageBox.Show("No serial number applied for GPIO device " & device, "GPIO Setup Error", MessageBoxButtons.OK, MessageBoxIcon.Error)
         Else
@@ -356,6 +363,10 @@ NoSerial:
         Exit Sub
 
 ErrorHandler2:
+        If PIOIsOpen1 Or PIOIsOpen2 Or PIOIsOpen3 Then
+            MainForm.GPITimer.Enabled = True
+            MainForm.GPOTimer.Enabled = True
+        End If
         If UILanguage = "english" Then
             MessageBox.Show("Error in 'GPIO.OpenPIO'", "GPIO Error", MessageBoxButtons.OK, MessageBoxIcon.Error)
         Else
