@@ -573,9 +573,9 @@ Module GTT70ADisplay
                     Draw_Buttons_For_Preview_Mode(False)
                     GTT70PreviewMode = True
                 Else
-                    ' Any running preview is stopped before preview mode is left, so channel 0
-                    ' does not keep playing unseen.
-                    If ADJS_ChannelIsPlaying(0) = True Then
+                    ' Any running or paused preview is stopped before preview mode is left, so
+                    ' channel 0 does not keep playing or stay paused unseen.
+                    If ADJS_ChannelIsPlaying(0) = True Or ADJS_ChannelIsPaused(0) = True Then
                         Preview_Stop()
                     End If
                     Draw_Color_Button(1, 134, 420, "Preview", 154, 420, 255, 255, 255, 20, 3)
