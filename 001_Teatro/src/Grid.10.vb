@@ -517,10 +517,9 @@ Partial Module Grid
       ' Add target style for missing sounds here.
       If TargetColumnStyle = "ColumnStyle_Sound" Then
         ' A Sound cell whose text contains "(?)" marks a missing sound. Its style is set after the
-        ' column style for that row, so the missing-sound style wins. If a Sound cell holds
-        ' Nothing, ToString raises, and the jump to Err_ leaves that row and the later rows
-        ' without the new style.
-        If ChannelGrid(Row, "Sound").ToString.Contains("(?)") Then
+        ' column style for that row, so the missing-sound style wins. A Sound cell that holds
+        ' Nothing is not a missing sound and keeps the column style.
+        If ChannelGrid(Row, "Sound") IsNot Nothing AndAlso ChannelGrid(Row, "Sound").ToString.Contains("(?)") Then
           ChannelGrid.SetCellStyle(Row, ChannelGrid.Cols("Sound").Index, "ColumnStyle_SoundIsMissing")
         End If
       End If
