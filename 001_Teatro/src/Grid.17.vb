@@ -11,8 +11,8 @@ Partial Module Grid
         ' Writes the grid layout as plain text, one value per line, in a fixed order that must be
         ' read back in the same order. Adding, removing or reordering any WriteLine changes the
         ' format. With On Error GoTo out, any runtime error skips every remaining write and jumps
-        ' to the close-up at out. The caller gets no exception, so the file can end after any
-        ' line.
+        ' to the close-up at out. After the close-up an error message is shown, and the file can
+        ' end after any line.
         On Error GoTo out
         ' CreateNew raises an error when the file already exists, so the caller has to remove or
         ' rename an existing file first. In that case nothing is written, and both fs and myfile
@@ -485,6 +485,13 @@ out:
         If myfile IsNot Nothing Then
             myfile.Close()
             myfile.Dispose()
+        End If
+        If Err.Number <> 0 Then
+            If UILanguage = "english" Then
+                MessageBox.Show("Error while saving the channel layout file!", "Error", MessageBoxButtons.OK, MessageBoxIcon.Error)
+            Else
+                MessageBox.Show("Fehler beim Speichern der Kanal Layout Datei!", "Fehler", MessageBoxButtons.OK, MessageBoxIcon.Error)
+            End If
         End If
 
     End Sub
