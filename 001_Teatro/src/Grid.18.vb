@@ -1,6 +1,7 @@
 Partial Module Grid
 
 #Region "Channel Layout"
+    Private LayoutLoadFailed As Boolean
     ''' <summary>
     ''' Any UI language other than "english" gets the German dialog texts.
     ''' </summary>
@@ -31,6 +32,7 @@ Partial Module Grid
         Dim Fileformat As String = ""
 
         Fileformat = ReadFileformat(filename)
+        LayoutLoadFailed = False
 
         ' The first line of the file selects the reader. From 4.3 on, the header says
         ' "ChannelGrid" instead of "Channel".
@@ -61,6 +63,7 @@ Partial Module Grid
         End Select
 
         'Daten eintragen
+        If LayoutLoadFailed Then Exit Sub
         LoadedLayoutFile = filename
     End Sub
     Public Sub Open_ChannelGridView_Format_4_0(filename As String)
@@ -144,11 +147,13 @@ ReadNext:
 
 ' Reached on errors and on normal completion, so the file is closed and EndUpdate runs either way.
 ErrorHandler:
-        sr.Close()
-        fs.Close()
-        fs.Dispose()
+        LayoutLoadFailed = (Err.Number <> 0)
+        If sr IsNot Nothing Then sr.Close()
+        If fs IsNot Nothing Then fs.Close()
+        If fs IsNot Nothing Then fs.Dispose()
 
         ChannelGrid.EndUpdate()
+        If LayoutLoadFailed Then Show_ChannelLayout_LoadError()
         Exit Sub
     End Sub
     ''' <summary>
@@ -220,12 +225,21 @@ ReadNext:
         MainMenus.Menu_FreezeColumns_SetChecks(ChannelGridFrozenColumns)
 
 ErrorHandler:
-        sr.Close()
-        fs.Close()
-        fs.Dispose()
+        LayoutLoadFailed = (Err.Number <> 0)
+        If sr IsNot Nothing Then sr.Close()
+        If fs IsNot Nothing Then fs.Close()
+        If fs IsNot Nothing Then fs.Dispose()
 
         ChannelGrid.EndUpdate()
+        If LayoutLoadFailed Then Show_ChannelLayout_LoadError()
         Exit Sub
+    End Sub
+    Private Sub Show_ChannelLayout_LoadError()
+        If UILanguage = "english" Then
+            MessageBox.Show("Error while loading the channel layout file!", "Error", MessageBoxButtons.OK, MessageBoxIcon.Error)
+        Else
+            MessageBox.Show("Fehler beim Laden der Kanal Layout Datei!", "Error", MessageBoxButtons.OK, MessageBoxIcon.Error)
+        End If
     End Sub
 #End Region
 End Module
