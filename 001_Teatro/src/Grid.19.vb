@@ -26,6 +26,7 @@ Partial Module Grid
         ' Repainting is suspended until EndUpdate at the end, so all moves and style changes show
         ' at once.
         ChannelGrid.BeginUpdate()
+        Try
         ' The upper bound is taken once on entry, so changing i in the body only moves where later
         ' columns are placed. Each normal entry is three lines: name, visible flag, width.
         For i As Integer = 0 To ChannelGrid.Cols.Count - 1
@@ -503,10 +504,12 @@ ColumnsDone:
         SetGlobalRowHeaderStyle()
 
         'End
-        aStreamReader.Close()
-        aFileStream.Close()
-        aFileStream.Dispose()
-        ChannelGrid.EndUpdate()
+        Finally
+            aStreamReader.Close()
+            aFileStream.Close()
+            aFileStream.Dispose()
+            ChannelGrid.EndUpdate()
+        End Try
 
     End Sub
 
