@@ -103,6 +103,9 @@ Partial Module Grid
     Public Sub ChannelGrid_MouseMove(ByVal sender As Object, ByVal e As MouseEventArgs)
         If ChannelGrid.MouseCol = 0 And e.Button = MouseButtons.Left Then
             EditSelectionEnd = CShort(ChannelGrid.Row)
+            For row As Integer = EditSelectionEnd + 1 To 64
+                ChannelGrid.SetCellStyle(row, 0, "ChannelNumberStop")
+            Next
             ' Only a downward drag is highlighted. Rows from start to end are included, and an
             ' upward drag marks nothing.
             If EditSelectionEnd > EditSelectionStart Then
@@ -223,6 +226,7 @@ L0:
                 ' items can be marked.
                 Dim editorCombo As ComboBox = DirectCast(ChannelGrid.Editor, ComboBox)
                 editorCombo.DrawMode = DrawMode.OwnerDrawFixed
+                RemoveHandler editorCombo.DrawItem, AddressOf ComboBox_DrawItem
                 AddHandler editorCombo.DrawItem, AddressOf ComboBox_DrawItem
             Else
                 ' Other columns may use editors that are not combo boxes, and the failed cast is
@@ -248,7 +252,9 @@ L0:
             Dim italicFont As Font = Main.CreateFont(e.Font.Name, e.Font.Size, e.Font.Bold, True, e.Font.Strikeout)
             e.Graphics.DrawString(DirectCast(sender, ComboBox).Items(e.Index).ToString(), italicFont, Brushes.Red, e.Bounds)
         Else
-            e.Graphics.DrawString(DirectCast(sender, ComboBox).Items(e.Index).ToString(), e.Font, New SolidBrush(e.ForeColor), e.Bounds)
+            Using foreBrush As New SolidBrush(e.ForeColor)
+                e.Graphics.DrawString(DirectCast(sender, ComboBox).Items(e.Index).ToString(), e.Font, foreBrush, e.Bounds)
+            End Using
         End If
         e.DrawFocusRectangle()
     End Sub
