@@ -618,9 +618,11 @@ L0:
 L1:
 
         ' The reader is closed before its underlying stream, then the stream is disposed.
-        myReader.Close()
-        myFile.Close()
-        myFile.Dispose()
+        If myReader IsNot Nothing Then myReader.Close()
+        If myFile IsNot Nothing Then
+            myFile.Close()
+            myFile.Dispose()
+        End If
         ' EndUpdate pairs with the BeginUpdate before the column loop, so the grid repaints once
         ' with all changes made so far.
         ChannelGrid.EndUpdate()
