@@ -748,10 +748,12 @@ ColumnOrderDone:
 ' Reached both by falling through after the last record and by the On Error jump, so the cleanup
 ' runs on both paths.
 ErrHandler:
-		rdr.Close()
+		If rdr IsNot Nothing Then rdr.Close()
 
-		strm.Close()
-		strm.Dispose()
+		If strm IsNot Nothing Then
+			strm.Close()
+			strm.Dispose()
+		End If
 
 		' Ends the BeginUpdate at the start of the column-order section; the grid does not redraw
 		' until this runs.
