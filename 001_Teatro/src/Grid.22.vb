@@ -29,6 +29,7 @@ Partial Module Grid
         ' path ends. Everything assigned before the failing line stays applied, but the Set calls
         ' near the end are skipped.
         On Error GoTo Error_handler
+        LayoutLoadFailed = True
 
         ' FileMode.Open requires the file to already exist. FileAccess.Read opens it read-only.
         fs = New FileStream(filename, FileMode.Open, FileAccess.Read)
@@ -736,15 +737,19 @@ ColumnsRead:
         SetGlobalRowHeaderStyle()
         ' The extra parentheses pass SelectedChannel ByVal.
         SetSoundlistSelection((SelectedChannel))
+        LayoutLoadFailed = False
 
 Error_handler:
         ' Error_handler is reached both by falling through and by an error. This cleanup therefore
         ' runs after every attempt that got this far.
-        fSr.Close()
-        fs.Close()
-        fs.Dispose()
+        If fSr IsNot Nothing Then fSr.Close()
+        If fs IsNot Nothing Then
+            fs.Close()
+            fs.Dispose()
+        End If
         ' This pairs with BeginUpdate so the grid repaints once with the new layout.
         ChannelGrid.EndUpdate()
+        If LayoutLoadFailed Then Show_ChannelLayout_LoadError()
     End Sub
 
 #End Region
