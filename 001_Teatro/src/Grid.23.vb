@@ -621,9 +621,11 @@ ErrContinueGeneral:
 ' Both the normal path and every error reach this point, so the file is always closed once opened.
 ' EndUpdate pairs the BeginUpdate made before the column loop.
 ErrorFound:
-        sr.Close()
-        fs.Close()
-        fs.Dispose()
+        If sr IsNot Nothing Then sr.Close()
+        If fs IsNot Nothing Then
+            fs.Close()
+            fs.Dispose()
+        End If
         ChannelGrid.EndUpdate()
 
     End Sub
