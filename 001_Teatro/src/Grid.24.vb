@@ -546,9 +546,12 @@ Handler:
                     missingfont = Main.CreateFont(e.Font.Name, e.Font.Size, e.Font.Bold, True, e.Font.Strikeout)
 
                     e.Graphics.DrawString(lstSoundlistArray(CType(DirectCast(sender, System.Windows.Forms.ListBox).Tag, Int16)).Items.Item(e.Index).ToString, missingfont, Brushes.Red, e.Bounds)
+                    missingfont.Dispose()
 
                 Else
-                    e.Graphics.DrawString(lstSoundlistArray(CType(DirectCast(sender, System.Windows.Forms.ListBox).Tag, Int16)).Items.Item(e.Index).ToString, e.Font, New SolidBrush(e.ForeColor), e.Bounds)
+                    Dim itembrush As New SolidBrush(e.ForeColor)
+                    e.Graphics.DrawString(lstSoundlistArray(CType(DirectCast(sender, System.Windows.Forms.ListBox).Tag, Int16)).Items.Item(e.Index).ToString, e.Font, itembrush, e.Bounds)
+                    itembrush.Dispose()
                 End If
 
                 e.DrawFocusRectangle()
