@@ -457,7 +457,7 @@ Partial Module Grid
             If targetStyle = "ColumnStyle_Sound" Then
                 ' A cell whose text contains "(?)" gets ColumnStyle_SoundIsMissing instead of
                 ' ColumnStyle_Sound.
-                If ChannelGrid.Item(row, "Sound").ToString.Contains("(?)") Then
+                If Convert.ToString(ChannelGrid.Item(row, "Sound")).Contains("(?)") Then
                     ChannelGrid.SetCellStyle(row, ChannelGrid.Cols("Sound").Index, "ColumnStyle_SoundIsMissing")
                 End If
             End If
