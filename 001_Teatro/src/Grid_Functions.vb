@@ -23,8 +23,8 @@ Partial Module Grid
             ChannelGrid.Rows(t).Height = height
         Next t
 
-        ' A height of 25, 26 or 27 matches no case, so the fonts and alignment from the previous
-        ' call stay in place. Rows only get resized then.
+        ' Every height matches one case, so the fonts and alignment always follow the new row
+        ' height.
         Select Case height 'now adjust the fonts accordingly
             ' Below 24 the glyph is top-aligned because a centred 10 pt symbol is clipped in a
             ' short row.
@@ -45,7 +45,7 @@ Partial Module Grid
                 PreviewButtonUpStyle.TextAlign = C1.Win.C1FlexGrid.TextAlignEnum.CenterTop
                 PreviewButtonDownStyle.Font = New Font("Webdings", 10, FontStyle.Regular)
                 PreviewButtonDownStyle.TextAlign = C1.Win.C1FlexGrid.TextAlignEnum.CenterTop
-            Case 24
+            Case 24 To 27
                 ButtonUpStyle.Font = New Font("Webdings", 12, FontStyle.Regular)
                 ButtonUpStyle.TextAlign = C1.Win.C1FlexGrid.TextAlignEnum.CenterTop
                 ButtonDownStyle.Font = New Font("Webdings", 12, FontStyle.Regular)
