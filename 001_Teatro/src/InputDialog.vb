@@ -44,7 +44,11 @@ Public Class InputDialog
         ' Add Paint and Shown events
         AddHandler frm.Paint, AddressOf frm_Paint
         AddHandler frm.Shown, AddressOf frm_Shown
-        Return frm.ShowDialog()
+        Try
+            Return frm.ShowDialog()
+        Finally
+            frm.Dispose()
+        End Try
     End Function
     Private Sub btn2_Click(sender As Object, e As EventArgs)
         ' Cancel clears the value, so callers get an empty string.
