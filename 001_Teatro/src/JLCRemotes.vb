@@ -482,6 +482,8 @@ ErrorHandler:
                             Case 3
                                 Button_LEDs_FKeys(3, True)
                                 ' Preset screens use color 6,6 and show preset names.
+                                ClearCurrentBankLEDPlayMode()
+                                Button_LEDs_BankKeys(1, True)
                                 JLC_SystemMode = 2
                                 SetAllLCDColors(6, 6)
                                 SendPresetnames()
@@ -644,7 +646,7 @@ ErrorHandler:
         JLC_SendBuffer(1) = &H15
         JLC_SendBuffer(2) = &H2C
         JLC_SendBuffer(3) = &H4
-        JLC_SendBuffer(4) = &H0
+        JLC_SendBuffer(4) = number - 1
         JLC_SendBuffer(5) = &H8
 
         Select Case status
@@ -956,11 +958,11 @@ ErrorHandler:
             'Extract artistname from soundname
             If soundname.Contains("-") Then
                 minusindex = soundname.IndexOf("-")
-                ' Expects "Artist - Title" with one blank on each side of the first hyphen.
-                ' "Artist - Title" has the hyphen at 7, giving Substring(0, 6) = "Artist" and
-                ' Substring(9) = "Title". The artist option wins over the title option, and GoTo
+                ' Expects "Artist - Title"; blanks beside the first hyphen are dropped.
+                ' "Artist - Title" has the hyphen at 7, giving "Artist" and
+                ' "Title". The artist option wins over the title option, and GoTo
                 ' skips AbbreviateSoundname.
-                soundname = soundname.Substring(0, minusindex - 1)
+                soundname = soundname.Substring(0, minusindex).TrimEnd(" "c)
                 If Preferences.chkJLCAbbreviateNames.Checked = True Then
                     soundname = soundname.Replace(" ", "")
                 End If
@@ -972,7 +974,7 @@ ErrorHandler:
             'Extract songtitle from soundname
             If soundname.Contains("-") Then
                 minusindex = soundname.IndexOf("-")
-                soundname = soundname.Substring(minusindex + 2)
+                soundname = soundname.Substring(minusindex + 1).TrimStart(" "c)
                 If Preferences.chkJLCAbbreviateNames.Checked = True Then
                     soundname = soundname.Replace(" ", "")
                 End If
@@ -1208,8 +1210,8 @@ SendText:
         Dim minusindex As Integer = 0
 
         minusindex = soundname.IndexOf("-")
-        artist = soundname.Substring(0, minusindex - 1)
-        title = soundname.Substring(minusindex + 2)
+        artist = soundname.Substring(0, minusindex)
+        title = soundname.Substring(minusindex + 1)
 
 
         'Remove all blanks in artistname and songtitle
@@ -1232,8 +1234,7 @@ SendText:
 
         'Now we got a soundname of at most 18 characters
 ErrorHandler:
-        ' Normal flow falls through this label. A hyphen at index 0 makes Substring raise before
-        ' Abbrev is built, so the result is an empty string.
+        ' Normal flow falls through this label.
         Return Abbrev
     End Function
 
