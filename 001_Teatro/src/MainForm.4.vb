@@ -8,6 +8,8 @@ Imports Syncfusion.Windows.Forms.Grid
 Partial Public Class MainForm
     Inherits System.Windows.Forms.Form
 
+    Private PressedButtonID As Short
+
     ''' <summary>
     ''' Builds an English or German message, logs it, shows it and exits. Because ErrorMessage is
     ''' left set, FormClosing skips its prompts.
@@ -249,6 +251,7 @@ Partial Public Class MainForm
                 If Not KeyPressed Then
                     '*** Simulate Button Press
                     KeyPressed = True
+                    PressedButtonID = ButtonID
                     PlayButtonPressed(ButtonID)
                 End If
 
@@ -320,6 +323,7 @@ Partial Public Class MainForm
                 ' different channel than the press.
                 ButtonID = e.KeyCode - Keys.F1 + 1 + ChannelModifier
 
+                If KeyPressed And (PressedButtonID - 1) Mod 12 = e.KeyCode - Keys.F1 Then ButtonID = PressedButtonID
                 PlayButtonReleased(ButtonID)
                 KeyPressed = False
 
