@@ -266,6 +266,8 @@ Partial Public Class MainForm
             mnuResetChannel.ToolTipText = String.Empty
             mnuMoveChannelsUp.ToolTipText = String.Empty
             mnuMoveChannelsDown.ToolTipText = String.Empty
+            mnuSwapWithPreviousChannel.ToolTipText = String.Empty
+            mnuSwapWithNextChannel.ToolTipText = String.Empty
             mnuCutGPIOs.ToolTipText = String.Empty
             mnuCopyGPIOs.ToolTipText = String.Empty
             mnuPasteGPIOs.ToolTipText = String.Empty
@@ -291,8 +293,14 @@ Partial Public Class MainForm
             mnuSoundListMoveDown.ToolTipText = String.Empty
             mnuSoundListReplaceSound.ToolTipText = String.Empty
             mnuSoundListSearchSound.ToolTipText = String.Empty
+            mnuOpenSoundInInternalWaveEditor.ToolTipText = String.Empty
+            mnuOpenSoundInExternalAudioEditor.ToolTipText = String.Empty
+            mnuSoundlistInsertCaption.ToolTipText = String.Empty
+            mnuSoundlistRenameCaption.ToolTipText = String.Empty
             mnuSoundlistRandomPlayback.ToolTipText = String.Empty
             mnuSoundListDisplayFullPath.ToolTipText = String.Empty
+            mnuSoundlistShowInExplorer.ToolTipText = String.Empty
+            mnuSoundlistFocusSounds.ToolTipText = String.Empty
             mnuShowSoundInfo.ToolTipText = String.Empty
             mnuSoundListChangeFont.ToolTipText = String.Empty
             mnuOpenGridLayout.ToolTipText = String.Empty
