@@ -70,6 +70,7 @@ Partial Public Class MainForm
                     ' Soundlist_DragDrop fields set just above. The Exit Sub stops the dragged
                     ' sound from also being loaded.
                     lstSounds.DoDragDrop(lstSounds.SelectedItem, DragDropEffects.Move)
+                    Soundlist_DragDropInProgress = False
                     Exit Sub
 
                 End If
@@ -157,13 +158,13 @@ L1:
 
         On Error GoTo L0
 
-        ' Dragging within 100 pixels of the list's top edge scrolls up by one item for each
+        ' Dragging within 100 pixels of the list's top or bottom edge scrolls by one item for each
         ' DragOver event.
         Const scrollUpLimit As Integer = 100
 
         ' DragEventArgs X/Y are screen coordinates. lstSounds.Left/Top are relative to the list's
         ' parent, so this comparison holds only while the list sits directly on the form.
-        If e.Y > PointToScreen(New Point(lstSounds.Left, lstSounds.Top + lstSounds.Height)).Y Then
+        If e.Y > PointToScreen(New Point(lstSounds.Left, lstSounds.Top + lstSounds.Height - scrollUpLimit)).Y Then
             With lstSounds
                 .TopIndex += 1
             End With
@@ -351,7 +352,9 @@ L1:
             If istr.Contains(">") = True Then
                 e.Graphics.DrawString(lstSounds.Items(e.Index).ToString, Soundlist_Font_Caption, System.Drawing.Brushes.Green, e.Bounds)
             Else
-                e.Graphics.DrawString(lstSounds.Items(e.Index).ToString, e.Font, New System.Drawing.SolidBrush(e.ForeColor), e.Bounds)
+                Dim foreBrush As New System.Drawing.SolidBrush(e.ForeColor)
+                e.Graphics.DrawString(lstSounds.Items(e.Index).ToString, e.Font, foreBrush, e.Bounds)
+                foreBrush.Dispose()
             End If
 
         End If
