@@ -81,7 +81,7 @@ Module Midi
 
     Private Sub MidiMessageReceived(msg As Integer, timestamp As Integer) Handles MidiInPort.MidiMsgArrived
 
-        If (msg And &HF1) = &HF1 Then ' MIDI Time Code Quarter Frame
+        If (msg And &HFF) = &HF1 Then ' MIDI Time Code Quarter Frame
 
             ' Quarter frames never enter the note buffer. They are decoded at once in this handler
             ' and ignored while the MTC reader is off.
@@ -584,7 +584,7 @@ Err_Handler:
             Case &HFC
                 Return "252 = Stop"
             Case &HFE
-                Return "252 = Active Sensing"
+                Return "254 = Active Sensing"
             Case &HFF
                 Return "255 = Reset"
             Case Else
@@ -925,6 +925,7 @@ Err_ExitSub:
                             If Presets.Preset_TempBuffer.MidiInMatrix(w).Substring(midinote, 1) = "1" Then
 
                                 PlayButtonReleased(w)
+                                Exit Sub
 
                             End If
 
@@ -947,6 +948,7 @@ Err_ExitSub:
                             If midinote = Presets.Preset_TempBuffer.PathlistIndex(w) Then
 
                                 PlayButtonReleased(w)
+                                Exit Sub
 
                             End If
 
@@ -955,13 +957,11 @@ Err_ExitSub:
                             If Presets.Preset_TempBuffer.MidiInNote(w) = midinote Then
 
                                 PlayButtonReleased(w)
+                                Exit Sub
 
                             End If
 
                     End Select
-
-                    ' exit sub
-                    Exit Sub
 
                 End If
 
