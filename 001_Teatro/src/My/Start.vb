@@ -12,7 +12,7 @@ Partial Friend Class MyApplication
         Const REG_OPTIONS_PATH As String = "Software\BribeRix\Teatro 5\Options"
         ' Registry.GetValue returns Nothing, not the "English" default, when the key itself is
         ' missing; creating the key first makes a missing value fall back to English.
-        My.Computer.Registry.CurrentUser.CreateSubKey(REG_OPTIONS_PATH)
+        My.Computer.Registry.CurrentUser.CreateSubKey(REG_OPTIONS_PATH).Close()
 
         Dim defaultlanguage As String = CStr(My.Computer.Registry.GetValue("HKEY_CURRENT_USER\" & REG_OPTIONS_PATH, "Language", "English"))
         ' The comparison is exact and case-sensitive, so any other stored value, including
