@@ -71,6 +71,8 @@ Module PrehKey
             OpenPrehDevice()
 
         Catch ex As OverflowException
+            Preh_Keyboard_Online = False
+            SystemMessages.AddSystemMessage(ex.Message, "Remote")
         End Try
 
     End Sub
