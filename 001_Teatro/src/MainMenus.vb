@@ -318,6 +318,7 @@ Module MainMenus
   Public Sub Menu_CutPreset(ByVal sender As Object, ByVal e As System.EventArgs)
     ' The last remaining preset cannot be cut.
     If MainForm.lstPresets.Items.Count = 1 Then Exit Sub
+    If CheckPresetChanges() = False Then Exit Sub
     Cut_Preset(MainForm.lstPresets.SelectedIndex)
     SelectedPreset = MainForm.lstPresets.SelectedIndex + 1
     Recall_Preset(Preset(SelectedPreset), 1, 64, False, False, True)

@@ -217,7 +217,6 @@ Module Presets
 
         ' Optional: Save changes
 
-        CheckPresetChanges()
         ' With the keep option on, the selected preset is saved silently before it is copied, so
         ' the clipboard gets the live edits.
         If Preferences.chkKeepPresetChanges.Checked = True Then Keep_Preset(SelectedPreset, True)
@@ -1972,6 +1971,9 @@ PresetHasChanged:
     Public Sub Add_Preset()
 
         SystemMessages.AddSystemMessage("Adding Preset...", "System")
+
+        ' The preset array ends at slot 100.
+        If MainForm.lstPresets.Items.Count >= 100 Then Exit Sub
 
         'Save Preset
 
