@@ -154,13 +154,15 @@ FillError:
         ' Name not found
 
         Preset_TempBuffer.SoundDeviceName(channel) = ROSWASAPI_SoundDeviceName(0)
-        ' An unmatched name falls back to device 0 and shows display slot 0 in the output grid.
+        ' An unmatched name falls back to device 0 and shows that device's display name in the output grid.
         Preset_TempBuffer.SoundDeviceNumber(channel) = 0
         If stopped Then
             ADJS_StopSound(channel, False)
         End If
 
-        SfGridWrite.Set_Output(channel, ROSWASAPI_SoundDeviceDisplayName(0))
+        Dim k As Integer = Array.IndexOf(ROSWASAPI_SoundDeviceOriginalName, ROSWASAPI_SoundDeviceName(0))
+        If k < 0 Then k = 0
+        SfGridWrite.Set_Output(channel, ROSWASAPI_SoundDeviceDisplayName(k))
 
         SystemMessages.AddSystemMessage("ACHTUNG! WASAPI Sounddevice wurde nicht ermittelt in: ROSWASAPI.ChangeWASAPIOutputDevice", "Audio Engine Error")
 
@@ -182,8 +184,8 @@ FillError:
 
             ' Either a display name or an engine name matches. An unknown name also returns 0, the
             ' same result as a real match on the first device.
-            If outputname = ROSWASAPI_SoundDeviceDisplayName(i) Then
-                Return i
+            If outputname = ROSWASAPI_SoundDeviceDisplayName(i) AndAlso Array.IndexOf(ROSWASAPI_SoundDeviceName, ROSWASAPI_SoundDeviceOriginalName(i)) >= 0 Then
+                Return Array.IndexOf(ROSWASAPI_SoundDeviceName, ROSWASAPI_SoundDeviceOriginalName(i))
             ElseIf outputname = ROSWASAPI_SoundDeviceName(i) Then
                 Return i
             End If
