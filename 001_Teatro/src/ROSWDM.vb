@@ -147,11 +147,13 @@ ErrorHandler:
             End If
         Next
 
-		' With no match, device 0 is stored and the output is set to display name 0.
+		' With no match, device 0 is stored and the output is set to that device's display name.
 		Preset_TempBuffer.SoundDeviceName(channel) = ROSWDM_SoundDeviceName(0)
 		Preset_TempBuffer.SoundDeviceNumber(channel) = 0
 		If stopped Then ADJS_StopSound(channel, False)
-        Set_Output(channel, ROSWDM_SoundDeviceDisplayName(0))
+        Dim k As Integer = Array.IndexOf(ROSWDM_SoundDeviceOriginalName, ROSWDM_SoundDeviceName(0))
+        If k < 0 Then k = 0
+        Set_Output(channel, ROSWDM_SoundDeviceDisplayName(k))
 
         SystemMessages.AddSystemMessage("ACHTUNG! WDM Sounddevice wurde nicht ermittelt in: ROSWDM.ChangeWDMOutputDevice", "Audio Engine Error")
 
@@ -169,8 +171,8 @@ ErrorHandler:
         For idx = 0 To ROSWDM_SoundDeviceName.Count - 1
             ' The display name wins over the driver name. 0 is returned for the first device and
             ' also when nothing matches.
-            If outputname = ROSWDM_SoundDeviceDisplayName(idx) Then
-                Return idx
+            If outputname = ROSWDM_SoundDeviceDisplayName(idx) AndAlso Array.IndexOf(ROSWDM_SoundDeviceName, ROSWDM_SoundDeviceOriginalName(idx)) >= 0 Then
+                Return Array.IndexOf(ROSWDM_SoundDeviceName, ROSWDM_SoundDeviceOriginalName(idx))
             ElseIf outputname = ROSWDM_SoundDeviceName(idx) Then
                 Return idx
             End If
