@@ -393,7 +393,7 @@ Module Registry
     ' Errors are not suppressed in this sub. An exception leaves it and WriteSettingsToRegistry,
     ' and the writers after it in that sequence do not run.
     My.Computer.Registry.CurrentUser.CreateSubKey("Software\BribeRix\Teatro 5\TR-Remotes")
-    If (Preferences.cmbTRComPort.Items.Count > 0) Then My.Computer.Registry.SetValue("HKEY_CURRENT_USER\Software\BribeRix\Teatro 5\TR-Remotes", "TRComPort", Preferences.cmbTRComPort.Items(Preferences.cmbTRComPort.SelectedIndex))
+    If (Preferences.cmbTRComPort.Items.Count > 0 AndAlso Preferences.cmbTRComPort.SelectedIndex >= 0) Then My.Computer.Registry.SetValue("HKEY_CURRENT_USER\Software\BribeRix\Teatro 5\TR-Remotes", "TRComPort", Preferences.cmbTRComPort.Items(Preferences.cmbTRComPort.SelectedIndex))
     My.Computer.Registry.SetValue("HKEY_CURRENT_USER\Software\BribeRix\Teatro 5\TR-Remotes", "TRController", Preferences.cmbTRController.Items(Preferences.cmbTRController.SelectedIndex))
     My.Computer.Registry.SetValue("HKEY_CURRENT_USER\Software\BribeRix\Teatro 5\TR-Remotes", "TRCOMInterval", Preferences.cmbTRCOMInterval.Items(Preferences.cmbTRCOMInterval.SelectedIndex))
     My.Computer.Registry.SetValue("HKEY_CURRENT_USER\Software\BribeRix\Teatro 5\TR-Remotes", "TRRemoteActive", CStr(Preferences.chkTREnabled.Checked))
@@ -436,7 +436,7 @@ Module Registry
     ' Errors are not suppressed here either. An exception stops WriteSettingsToRegistry before
     ' WriteSettings_SoundPreview runs.
     My.Computer.Registry.CurrentUser.CreateSubKey("Software\BribeRix\Teatro 5\JLC-Remotes")
-    If (Preferences.cmbJLCComPort.Items.Count > 0) Then My.Computer.Registry.SetValue("HKEY_CURRENT_USER\Software\BribeRix\Teatro 5\JLC-Remotes", "JLCComPort", Preferences.cmbJLCComPort.Items(Preferences.cmbJLCComPort.SelectedIndex))
+    If (Preferences.cmbJLCComPort.Items.Count > 0 AndAlso Preferences.cmbJLCComPort.SelectedIndex >= 0) Then My.Computer.Registry.SetValue("HKEY_CURRENT_USER\Software\BribeRix\Teatro 5\JLC-Remotes", "JLCComPort", Preferences.cmbJLCComPort.Items(Preferences.cmbJLCComPort.SelectedIndex))
 
     My.Computer.Registry.SetValue("HKEY_CURRENT_USER\Software\BribeRix\Teatro 5\JLC-Remotes", "JLCController", Preferences.cmbJLCController.Items(Preferences.cmbJLCController.SelectedIndex))
     My.Computer.Registry.SetValue("HKEY_CURRENT_USER\Software\BribeRix\Teatro 5\JLC-Remotes", "JLCRemoteActive", CStr(Preferences.chkJLCEnabled.Checked))
