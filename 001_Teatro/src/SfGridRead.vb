@@ -524,6 +524,7 @@ Module SfGridRead
                 format.Alignment = StringAlignment.Center
         End Select
 
+        If e.Index < 0 Then Exit Sub
         itemtext = listbox.Items(e.Index).ToString()
         r = New RectangleF(e.Bounds.X, e.Bounds.Y, e.Bounds.Width, e.Bounds.Height)
         Dim br As New SolidBrush(System.Drawing.Color.GhostWhite)
@@ -565,9 +566,11 @@ Module SfGridRead
         If item.Contains("(?)") Then
             fnt2 = Main.CreateFont(fnt.Name, fnt.Size, fnt.Bold, True, False, False) 'Draw missing soundfiles as italic text instead of bold
             e.Graphics.DrawString(item, fnt2, Brushes.Red, rect, format)
+            fnt2.Dispose()
         ElseIf item.Contains(">") Then
             fnt2 = Main.CreateFont(e.Font.Name, e.Font.Size, e.Font.Bold, False, False, True) 'Draw subtitles in green, bold instead of dark green
             e.Graphics.DrawString(item, fnt2, Brushes.Green, rect, format)
+            fnt2.Dispose()
         Else
             e.Graphics.DrawString(item, fnt, br, rect, format)
         End If
@@ -1307,7 +1310,7 @@ ErrHandler:
 
             ' If Cancel Button was clicked in Print dialog return back
             If result = DialogResult.Cancel Then
-                Exit Sub
+                Exit Try
             End If
 
             'To print the document.
