@@ -699,15 +699,18 @@ Excepcionador:
                         found = True
 
                         ' Stored presets are not loaded, so only LoadedSoundFile changes. It takes
-                        ' the entry that moved into position i, or "-" when the list is now empty.
+                        ' the entry that moved into position i, the new last entry when i was the
+                        ' last one, or "-" when the list is now empty.
                         If i = Preset(preset_number).PathlistIndex(channel) Then
 
                             Delete_Sound_From_Preset(preset_number, channel, i)
 
-                            If Preset(preset_number).ChannelFileList_FilePath(channel, i) = "" Then
+                            If i = Preset(preset_number).ChannelFileListCount(channel) Then Preset(preset_number).PathlistIndex(channel) -= 1
+
+                            If Preset(preset_number).ChannelFileList_FilePath(channel, Preset(preset_number).PathlistIndex(channel)) = "" Then
                                 Preset(preset_number).LoadedSoundFile(channel) = "-"
                             Else
-                                Preset(preset_number).LoadedSoundFile(channel) = Preset(preset_number).ChannelFileList_FilePath(channel, i)
+                                Preset(preset_number).LoadedSoundFile(channel) = Preset(preset_number).ChannelFileList_FilePath(channel, Preset(preset_number).PathlistIndex(channel))
                             End If
 
                         ElseIf i < Preset(preset_number).PathlistIndex(channel) Then
