@@ -499,7 +499,7 @@ errorhandler:
 
             ' Needs at least one selected row; only the first selected file is inserted, at the
             ' main list's selected index.
-            If ADJS_IsValidSoundfile(lvwPreviewFiles.SelectedItems(0).Text) = True Then
+            If lvwPreviewFiles.SelectedItems.Count > 0 AndAlso ADJS_IsValidSoundfile(lvwPreviewFiles.SelectedItems(0).Text) = True Then
                 ' Preview paths are CurrentPath joined directly with the name, e.g. "D:\Sounds\" &
                 ' "rain.wav". Search rows keep the directory without a trailing separator, so a
                 ' backslash is added between them.
@@ -508,7 +508,7 @@ errorhandler:
 
         ElseIf TabControl1.SelectedIndex = 1 Then
 
-            If ADJS_IsValidSoundfile(lvwSearchFiles.SelectedItems(0).Text) = True Then
+            If lvwSearchFiles.SelectedItems.Count > 0 AndAlso ADJS_IsValidSoundfile(lvwSearchFiles.SelectedItems(0).Text) = True Then
                 Insert_Sound(SelectedChannel, lvwSearchFiles.SelectedItems(0).SubItems(1).Text + "\" + lvwSearchFiles.SelectedItems(0).Text, MainForm.lstSounds.SelectedIndex, True, True)
             End If
 
@@ -520,13 +520,13 @@ errorhandler:
 
         If TabControl1.SelectedIndex = 0 Then
 
-            If ADJS_IsValidSoundfile(lvwPreviewFiles.SelectedItems(0).Text) = True Then
+            If lvwPreviewFiles.SelectedItems.Count > 0 AndAlso ADJS_IsValidSoundfile(lvwPreviewFiles.SelectedItems(0).Text) = True Then
                 UpdateSoundInChannel(CurrentPath & lvwPreviewFiles.SelectedItems(0).Text)
             End If
 
         ElseIf TabControl1.SelectedIndex = 1 Then
 
-            If ADJS_IsValidSoundfile(lvwSearchFiles.SelectedItems(0).Text) = True Then
+            If lvwSearchFiles.SelectedItems.Count > 0 AndAlso ADJS_IsValidSoundfile(lvwSearchFiles.SelectedItems(0).Text) = True Then
                 UpdateSoundInChannel(lvwSearchFiles.SelectedItems(0).SubItems(1).Text + "\" + lvwSearchFiles.SelectedItems(0).Text)
             End If
 
@@ -762,8 +762,8 @@ errorhandler:
 
 ' Reached on success and on error alike, so both streams are closed either way.
 errorhandler:
-        srFavourites.Close()
-        fsFavourites.Close()
+        If srFavourites IsNot Nothing Then srFavourites.Close()
+        If fsFavourites IsNot Nothing Then fsFavourites.Close()
 
     End Sub
 
@@ -801,8 +801,8 @@ errorhandler:
         Next
 
 errorhandler:
-        swFavourites.Close()
-        fsFavourites.Close()
+        If swFavourites IsNot Nothing Then swFavourites.Close()
+        If fsFavourites IsNot Nothing Then fsFavourites.Close()
 
     End Sub
 
@@ -821,7 +821,11 @@ errorhandler:
     ''' </summary>
     Private Sub SaveFavouritesToBuffer()
 
-        If lstFavourites.Items.Count = 0 Then Exit Sub
+        If lstFavourites.Items.Count = 0 Then
+            ReDim Preserve PreviewFavourites(0)
+            PreviewFavourites(0) = ""
+            Exit Sub
+        End If
 
         For i As Integer = 0 To lstFavourites.Items.Count - 1
             ' The first pass shrinks the array to one slot and each later pass grows it. A list of
@@ -1090,8 +1094,10 @@ errorhandler:
             Next
             cmbFolders.EndUpdate()
         End If
+        Exit Sub
 
 errorhandler:
+        If cmbDrives.SelectedIndex > 0 Then cmbFolders.EndUpdate()
     End Sub
 
     Private Sub lvwSearchFileList_MouseClick(sender As Object, e As MouseEventArgs) Handles lvwSearchFiles.MouseClick
@@ -1135,6 +1141,7 @@ errorhandler:
         ' No sorter is set now, so rows stay in the order they are added. A column click sets a
         ' new sorter later.
         lvwSearchFiles.Items.Clear()
+        SearchResults.Clear()
         lvwSearchFiles.Refresh()
 
         '  Load the searchpattern 
@@ -1292,8 +1299,6 @@ ErrorHandler:
     ''' the folder picked in cmbFolders, so drivename is not used on that path.
     ''' </summary>
     Private Sub GetFiles(drivename As String, searchpattern() As String)
-
-        SearchResults.Clear()
 
         '  Seach in current drive 
         If cmbFolders.SelectedIndex = 0 Then
