@@ -1581,8 +1581,8 @@ out_of_range_error:
             End If
             T3_SoundList_KeyPressTime = My.Computer.Clock.TickCount
         Else
-            LoadSoundBasedOnIndex(ch, T3_SelectedListbox.SelectedIndex, True, True, False)
-            CueList.UpdateChannelAutoCues(ch)
+            LoadSoundBasedOnIndex(CType(ch + T3_channel_offset, Short), T3_SelectedListbox.SelectedIndex, True, True, False)
+            CueList.UpdateChannelAutoCues(CType(ch + T3_channel_offset, Short))
         End If
     End Sub
 
@@ -1635,7 +1635,9 @@ out_of_range_error:
             ElseIf item_text.Contains(">") Then
                 e.Graphics.DrawString(.Items(e.Index).ToString, T3_Soundlist_Font_Caption, Brushes.Green, e.Bounds)
             Else
-                e.Graphics.DrawString(.Items(e.Index).ToString, e.Font, New SolidBrush(e.ForeColor), e.Bounds)
+                Using fore_brush As New SolidBrush(e.ForeColor)
+                    e.Graphics.DrawString(.Items(e.Index).ToString, e.Font, fore_brush, e.Bounds)
+                End Using
             End If
             e.DrawFocusRectangle()
         End With
