@@ -228,7 +228,7 @@ ErrorHandler:
         ' running to count - 1 then does nothing.
         ret_value = MainForm.ADJS.VST.ProgramParamsGetCount(channel, vst_id, program_index)
         If ret_value < 0 Then
-            ADJS_ReportAudioErrors(ADJS_ErrorCode, "GetVSTParameterCount", channel)
+            ADJS_ReportAudioErrors(ret_value, "GetVSTParameterCount", channel)
         End If
         Return ret_value
     End Function
@@ -292,7 +292,7 @@ ErrorHandler:
         ' signal.
         program_index = MainForm.ADJS.VST.ProgramGetCurrent(channel, vst_id)
         If program_index < 0 Then
-            ADJS_ReportAudioErrors(ADJS_ErrorCode, "GetCurrentVSTProgram", channel)
+            ADJS_ReportAudioErrors(program_index, "GetCurrentVSTProgram", channel)
         End If
         SystemMessages.AddSystemMessage("Current Program in VST Effect: " & program_index, "Audio Engine")
         Return program_index 'Return -1 if an error has occured
