@@ -56,11 +56,11 @@ Public Class VSTInfo
             MainForm.ADJS.VST.EditorShow(Main.SelectedChannel, VST_Info_ID, False, pnlVSTEditor.Handle, 0, 0)
             MainForm.ADJS.VST.EffectEnable(Main.SelectedChannel, VST_Info_ID, False, 0)
             ADJS_ErrorCode = MainForm.ADJS.VST.EffectFree(VST_Info_ID)
-            ' The message is reported only when the free succeeds.
+            ' The id is cleared only when the free succeeds; the result is reported either way.
             If ADJS_ErrorCode = 0 Then
                 VST_Info_ID = 0
-                ADJS_ReportAudioErrors(ADJS_ErrorCode, "VST Unloaded", Main.SelectedChannel)
             End If
+            ADJS_ReportAudioErrors(ADJS_ErrorCode, "VST Unloaded", Main.SelectedChannel)
             ' Setting Checked raises CheckedChanged, which calls EnableVSTEffect with the id as it
             ' stands after the free.
             chkVSTActive.Checked = False
@@ -178,7 +178,7 @@ Public Class VSTInfo
 
         cpid = MainForm.ADJS.VST.ProgramGetCurrent(Main.SelectedChannel, VST_Info_ID)
 
-        cval = ConvertLinearToLog(tbarVSTValue.Value, cmbVSTValueScale.Text)
+        cval = ConvertLinearToLog(tbarVSTValue.Value, Val(cmbVSTValueScale.Text))
         lblVSTValue.Text = cval
 
         VST.SetVSTParameterValue(Main.SelectedChannel, VST_Info_ID, cpid, Convert.ToInt16(updVSTParameter.Value), cval)
