@@ -180,7 +180,7 @@ Module ZENNENO
 
         Dim counter As Integer = 0
 
-        For idx = 0 To ZENNENO_SoundDeviceChannelName.Count - 1 Step 2
+        For idx = 0 To ZENNENO_SoundDeviceChannelName.Count - 2 Step 2
             ZENNENO_SoundDeviceDisplayName(counter) = ZENNENO_SoundDeviceChannelName(idx) & " / " & ZENNENO_SoundDeviceChannelName(idx + 1)
             counter = counter + 1
         Next
@@ -193,7 +193,7 @@ Module ZENNENO
 
 		' Pair counter joins channels idx and idx + 1. ChangeASIOOutputDevice relies on pair p
 		' starting at flat channel 2p.
-		For idx = 0 To ZENNENO_SoundDeviceChannelName.Count - 1 Step 2
+		For idx = 0 To ZENNENO_SoundDeviceChannelName.Count - 2 Step 2
 			ReDim Preserve ZENNENO_ChannelPairName(counter)
 			ZENNENO_ChannelPairName(counter) = ZENNENO_SoundDeviceChannelName(idx) & " / " & ZENNENO_SoundDeviceChannelName(idx + 1)
 			counter = counter + 1
