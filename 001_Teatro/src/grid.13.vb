@@ -311,9 +311,9 @@ Partial Module Grid
             End If
             ' This must follow the odd/even assignment, because it overrides the style just set.
             ' For example, row 3 gets GlobalGridStyle first and then ColumnStyle_SoundIsMissing if
-            ' its text contains "(?)". If the cell holds Nothing, ToString raises an error, which
-            ' ends the loop through the error handler and leaves the later rows unstyled.
-            If ChannelGrid.Cols(column).Name = "Sound" AndAlso ChannelGrid(i, "Sound").ToString.Contains("(?)") Then
+            ' its text contains "(?)". A cell holding Nothing keeps the odd/even style and the
+            ' loop goes on with the next row.
+            If ChannelGrid.Cols(column).Name = "Sound" AndAlso ChannelGrid(i, "Sound") IsNot Nothing AndAlso ChannelGrid(i, "Sound").ToString.Contains("(?)") Then
                 ChannelGrid.SetCellStyle(i, ChannelGrid.Cols("Sound").Index, "ColumnStyle_SoundIsMissing")
             End If
         Next
