@@ -27,7 +27,7 @@
 #define IN_HANDLE 0x100
 #define OUT_HANDLE 0x200 /* plus the device ID */
 
-int64_t waveOutGetNumDevs(void) { return 1; } /* Audio.vb declares the result As Long */
+int32_t waveOutGetNumDevs(void) { return 1; }
 
 /* The structures as Mono lays them out for the Auto declares: 32 one-byte characters. */
 typedef struct { int16_t mid, pid; int32_t version; char label[32]; int32_t support; } in_caps;
