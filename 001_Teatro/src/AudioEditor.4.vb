@@ -693,7 +693,7 @@ Partial Public Class AudioEditor
                 PlaySound_Chain(SelectedAudioEditorChannel)
                 ' Playback restarts 1000 ms before the range end so the new end is heard. For
                 ' example, a range end of 60000 ms plays from 59000 ms.
-                ADJS_SetPlaybackPosition(SelectedAudioEditorChannel, Preset_TempBuffer.RangeEnd(SelectedAudioEditorChannel) - 1000, 0)
+                ADJS_SetPlaybackPosition(SelectedAudioEditorChannel, Math.Max(0, Preset_TempBuffer.RangeEnd(SelectedAudioEditorChannel) - 1000), 0)
                 tmrWaveformCursor.Enabled = True
             End If
 
