@@ -166,7 +166,7 @@ Public Class AudioEditorExport
         Else
             AudioEditorProgress.lblMessage.Text = "Exportiere Sound: " & strOutputFile
         End If
-        AudioEditor.ASE.ExportToFile(iSampleRate, iStereo, 0, iStart, iEnd, strOutputFile)
+        If AudioEditor.ASE.ExportToFile(iSampleRate, iStereo, 0, iStart, iEnd, strOutputFile) <> 0 Then Exit Sub
 
         'close export form and show progress dialog
         AudioEditor.ASE_SoundMustBeSaved = False
