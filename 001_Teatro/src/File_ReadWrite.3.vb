@@ -174,9 +174,11 @@ Partial Module File_ReadWrite
         Exit Sub
 
 ErrorHandler:
-        PlaylistFile.Close()
-        PlaylistStream.Close()
-        PlaylistStream.Dispose()
+        If PlaylistFile IsNot Nothing Then PlaylistFile.Close()
+        If PlaylistStream IsNot Nothing Then
+            PlaylistStream.Close()
+            PlaylistStream.Dispose()
+        End If
         ReportError("ReadPlaylistFormat_4_4")
 
     End Sub
@@ -386,9 +388,11 @@ ErrorHandler:
         Exit Sub
 
 ErrorHandler:
-        PlaylistFile.Close()
-        PlaylistStream.Close()
-        PlaylistStream.Dispose()
+        If PlaylistFile IsNot Nothing Then PlaylistFile.Close()
+        If PlaylistStream IsNot Nothing Then
+            PlaylistStream.Close()
+            PlaylistStream.Dispose()
+        End If
         ReportError("ReadPlaylistFormat_4_5")
 
     End Sub
