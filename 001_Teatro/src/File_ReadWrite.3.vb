@@ -179,6 +179,7 @@ ErrorHandler:
             PlaylistStream.Close()
             PlaylistStream.Dispose()
         End If
+        PlaylistReadFailed = True
         ReportError("ReadPlaylistFormat_4_4")
 
     End Sub
@@ -393,6 +394,7 @@ ErrorHandler:
             PlaylistStream.Close()
             PlaylistStream.Dispose()
         End If
+        PlaylistReadFailed = True
         ReportError("ReadPlaylistFormat_4_5")
 
     End Sub
