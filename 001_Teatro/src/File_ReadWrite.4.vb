@@ -251,6 +251,7 @@ Err_Renamed:
             FS.Close()
             FS.Dispose()
         End If
+        PlaylistReadFailed = True
         ' The routine name passed here tells the two format readers apart in the report.
         ReportError("ReadPlaylistFormat_4_6")
     End Sub
@@ -483,6 +484,7 @@ Err_Renamed:
             FS.Close()
             FS.Dispose()
         End If
+        PlaylistReadFailed = True
         ReportError("ReadPlaylistFormat_4_7")
     End Sub
 
