@@ -292,6 +292,7 @@ Error_Handler:
             Fs.Close()
             Fs.Dispose()
         End If
+        PlaylistReadFailed = True
         ReportError("ReadPlaylistFormat_4_8")
 
     End Sub
@@ -557,6 +558,7 @@ Error_Handler:
             Fs.Close()
             Fs.Dispose()
         End If
+        PlaylistReadFailed = True
         ReportError("ReadPlaylistFormat_5_0")
 
     End Sub
