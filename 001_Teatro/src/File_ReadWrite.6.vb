@@ -363,6 +363,7 @@ Partial Module File_ReadWrite
 ' The file is closed before the error is reported.
 MyError:
         FileClose(fnum)
+        PlaylistReadFailed = True
         ReportError("ReadPlaylistFormatT3_2_6")
     End Sub
 
