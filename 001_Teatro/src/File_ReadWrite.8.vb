@@ -38,6 +38,7 @@ Partial Module File_ReadWrite
         Dim Font_Facename As String
         Dim Pointsize As Single
         Dim Font_Style As System.Drawing.FontStyle
+        Dim UpdateStarted As Boolean = False
 
         '-----------------------------------------------------------------------------
         Channel_Layout_A = S_Chan_sr.ReadLine
@@ -45,6 +46,7 @@ Partial Module File_ReadWrite
         '------------------------------------------------------------------------
 
         MainForm.SfGrid.BeginUpdate()
+        UpdateStarted = True
         ' One record of three lines is read per column position, in display order. The file must
         ' hold exactly as many records as the grid has columns, or every section after this loop
         ' reads the wrong lines.
@@ -421,7 +423,7 @@ ErrHandler:
             Chan_Fs.Close()
             Chan_Fs.Dispose()
         End If
-        MainForm.SfGrid.EndUpdate()
+        If UpdateStarted Then MainForm.SfGrid.EndUpdate()
         MainForm.SfGrid.Refresh()
 
         Cursor.Current = Cursors.Default
