@@ -384,6 +384,8 @@ L1:
         VisualStyler_CommonDialogs(True)
 L1:
         ' Also reached after an error, which ends the BeginUpdate started above.
+        MainForm.SfGridLogging.Cols.Hidden(NumberColumn) = False
+        Message.Hide()
         MainForm.SfGridLogging.EndUpdate()
     End Sub
 #End Region
