@@ -550,7 +550,7 @@ ErrorHandler:
                 nameField = Space(displayLength + 1)
                 nameField = LSet(nameOut, displayLength + 1)
             Case displayLength
-                nameField = nameOut
+                nameField = LSet(nameOut, displayLength + 1)
             Case Is > displayLength
                 nameField = Left(nameOut, displayLength) & "~"
         End Select
