@@ -12,6 +12,7 @@ Partial Module Grid
         ' (unknown column name, bad number, end of file) jumps to L1. Everything read up to that
         ' point stays applied, and the remaining sections are neither read nor applied.
         On Error GoTo L1:
+        LayoutLoadFailed = True
 
         ' The file is opened read-only, so another program may still read it while it is open.
         Dim myFile As New System.IO.FileStream(filename, IO.FileMode.Open, IO.FileAccess.Read)
@@ -612,6 +613,7 @@ L0:
 
         'select the current channel
         SetSoundlistSelection(SelectedChannel)
+        LayoutLoadFailed = False
 
 ' L1 is reached both after a complete read and from any error above, so the cleanup below is
 ' shared by both paths.
@@ -626,6 +628,7 @@ L1:
         ' EndUpdate pairs with the BeginUpdate before the column loop, so the grid repaints once
         ' with all changes made so far.
         ChannelGrid.EndUpdate()
+        If LayoutLoadFailed Then Show_ChannelLayout_LoadError()
 
     End Sub
 
