@@ -15,6 +15,7 @@ Partial Module Grid
 		' before the failure stay applied, and the style and redraw calls near the end are
 		' skipped.
 		On Error GoTo ErrHandler
+		LayoutLoadFailed = True
 
 		' FileMode.Open needs the file to exist already; a missing file raises an error.
 		Dim strm As New IO.FileStream(filename, IO.FileMode.Open, IO.FileAccess.Read)
@@ -744,6 +745,7 @@ ColumnOrderDone:
 		SetGlobalColumnHeaderStyle()
 		SetGlobalRowHeaderStyle()
 		SetSoundlistSelection(SelectedChannel)
+		LayoutLoadFailed = False
 
 ' Reached both by falling through after the last record and by the On Error jump, so the cleanup
 ' runs on both paths.
@@ -758,6 +760,7 @@ ErrHandler:
 		' Ends the BeginUpdate at the start of the column-order section; the grid does not redraw
 		' until this runs.
 		ChannelGrid.EndUpdate()
+		If LayoutLoadFailed Then Show_ChannelLayout_LoadError()
 
 		Exit Sub
 
