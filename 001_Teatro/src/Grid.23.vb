@@ -13,8 +13,9 @@ Partial Module Grid
 
         ' Any failed conversion, unknown column name or bad font jumps straight to ErrorFound.
         ' Values assigned up to that point stay in place, the Set* calls at the end are skipped,
-        ' and no error reaches the caller.
+        ' and the error is shown once the file is closed.
         On Error GoTo ErrorFound
+        LayoutLoadFailed = True
         Dim fs As New IO.FileStream(filename, IO.FileMode.Open, IO.FileAccess.Read)
         Dim sr As New IO.StreamReader(fs)
         Dim M As String
@@ -617,6 +618,7 @@ ErrContinueGeneral:
 
         ' Runs after the soundlist controls have taken their new font and colours.
         SetSoundlistSelection(SelectedChannel)
+        LayoutLoadFailed = False
 
 ' Both the normal path and every error reach this point, so the file is always closed once opened.
 ' EndUpdate pairs the BeginUpdate made before the column loop.
@@ -627,6 +629,7 @@ ErrorFound:
             fs.Dispose()
         End If
         ChannelGrid.EndUpdate()
+        If LayoutLoadFailed Then Show_ChannelLayout_LoadError()
 
     End Sub
 
