@@ -251,6 +251,7 @@ L0:
         If itemText.Contains("(?)") Then
             Dim italicFont As Font = Main.CreateFont(e.Font.Name, e.Font.Size, e.Font.Bold, True, e.Font.Strikeout)
             e.Graphics.DrawString(DirectCast(sender, ComboBox).Items(e.Index).ToString(), italicFont, Brushes.Red, e.Bounds)
+            italicFont.Dispose()
         Else
             Using foreBrush As New SolidBrush(e.ForeColor)
                 e.Graphics.DrawString(DirectCast(sender, ComboBox).Items(e.Index).ToString(), e.Font, foreBrush, e.Bounds)
