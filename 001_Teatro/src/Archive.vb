@@ -935,8 +935,8 @@ CloseProgress:
         Exit Sub
 err:
 
-        reader.Close()
-        file.Close()
+        If reader IsNot Nothing Then reader.Close()
+        If file IsNot Nothing Then file.Close()
 
         ReportError("Archive:ReadPlaylist")
     End Sub
@@ -1019,8 +1019,8 @@ err:
         Exit Sub
 err:
 
-        writer.Close()
-        file.Close()
+        If writer IsNot Nothing Then writer.Close()
+        If file IsNot Nothing Then file.Close()
 
         ReportError("Archive:SavePlaylist")
 
@@ -1115,6 +1115,7 @@ CloseArchive:
         If strValue.Contains("(?)") = True Then
             myFont = Teatro.Main.CreateFont(e.Font.Name, e.Font.Size, e.Font.Bold, True, e.Font.Strikeout, False)
             e.Graphics.DrawString(lstFilelist.Items(e.Index).ToString(), myFont, Brushes.Red, e.Bounds)
+            myFont.Dispose()
         Else
             e.Graphics.DrawString(lstFilelist.Items(e.Index).ToString(), e.Font, Brushes.Black, e.Bounds)
         End If
