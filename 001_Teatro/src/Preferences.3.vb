@@ -121,7 +121,7 @@ L0:
             Dim Anzahl1 = 0
             ' Stereo channel pairs become one entry each. Entry n covers channels 2n and 2n+1, so
             ' four channel names give entries 0 and 1, named "ch0 / ch1" and "ch2 / ch3".
-            For Counter1 = 0 To ZENNENO.ZENNENO_SoundDeviceChannelName.Count - 1 Step 2
+            For Counter1 = 0 To ZENNENO.ZENNENO_SoundDeviceChannelName.Count - 2 Step 2
                 ZENNENO.ZENNENO_SoundDeviceDisplayName(Anzahl1) = ZENNENO.ZENNENO_SoundDeviceChannelName(Counter1) & " / " & ZENNENO.ZENNENO_SoundDeviceChannelName(Counter1 + 1)
                 ZENNENO.ZENNENO_SoundDeviceDisplayState(Anzahl1) = True
                 Anzahl1 += 1
