@@ -92,6 +92,18 @@ Public Class AudioJobsTests
     End Sub
 
     <Fact>
+    Public Sub ShiftFKeyLetGoAfterShiftStopsTheHeldChannelItStarted()
+        OnChannels(Sub()
+                       Audio.LoadSound(13, Wav("held", 10000))
+                       Audio.SetHold(13, True)
+                       Form.MainForm_KeyDown(Form, New KeyEventArgs(Keys.F1 Or Keys.Shift))
+                       Assert.Equal(enumPlayerStatus.playerstatusPlaying, Status(13))
+                       Form.MainForm_KeyUp(Form, New KeyEventArgs(Keys.F1))
+                       Assert.True(Stopped(13))
+                   End Sub, 13)
+    End Sub
+
+    <Fact>
     Public Sub SoundDoneAtTheEndOfAShortSoundLoadsAndStartsTheNextEntryWithJumpAndAuto()
         OnChannels(Sub()
                        Dim first = Wav("short", 200), second = Wav("next", 3000)
@@ -204,6 +216,25 @@ Public Class AudioJobsTests
                            Prefs.chkIndividualStopForPlayGroups.Checked = individual
                        End Try
                    End Sub, 8, 9, 10)
+    End Sub
+
+    <Fact>
+    Public Sub IndividualStopStartsAPlayGroupAbove16()
+        OnChannels(Sub()
+                       Audio.LoadSound(16, Wav("group 20 a", 3000))
+                       Audio.LoadSound(17, Wav("group 20 b", 3000))
+                       Audio.SetPlayGroup(16, "20", False)
+                       Audio.SetPlayGroup(17, "20", False)
+                       Dim individual = Prefs.chkIndividualStopForPlayGroups.Checked
+                       Try
+                           Prefs.chkIndividualStopForPlayGroups.Checked = True
+                           Audio.PlayButtonPressed(16)
+                           Assert.Equal(enumPlayerStatus.playerstatusPlaying, Status(16))
+                           Assert.Equal(enumPlayerStatus.playerstatusPlaying, Status(17))
+                       Finally
+                           Prefs.chkIndividualStopForPlayGroups.Checked = individual
+                       End Try
+                   End Sub, 16, 17)
     End Sub
 
     <Fact>

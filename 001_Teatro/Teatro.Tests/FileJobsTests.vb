@@ -313,6 +313,24 @@ Public Class FileJobsTests
     End Sub
 
     <Fact>
+    Public Sub DamagedPlaylistIsReportedAndDoesNotBecomeTheLoadedPlaylist()
+        OnProgram(Sub()
+                      Dim lines As New List(Of String) From {"{Teatro Playlist Fileformat 4.2}", "1", "{Preset 1}", "Scene B"}
+                      Dim damaged = Block42("")
+                      damaged(7) = "left"
+                      For c = 1 To 64
+                          lines.AddRange(If(c = 5, damaged, Block42("")))
+                      Next
+                      Dim path = TempFile("damaged42.tea")
+                      File.WriteAllLines(path, lines)
+                      File_ReadWrite.Open_Playlist(path, True)
+                      Assert.Single(Shown(), Function(d) d.StartsWith("Error!"))
+                      Assert.NotEqual(path, Main.LoadedPlaylistFile)
+                      Assert.NotEqual("1 " & path, Form.mnuRecentPlaylist1.Text)
+                  End Sub)
+    End Sub
+
+    <Fact>
     Public Sub SavingOverATeatro4PlaylistWarnsAndCancelKeepsTheOldFile()
         OnProgram(Sub()
                       Dim path = TempFile("keep4x.tea")
@@ -324,6 +342,18 @@ Public Class FileJobsTests
                       Presets.FileFormatMustBeChecked = False
                       File_ReadWrite.SavePlaylist(path)
                       Assert.Equal("{Teatro Playlist Fileformat 5.0}", File.ReadLines(path).First())
+                  End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub FailedSaveIsReportedAndThePlaylistStaysUnsaved()
+        OnProgram(Sub()
+                      Dim path = IO.Path.Combine(TempFile("missing-folder"), "show.tea")
+                      Presets.PlaylistMustBeSaved = True
+                      File_ReadWrite.SavePlaylist(path)
+                      Assert.Single(Shown(), Function(d) d.StartsWith("Error!"))
+                      Assert.True(Presets.PlaylistMustBeSaved)
+                      Assert.False(File.Exists(path))
                   End Sub)
     End Sub
 
@@ -408,6 +438,19 @@ Public Class FileJobsTests
                       Assert.Equal({1, 0}, {Presets.SelectedPreset, Form.lstPresets.SelectedIndex})
                       Assert.Equal({40, 0}, {Buffer.Pan(12), Presets.Preset(1).Pan(12)})
                       Assert.True(Presets.PlaylistMustBeSaved)
+                  End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub CancelInTheChangeDialogKeepsTheCutPresetAndItsChanges()
+        OnProgram(Sub()
+                      MainMenus.Menu_AddPreset(Nothing, Nothing)
+                      Prefs.chkWarnIfPresetChanges.Checked = True
+                      Buffer.Pan(12) = 40
+                      MainMenus.Menu_CutPreset(Nothing, Nothing)
+                      Assert.Single(Shown(), Function(d) d.StartsWith("Attention!: Some settings in this Preset were changed!"))
+                      Assert.Equal({"Preset 1", "Preset 2"}, Form.lstPresets.Items.Cast(Of String)())
+                      Assert.Equal({2, 40}, {Presets.SelectedPreset, Buffer.Pan(12)})
                   End Sub)
     End Sub
 
@@ -523,6 +566,28 @@ Public Class FileJobsTests
                           SfGridRead.SfGrid_PushButtons_Evaluate(11, SfGridWrite.SfG_Previewbutton, True)
                       Finally
                           If preview.Visible Then preview.Close()
+                      End Try
+                  End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub SoundPreviewInsertAndReplaceWithNoFileSelectedLeaveTheSoundList()
+        OnProgram(Sub()
+                      Dim sound = Wav("teatro-kept", 300)
+                      Dim search = Forms.SoundPreviewSearch
+                      Try
+                          Main.SelectChannel(13)
+                          DropOnSoundList(sound)
+                          search.Show()
+                          For Each page In {0, 1}
+                              search.TabControl1.SelectedIndex = page
+                              search.mnuInsertSound.PerformClick()
+                              search.mnuReplaceSound.PerformClick()
+                          Next
+                          Assert.Equal({sound}, {Buffer.ChannelFileList_FilePath(13, 0)})
+                          Assert.Equal(1, Buffer.ChannelFileListCount(13))
+                      Finally
+                          If search.Visible Then search.Close()
                       End Try
                   End Sub)
     End Sub

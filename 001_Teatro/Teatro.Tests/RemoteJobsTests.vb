@@ -158,6 +158,33 @@ Public Class RemoteJobsTests
     End Sub
 
     <Fact>
+    Public Sub JLCooperArtistOnlyNameOfASoundWithALeadingHyphenDoesNotStopItsLoad()
+        ProgramThread.Start()
+        ProgramThread.Run(Sub()
+                              Dim p = Prefs
+                              Dim mode = JLCRemotes.JLC_SystemMode
+                              Try
+                                  p.chkJLCEnabled.Checked = True
+                                  p.chkJLCArtistnameOnly.Checked = True
+                                  JLCRemotes.JLC_SystemMode = 1
+                                  JLCRemotes.JLC_ChannelOffset = 0
+                                  Dim sound = Wav("-Intro", 1000)
+                                  Buffer.ChannelFileList_FilePath(3, 0) = sound
+                                  Buffer.ChannelFileList_FileIsOnline(3, 0) = True
+                                  Audio.LoadSound(3, sound)
+                                  Assert.Equal(1000, Buffer.RangeEnd(3))
+                              Finally
+                                  JLCRemotes.JLC_SystemMode = mode
+                                  p.chkJLCArtistnameOnly.Checked = False
+                                  p.chkJLCEnabled.Checked = False
+                                  If FENNEVIA.ADJS_SoundIsLoaded(3) Then FENNEVIA.ADJS_CloseSound(3)
+                                  FENNEVIA.ADJS_SoundIsLoaded(3) = False
+                                  Buffer.Reset_SingleChannel(3, 3)
+                              End Try
+                          End Sub)
+    End Sub
+
+    <Fact>
     Public Sub TD1DrawsTheSoundNameWithItsProgressInverted()
         ProgramThread.Start()
         ProgramThread.Run(Sub()

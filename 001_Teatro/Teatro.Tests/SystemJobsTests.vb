@@ -126,6 +126,35 @@ Public Class SystemJobsTests
     End Sub
 
     <Fact>
+    Public Sub MidiNoteOffReleasesItsHeldChannelPastAChannelOfAnotherNote()
+        ProgramThread.Start()
+        ProgramThread.Run(Sub()
+                              Try
+                                  For Each channel As Short In {2, 3}
+                                      Teatro.Audio.LoadSound(channel, Wav("midi-hold", 3000))
+                                      Teatro.Audio.SetHold(channel, True)
+                                      Buffer.MidiEnabled(channel) = True
+                                      Buffer.MidiInChannel(channel) = 1
+                                  Next
+                                  Buffer.MidiInNote(2) = 60
+                                  Buffer.MidiInNote(3) = 62
+                                  Teatro.Midi.MIDI_NOTE_ON(62, 127, 0)
+                                  Assert.True(Teatro.FENNEVIA.ADJS_ChannelIsPlaying(3))
+                                  Teatro.Midi.MIDI_NOTE_OFF(62, 0, 0)
+                                  Assert.True(PumpUntil(Function() Not Teatro.FENNEVIA.ADJS_ChannelIsPlaying(3)))
+                              Finally
+                                  For Each channel As Short In {2, 3}
+                                      Teatro.Audio.SetHold(channel, False)
+                                      Form.ADJS.StopSound(channel) : Teatro.FENNEVIA.ADJS_CloseSound(channel)
+                                      Teatro.FENNEVIA.ADJS_SoundIsLoaded(channel) = False
+                                      Teatro.FENNEVIA.ADJS_ChannelMarkedForStop(channel) = False
+                                  Next
+                                  Buffer.Reset_SingleChannel(2, 3)
+                              End Try
+                          End Sub)
+    End Sub
+
+    <Fact>
     Public Sub MidiInWithNoDeviceShowsTheOpenErrorAndStaysOff()
         ProgramThread.Start()
         ProgramThread.Run(Sub()
@@ -336,6 +365,38 @@ Public Class SystemJobsTests
                                   Assert.Equal(10, Teatro.Main.SelectedChannel)
                               Finally
                                   Teatro.Audio.PanicStop(1, 64)
+                                  Raise(main.rbtn_Channels_1to8, "OnClick", EventArgs.Empty)
+                                  Teatro.Main.SelectChannel(1)
+                              End Try
+                          End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub T3SoundListClickOnTheSecondPageLoadsTheEntryIntoTheChannelOfThatPage()
+        ProgramThread.Start()
+        ProgramThread.Run(Sub()
+                              Dim main = Form
+                              Dim delay = Teatro.Audio.UseLoadDelay
+                              Dim shown = main.tabLeft.SelectedTab
+                              Dim b = Wav("teatro-t3-b", 300)
+                              Try
+                                  Teatro.Audio.UseLoadDelay = False
+                                  main.tabLeft.SelectedTab = main.TabT3Interface
+                                  Raise(main.rbtn_Channels_9to16, "OnClick", EventArgs.Empty)
+                                  Teatro.Soundlist.Insert_Sound(10, Wav("teatro-t3-a", 300), 0, True, True)
+                                  Teatro.Soundlist.Insert_Sound(10, b, 1, False, True)
+                                  Teatro.T3_Interface.T3_FillSoundlist(10)
+                                  Dim list = Teatro.T3_Interface.lst_T3_Soundlist(2)
+                                  Dim second = list.GetItemRectangle(1)
+                                  Raise(list, "OnMouseDown", New MouseEventArgs(MouseButtons.Left, 1, second.X + 2, second.Y + 2, 0))
+                                  Assert.Equal(b, Buffer.LoadedSoundFile(10))
+                                  Assert.Equal(1, Buffer.PathlistIndex(10))
+                              Finally
+                                  Teatro.Audio.UseLoadDelay = delay
+                                  main.tabLeft.SelectedTab = shown
+                                  Teatro.FENNEVIA.ADJS_CloseSound(10)
+                                  Teatro.FENNEVIA.ADJS_SoundIsLoaded(10) = False
+                                  Buffer.Reset_SingleChannel(10, 10)
                                   Raise(main.rbtn_Channels_1to8, "OnClick", EventArgs.Empty)
                                   Teatro.Main.SelectChannel(1)
                               End Try

@@ -212,6 +212,34 @@ Public Class ToolsJobsTests
                           End Sub)
     End Sub
 
+    <Fact>
+    Public Sub CdRippingAllTracksUnderOneNameWithoutExtensionNumbersEachTrack()
+        ProgramThread.Start()
+        ProgramThread.Run(Sub()
+                              Dim disc = Directory.CreateDirectory(Path.Combine(Folder, "disc2")).FullName
+                              WriteWav(Path.Combine(disc, "01.wav"), 200, rate:=44100)
+                              WriteWav(Path.Combine(disc, "02.wav"), 200, rate:=44100)
+                              Dim keptDirectory = Teatro.Main.SoundDirectory
+                              Environment.SetEnvironmentVariable("TEATRO_CD_FOLDER", disc)
+                              Teatro.MainMenus.Menu_CDRipping(Nothing, Nothing)
+                              Dim ripping = Forms.CDRipping
+                              Try
+                                  Assert.True(PumpUntil(Function() ripping.SfGridCDTracks.RowCount = 2))
+                                  ' The user picks "All files (*.*)", so the chosen name keeps no extension.
+                                  Teatro.Main.SaveFileDialog.FilterIndex = 3
+                                  AnswerDialog(Teatro.Main.SaveFileDialog, Path.Combine(Folder, "show"))
+                                  ripping.mnuAllTracks.PerformClick()
+                                  Assert.True(System.IO.File.Exists(Path.Combine(Folder, "show 01.wav")))
+                                  Assert.True(System.IO.File.Exists(Path.Combine(Folder, "show 02.wav")))
+                              Finally
+                                  Teatro.Main.SaveFileDialog.FilterIndex = 1
+                                  ripping.Close()
+                                  Environment.SetEnvironmentVariable("TEATRO_CD_FOLDER", Nothing)
+                                  Teatro.Main.SoundDirectory = keptDirectory
+                              End Try
+                          End Sub)
+    End Sub
+
     ' ---- Backup, test and restore of an archive --------------------------------------------
 
     <Fact>
