@@ -603,7 +603,7 @@ Err_Handler:
 
         ' Das Hauptverzeichnis anlegen
 
-        My.Computer.Registry.CurrentUser.CreateSubKey("Software\BribeRix\Teatro 5\Midi")
+        My.Computer.Registry.CurrentUser.CreateSubKey("Software\BribeRix\Teatro 5\Midi").Close()
 
         ' GetValue returns the default only when the key exists, which CreateSubKey above ensures.
         ' For a missing key it returns Nothing.
