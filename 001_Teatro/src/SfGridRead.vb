@@ -1205,7 +1205,9 @@ ErrHandler:
                 ElseIf currentString.Contains(">") Then
                     e.Graphics.DrawString(SfGrid_SoundlistArray(channel).Items(e.Index).ToString(), SfGrid_HostedSoundlist_Font_Caption, Brushes.Green, e.Bounds)
                 Else
-                    e.Graphics.DrawString(SfGrid_SoundlistArray(channel).Items(e.Index).ToString(), e.Font, New SolidBrush(e.ForeColor), e.Bounds)
+                    Using foreBrush As New SolidBrush(e.ForeColor)
+                        e.Graphics.DrawString(SfGrid_SoundlistArray(channel).Items(e.Index).ToString(), e.Font, foreBrush, e.Bounds)
+                    End Using
                 End If
             End If
         End If
