@@ -125,9 +125,9 @@ Partial Module Grid
             ChannelGrid.SetCellStyle(i, ChannelGrid.Cols(ColStyle).Index, StyleName)
             ' This must follow the line above for the same row. Otherwise the plain column style
             ' would replace the missing-sound style. A cell counts as missing when its text
-            ' contains "(?)". If the cell value is Nothing, ToString raises an error, and the jump
-            ' to Fehler leaves the later rows with their old style.
-            If StyleName = "ColumnStyle_Sound" AndAlso ChannelGrid(i, "Sound").ToString.Contains("(?)") Then ChannelGrid.SetCellStyle(i, ChannelGrid.Cols("Sound").Index, "ColumnStyle_SoundIsMissing")
+            ' contains "(?)". A cell that holds Nothing is not a missing sound and keeps the column
+            ' style.
+            If StyleName = "ColumnStyle_Sound" AndAlso ChannelGrid(i, "Sound") IsNot Nothing AndAlso ChannelGrid(i, "Sound").ToString.Contains("(?)") Then ChannelGrid.SetCellStyle(i, ChannelGrid.Cols("Sound").Index, "ColumnStyle_SoundIsMissing")
         Next
 
 ' Reached by falling through after the loop as well as by an error jump, so EndUpdate runs in both
