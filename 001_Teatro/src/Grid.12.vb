@@ -643,7 +643,7 @@ Partial Module Grid
             ' the Sound column stay as they are.
             If strStyleName = "ColumnStyle_Sound" Then
                 'gibts Sound auf Platte?
-                Dim SoundNameOhnePathUndExt As String = ChannelGrid(i, "Sound").ToString
+                Dim SoundNameOhnePathUndExt As String = Convert.ToString(ChannelGrid(i, "Sound"))
                 ' A sound name containing "(?)" marks a sound not found on disk. This runs after
                 ' the Sound style was set on the line above, so the missing style replaces it and
                 ' the marker stays visible.
