@@ -83,6 +83,35 @@ Public Class RemoteJobsTests
     End Sub
 
     <Fact>
+    Public Sub TR3PreviewLeftWhilePausedPlaysTheNextChannelsSound()
+        ProgramThread.Start()
+        ProgramThread.Run(Sub()
+                              Dim second = Wav("tr3 preview b", 3000)
+                              Try
+                                  Teatro.Audio.Initialize_PreviewChannel()
+                                  Teatro.Audio.LoadSound(40, Wav("tr3 preview a", 3000))
+                                  Teatro.Audio.LoadSound(41, second)
+                                  GTT70ADisplay.GTT70ActiveChannel = 40
+                                  GTT70ADisplay.Channelscreen_1_Functions(4)
+                                  GTT70ADisplay.Channelscreen_1_Functions(10)
+                                  GTT70ADisplay.Channelscreen_1_Functions(11)
+                                  Assert.True(Teatro.FENNEVIA.ADJS_ChannelIsPaused(0))
+                                  GTT70ADisplay.Channelscreen_1_Functions(4)
+                                  GTT70ADisplay.Channelscreen_1_Functions(2)
+                                  GTT70ADisplay.Channelscreen_1_Functions(4)
+                                  GTT70ADisplay.Channelscreen_1_Functions(10)
+                                  Assert.True(Teatro.FENNEVIA.ADJS_ChannelIsPlaying(0))
+                                  Assert.Equal(second, Buffer.LoadedSoundFile(0))
+                              Finally
+                                  Teatro.FENNEVIA.ADJS_StopSound(0)
+                                  GTT70ADisplay.GTT70PreviewMode = False
+                                  Teatro.Main.SelectChannel(1)
+                                  RS232Remotes.ResetComQueue()
+                              End Try
+                          End Sub)
+    End Sub
+
+    <Fact>
     Public Sub TR1AndTR2KeysRunTheirConsoleActions()
         ProgramThread.Start()
         ProgramThread.Run(Sub()

@@ -252,6 +252,30 @@ Public Class SystemJobsTests
     End Sub
 
     <Fact>
+    Public Sub SecondBoardThatCannotBeOpenedLeavesTheOpenBoardPolled()
+        ProgramThread.Start()
+        ProgramThread.Run(Sub()
+                              Dim p = Prefs
+                              AxLIBADX.AxLIBADX.AddBoard("usb-pio:0")
+                              Dim serial = p.txtPIODeviceSerial2.Text
+                              Try
+                                  p.cmbPIOSystem.SelectedIndex = 0
+                                  p.chkPIOExtendedMode.Checked = False
+                                  Teatro.GPIO.OpenPIO(1)
+                                  Assert.True(Teatro.GPIO.PIOIsOpen1)
+                                  p.txtPIODeviceSerial2.Text = ""
+                                  Teatro.GPIO.OpenPIO(2)
+                                  Assert.StartsWith("GPIO Setup Error: No serial number applied for GPIO device 2", LastDialog())
+                                  Assert.True(Form.GPITimer.Enabled)
+                                  Assert.True(Form.GPOTimer.Enabled)
+                              Finally
+                                  Teatro.GPIO.ClosePIO(1)
+                                  p.txtPIODeviceSerial2.Text = serial
+                              End Try
+                          End Sub)
+    End Sub
+
+    <Fact>
     Public Sub GpoLineOfASecondBoardStaysOnUntilItsDurationHasPassed()
         ProgramThread.Start()
         ProgramThread.Run(Sub()
