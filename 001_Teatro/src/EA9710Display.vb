@@ -2205,14 +2205,14 @@ ErrorHandler:
         lindex = Preset_TempBuffer.PathlistIndex(channel)
         listlength = Preset_TempBuffer.ChannelFileListCount(channel)
 
-        If lindex - 2 >= 0 Then listentries(1) = EA7910GetSoundlistName(channel, lindex - 2)
-        If lindex - 1 >= 0 Then listentries(2) = EA7910GetSoundlistName(channel, lindex - 1)
-        listentries(3) = EA7910GetSoundlistName(channel, lindex)
-        If lindex + 1 < listlength Then listentries(4) = EA7910GetSoundlistName(channel, lindex + 1)
-        If lindex + 2 < listlength Then listentries(5) = EA7910GetSoundlistName(channel, lindex + 2)
-        If lindex + 3 < listlength Then listentries(6) = EA7910GetSoundlistName(channel, lindex + 3)
-        If lindex + 4 < listlength Then listentries(7) = EA7910GetSoundlistName(channel, lindex + 4)
-        If lindex + 5 < listlength Then listentries(8) = EA7910GetSoundlistName(channel, lindex + 5)
+        If lindex - 2 >= 0 Then listentries(1) = EA9710GetSoundlistName(channel, lindex - 2)
+        If lindex - 1 >= 0 Then listentries(2) = EA9710GetSoundlistName(channel, lindex - 1)
+        listentries(3) = EA9710GetSoundlistName(channel, lindex)
+        If lindex + 1 < listlength Then listentries(4) = EA9710GetSoundlistName(channel, lindex + 1)
+        If lindex + 2 < listlength Then listentries(5) = EA9710GetSoundlistName(channel, lindex + 2)
+        If lindex + 3 < listlength Then listentries(6) = EA9710GetSoundlistName(channel, lindex + 3)
+        If lindex + 4 < listlength Then listentries(7) = EA9710GetSoundlistName(channel, lindex + 4)
+        If lindex + 5 < listlength Then listentries(8) = EA9710GetSoundlistName(channel, lindex + 5)
 
         For x = 1 To 8
 
@@ -2252,7 +2252,7 @@ ErrorHandler:
 
     End Sub
 
-    Public Function EA7910GetSoundlistName(channel As Short, lindex As Integer) As String
+    Public Function EA9710GetSoundlistName(channel As Short, lindex As Integer) As String
 
         Return ExtractFilename(Preset_TempBuffer.ChannelFileList_FilePath(channel, lindex), False)
 
