@@ -160,9 +160,9 @@ FillError:
             ADJS_StopSound(channel, False)
         End If
 
-        Dim k As Integer = Array.IndexOf(ROSWASAPI_SoundDeviceOriginalName, ROSWASAPI_SoundDeviceName(0))
-        If k < 0 Then k = 0
-        SfGridWrite.Set_Output(channel, ROSWASAPI_SoundDeviceDisplayName(k))
+        Dim displaySlot As Integer = Array.IndexOf(ROSWASAPI_SoundDeviceOriginalName, ROSWASAPI_SoundDeviceName(0))
+        If displaySlot < 0 Then displaySlot = 0
+        SfGridWrite.Set_Output(channel, ROSWASAPI_SoundDeviceDisplayName(displaySlot))
 
         SystemMessages.AddSystemMessage("ACHTUNG! WASAPI Sounddevice wurde nicht ermittelt in: ROSWASAPI.ChangeWASAPIOutputDevice", "Audio Engine Error")
 

@@ -151,9 +151,9 @@ ErrorHandler:
 		Preset_TempBuffer.SoundDeviceName(channel) = ROSWDM_SoundDeviceName(0)
 		Preset_TempBuffer.SoundDeviceNumber(channel) = 0
 		If stopped Then ADJS_StopSound(channel, False)
-        Dim k As Integer = Array.IndexOf(ROSWDM_SoundDeviceOriginalName, ROSWDM_SoundDeviceName(0))
-        If k < 0 Then k = 0
-        Set_Output(channel, ROSWDM_SoundDeviceDisplayName(k))
+        Dim displaySlot As Integer = Array.IndexOf(ROSWDM_SoundDeviceOriginalName, ROSWDM_SoundDeviceName(0))
+        If displaySlot < 0 Then displaySlot = 0
+        Set_Output(channel, ROSWDM_SoundDeviceDisplayName(displaySlot))
 
         SystemMessages.AddSystemMessage("ACHTUNG! WDM Sounddevice wurde nicht ermittelt in: ROSWDM.ChangeWDMOutputDevice", "Audio Engine Error")
 
