@@ -90,8 +90,8 @@ Public Class MIDIMatrix
     End Sub
 
     Private Sub SfGridMidiInMatrix_CurrentCellChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles SfGridMidiInMatrix.CurrentCellChanged
-        Dim airGrid As Syncfusion.Windows.Forms.Grid.GridControlBase = TryCast(sender, Syncfusion.Windows.Forms.Grid.GridControlBase)
-        Dim currentcell As Syncfusion.Windows.Forms.Grid.GridCurrentCell = airGrid.CurrentCell
+        Dim grid As Syncfusion.Windows.Forms.Grid.GridControlBase = TryCast(sender, Syncfusion.Windows.Forms.Grid.GridControlBase)
+        Dim currentcell As Syncfusion.Windows.Forms.Grid.GridCurrentCell = grid.CurrentCell
 
         Dim V As String = ""
         For row As Integer = 1 To 11
@@ -194,8 +194,8 @@ Public Class MIDIMatrix
     End Sub
 
     Private Sub SfGridMidiOutMatrix_CurrentCellChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles SfGridMidiOutMatrix.CurrentCellChanged
-        Dim airGrid As Syncfusion.Windows.Forms.Grid.GridControlBase = TryCast(sender, Syncfusion.Windows.Forms.Grid.GridControlBase)
-        Dim currentcell As Syncfusion.Windows.Forms.Grid.GridCurrentCell = airGrid.CurrentCell
+        Dim grid As Syncfusion.Windows.Forms.Grid.GridControlBase = TryCast(sender, Syncfusion.Windows.Forms.Grid.GridControlBase)
+        Dim currentcell As Syncfusion.Windows.Forms.Grid.GridCurrentCell = grid.CurrentCell
 
         Dim V As String = ""
         For row As Integer = 1 To 11
