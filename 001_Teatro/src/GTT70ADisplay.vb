@@ -1756,11 +1756,11 @@ Module GTT70ADisplay
 
         ' Drive names and volume labels are logged for every drive that can be read, which helps
         ' when the remote's drive is not found.
-        For Each foundFile As IO.DriveInfo In My.Computer.FileSystem.Drives
+        For Each drive As IO.DriveInfo In My.Computer.FileSystem.Drives
             Try
-                My.Forms.SystemMessages.AddSystemMessage("TR-3 Remote: Found drive " & foundFile.Name & foundFile.VolumeLabel, "Remote")
+                My.Forms.SystemMessages.AddSystemMessage("TR-3 Remote: Found drive " & drive.Name & drive.VolumeLabel, "Remote")
                 ' The remote's drive is recognised only by this exact volume label.
-                If foundFile.VolumeLabel = "TR-3 REMOTE" Then
+                If drive.VolumeLabel = "TR-3 REMOTE" Then
                     drive_found = True
 
                     Try
@@ -1768,10 +1768,10 @@ Module GTT70ADisplay
                         ' The copy overwrites any existing upgrade.bin. The Upgrade folder must
                         ' already exist on the drive, because File.Copy does not create folders,
                         ' and a failed copy is swallowed below.
-                        IO.File.Copy(IO.Path.Combine(Main.ApplicationPath, "TR-3 Firmware", "upgrade.bin"), IO.Path.Combine(foundFile.Name, "Upgrade", "upgrade.bin"), True)
+                        IO.File.Copy(IO.Path.Combine(Main.ApplicationPath, "TR-3 Firmware", "upgrade.bin"), IO.Path.Combine(drive.Name, "Upgrade", "upgrade.bin"), True)
                         My.Forms.SystemMessages.AddSystemMessage("TR-3 Remote: Checking if firmware file was copied...", "Remote")
                         ' The existence check confirms the copy before success is reported.
-                        If IO.File.Exists(IO.Path.Combine(foundFile.Name, "Upgrade", "upgrade.bin")) = True Then
+                        If IO.File.Exists(IO.Path.Combine(drive.Name, "Upgrade", "upgrade.bin")) = True Then
                             file_found = True
                             My.Forms.SystemMessages.AddSystemMessage("TR-3 Remote: Firmware file was successfully copied to TR-3!", "Remote")
                         Else
