@@ -26,8 +26,7 @@ Partial Public Class Touchscreen
         ' CType throws InvalidCastException if this handler is ever wired to a control that is not
         ' a Button.
         Dim btn As System.Windows.Forms.Button = CType(sender, System.Windows.Forms.Button)
-        Dim buttonName As String = btn.Name
-        button = ReturnButtonNumber(buttonName)
+        button = ReturnButtonNumber(btn.Name)
 
         ' A press starts the cue first, then makes that channel the selected one.
         Audio.PlayButtonPressed(button)
@@ -42,8 +41,7 @@ Partial Public Class Touchscreen
     Private Sub btnPlay_MouseUp(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles btnPlay9.MouseUp, btnPlay8.MouseUp, btnPlay7.MouseUp, btnPlay6.MouseUp, btnPlay5.MouseUp, btnPlay4.MouseUp, btnPlay32.MouseUp, btnPlay31.MouseUp, btnPlay30.MouseUp, btnPlay3.MouseUp, btnPlay29.MouseUp, btnPlay28.MouseUp, btnPlay27.MouseUp, btnPlay26.MouseUp, btnPlay25.MouseUp, btnPlay24.MouseUp, btnPlay23.MouseUp, btnPlay22.MouseUp, btnPlay21.MouseUp, btnPlay20.MouseUp, btnPlay2.MouseUp, btnPlay19.MouseUp, btnPlay18.MouseUp, btnPlay17.MouseUp, btnPlay16.MouseUp, btnPlay15.MouseUp, btnPlay14.MouseUp, btnPlay13.MouseUp, btnPlay12.MouseUp, btnPlay11.MouseUp, btnPlay10.MouseUp, btnPlay1.MouseUp
         Dim button As Short
         Dim btn As System.Windows.Forms.Button = CType(sender, System.Windows.Forms.Button)
-        Dim buttonName As String = btn.Name
-        button = ReturnButtonNumber(buttonName)
+        button = ReturnButtonNumber(btn.Name)
 
         Audio.PlayButtonReleased(button)
 
