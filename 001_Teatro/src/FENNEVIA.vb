@@ -457,8 +457,7 @@ Finish:
 
     Public Function ADJS_GetPlaybackPositionString(channel As Short, showHour As Boolean, showMS As Boolean) As String
         If ADJS_SoundIsLoaded(channel) = True Then
-            Dim t As String = MainForm.ADJS.SoundPositionStringGet(channel, showHour, showMS, ":", ":", 3, True)
-            Return t
+            Return MainForm.ADJS.SoundPositionStringGet(channel, showHour, showMS, ":", ":", 3, True)
         Else
             If showHour = True And showMS = True Then
                 Return "00:00:00:000"
@@ -496,8 +495,7 @@ Finish:
             MainForm.ADJS.SoundPositionGet(channel, playback_pos, True)
             ' The remaining time is duration minus position in ms. For example, 180000 - 45500
             ' gives 134500 ms to format. Both values are read after ScaleUnits is set to ms.
-            Dim t As String = ADJS_ConvertMSToTimeString(soundLength - playback_pos, showHour, showMS)
-            Return t
+            Return ADJS_ConvertMSToTimeString(soundLength - playback_pos, showHour, showMS)
         Else
             ' The placeholders mirror the layout that showHour and showMS would produce for a
             ' loaded sound.
@@ -529,8 +527,7 @@ Finish:
 
     Public Function ADJS_GetSoundLengthString(channel As Short) As String
         If ADJS_SoundIsLoaded(channel) = True Then
-            Dim t As String = MainForm.ADJS.SoundDurationStringGet(channel, True, False, ":", ":", 3, True)
-            Return t
+            Return MainForm.ADJS.SoundDurationStringGet(channel, True, False, ":", ":", 3, True)
         Else
             Return "00:00:00"
         End If
@@ -538,8 +535,7 @@ Finish:
 
     Public Function ADJS_GetSoundLengthStringInclMSec(channel As Short) As String
         If ADJS_SoundIsLoaded(channel) = True Then
-            Dim t As String = MainForm.ADJS.SoundDurationStringGet(channel, True, True, ":", ":", 3, True)
-            Return t
+            Return MainForm.ADJS.SoundDurationStringGet(channel, True, True, ":", ":", 3, True)
         Else
             Return "00:00:00:000"
         End If
@@ -547,8 +543,7 @@ Finish:
 
     Public Function ADJS_GetSoundLengthStringShort(channel As Short) As String
         If ADJS_SoundIsLoaded(channel) = True Then
-            Dim t As String = MainForm.ADJS.SoundDurationStringGet(channel, False, False, ":", ":", 3, True)
-            Return t
+            Return MainForm.ADJS.SoundDurationStringGet(channel, False, False, ":", ":", 3, True)
         Else
             Return "00:00"
         End If
@@ -556,8 +551,7 @@ Finish:
 
     Public Function ADJS_GetSoundLengthStringShortInclMSec(channel As Short) As String
         If ADJS_SoundIsLoaded(channel) = True Then
-            Dim t As String = MainForm.ADJS.SoundDurationStringGet(channel, False, True, ":", ":", 3, True)
-            Return t
+            Return MainForm.ADJS.SoundDurationStringGet(channel, False, True, ":", ":", 3, True)
         Else
             Return "00:00:000"
         End If
@@ -568,8 +562,7 @@ Finish:
 #Region "Utility & Conversion Functions"
 
     Public Function ADJS_ConvertMSToTimeString(milliseconds As Double, showHour As Boolean, showMS As Boolean) As String
-        Dim t As String = MainForm.ADJS.FromMsToFormattedTime(milliseconds, showHour, showMS, ":", ":", 3)
-        Return t
+        Return MainForm.ADJS.FromMsToFormattedTime(milliseconds, showHour, showMS, ":", ":", 3)
     End Function
 
 #End Region
@@ -676,9 +669,8 @@ Finish:
         ' slide immediate.
         Dim fadein As Integer = Val(Preset_TempBuffer.FadeIn(channel)) * 1000
         Dim fadeincurve_index As AudioDjStudio.enumVolumeCurves
-        Dim fadein_curve As String = Preset_TempBuffer.FadeInCurve(channel)
         ' A curve name other than these four leaves fadeincurve_index at its default value.
-        Select Case fadein_curve
+        Select Case Preset_TempBuffer.FadeInCurve(channel)
             Case "Linear"
                 fadeincurve_index = AudioDjStudio.enumVolumeCurves.volumecurveLinear
             Case "Slow"
@@ -697,8 +689,7 @@ Finish:
 
     Public Sub ADJS_Set_FadeOut(channel As Short)
         Dim fadeOutCurveIndex As AudioDjStudio.enumVolumeCurves
-        Dim FadeOutCurve As String = Preset_TempBuffer.FadeOutCurve(channel)
-        Select Case FadeOutCurve
+        Select Case Preset_TempBuffer.FadeOutCurve(channel)
             Case "Linear"
                 fadeOutCurveIndex = AudioDjStudio.enumVolumeCurves.volumecurveLinear
             Case "Slow"
@@ -773,8 +764,7 @@ Finish:
             Case "WASAPI"
                 dev_index = ROSWASAPI.GetWASAPIOutputDeviceIndex(Preset_TempBuffer.SoundDeviceName(channel))
         End Select
-        Dim device_speakers As Short = MainForm.ADJS.GetOutputSpeakersCount(dev_index)
-        Return device_speakers
+        Return MainForm.ADJS.GetOutputSpeakersCount(dev_index)
     End Function
 
     'Set Surround Speaker
