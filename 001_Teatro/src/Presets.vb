@@ -1175,7 +1175,6 @@ Module Presets
     Public Sub Rename_Preset()
 
         Dim temp_name As String
-        Dim temp_title As String
         Dim temp_message As String
 
         ' With no presets there is no row to rename.
@@ -1188,8 +1187,7 @@ Module Presets
         End If
 
         ' The current name of the selected row is offered as the default text.
-        temp_title = MainForm.lstPresets.Items.Item(MainForm.lstPresets.SelectedIndex).ToString
-        temp_name = InputBox(temp_message, "Teatro", temp_title)
+        temp_name = InputBox(temp_message, "Teatro", MainForm.lstPresets.Items.Item(MainForm.lstPresets.SelectedIndex).ToString)
         ' InputBox returns an empty string on Cancel, so Cancel aborts like a blank name. The name
         ' is stored untrimmed.
         If Trim(temp_name) = "" Then Exit Sub
