@@ -19,7 +19,7 @@ Module SoundList
     ''' </summary>
     Public Sub FillSoundlist(ByVal channel As Short)
 
-        On Error GoTo Excepcionador
+        On Error GoTo ErrorHandler
 
 
         MainForm.lstSounds.Items.Clear()
@@ -74,7 +74,7 @@ Module SoundList
 
         End If
 
-Excepcionador:
+ErrorHandler:
 
     End Sub
 
@@ -104,7 +104,7 @@ Excepcionador:
 
     Public Sub Remove_Range(ByVal channel As Short)
 
-        On Error GoTo Excepcionador
+        On Error GoTo ErrorHandler
 
         Dim Old_Index As Integer
 
@@ -210,14 +210,14 @@ Excepcionador:
 
         Exit Sub
 
-Excepcionador:
+ErrorHandler:
         Call ReportError("Remove_Range")
 
     End Sub
 
     Public Sub Cut_Sound(ByVal channel As Short)
 
-        On Error GoTo Excepcionador
+        On Error GoTo ErrorHandler
 
         Dim index As Integer
 
@@ -249,14 +249,14 @@ Excepcionador:
 
         Exit Sub
 
-Excepcionador:
+ErrorHandler:
         Call ReportError("Cut_Sound")
 
     End Sub
 
     Public Sub Copy_Sound(ByVal channel As Short)
 
-        On Error GoTo Excepcionador
+        On Error GoTo ErrorHandler
 
         Dim index As Integer
 
@@ -279,14 +279,14 @@ Excepcionador:
 
         Exit Sub
 
-Excepcionador:
+ErrorHandler:
         Call ReportError("Copy_Sound")
 
     End Sub
 
     Public Sub Paste_Sound(ByVal channel As Short)
 
-        On Error GoTo Excepcionador
+        On Error GoTo ErrorHandler
 
         Dim j, i As Integer
         Dim index As Integer
@@ -428,7 +428,7 @@ Excepcionador:
 
         Exit Sub
 
-Excepcionador:
+ErrorHandler:
         Call ReportError("Paste_Sound")
 
     End Sub
@@ -438,7 +438,7 @@ Excepcionador:
         Dim show_in_formular As Boolean = False
         Dim index As Integer = 0
 
-        On Error GoTo Excepcionador
+        On Error GoTo ErrorHandler
 
         ' lstSounds shows only the selected channel. For any other channel, only the buffer
         ' changes.
@@ -534,7 +534,7 @@ Excepcionador:
 
         Exit Sub
 
-Excepcionador:
+ErrorHandler:
         Call ReportError("Insert_Sound")
 
     End Sub
@@ -611,7 +611,7 @@ Excepcionador:
     ''' </summary>
     Public Sub Delete_Sound(ByVal channel As Short, ByVal delete_index As Integer, ByVal load_sound As Boolean)
 
-        On Error GoTo Excepcionador
+        On Error GoTo ErrorHandler
 
         Dim i As Integer = delete_index
 
@@ -676,7 +676,7 @@ Excepcionador:
 
         Exit Sub
 
-Excepcionador:
+ErrorHandler:
         Call ReportError("Delete_Sound")
 
     End Sub
@@ -739,7 +739,7 @@ Excepcionador:
 
     Public Sub Delete_Sound_From_Preset(ByVal preset_number As Integer, ByVal channel As Short, ByVal delete_index As Integer)
 
-        On Error GoTo Excepcionador
+        On Error GoTo ErrorHandler
 
         Dim i As Integer = delete_index
 
@@ -762,7 +762,7 @@ Excepcionador:
 
         Exit Sub
 
-Excepcionador:
+ErrorHandler:
         Call ReportError("Delete_Sound_From_Preset")
 
     End Sub
@@ -1003,7 +1003,7 @@ Excepcionador:
 
         Dim viewable_lines As Integer
 
-        On Error GoTo Excepcionador
+        On Error GoTo ErrorHandler
 
         ' Out-of-range indices and an empty list are ignored, and any error is dropped without a
         ' report.
@@ -1031,7 +1031,7 @@ Excepcionador:
 
         End If
 
-Excepcionador:
+ErrorHandler:
 
     End Sub
 
@@ -1040,7 +1040,7 @@ Excepcionador:
         Dim index As Integer = Preset_TempBuffer.PathlistIndex(SelectedChannel)
         Dim visible_lines As Integer
 
-        On Error GoTo Excepcionador
+        On Error GoTo ErrorHandler
 
         ' The same centring, scrolled to the loaded entry (PathlistIndex) of the selected channel.
         visible_lines = CInt(MainForm.lstSounds.Height / MainForm.lstSounds.ItemHeight)
@@ -1057,7 +1057,7 @@ Excepcionador:
 
         Exit Sub
 
-Excepcionador:
+ErrorHandler:
 
     End Sub
 
@@ -1223,7 +1223,7 @@ Excepcionador:
         Dim show_in_formular As Boolean = False
         Dim index As Integer = 0
 
-        On Error GoTo Excepcionador
+        On Error GoTo ErrorHandler
 
         If channel = Main.SelectedChannel Then
 
@@ -1268,7 +1268,7 @@ Excepcionador:
 
         Exit Sub
 
-Excepcionador:
+ErrorHandler:
         Call ReportError("Insert_Caption")
 
     End Sub
@@ -1277,7 +1277,7 @@ Excepcionador:
 
         Dim show_in_formular As Boolean = False
 
-        On Error GoTo Excepcionador
+        On Error GoTo ErrorHandler
 
         If channel = Main.SelectedChannel Then
 
@@ -1300,7 +1300,7 @@ Excepcionador:
 
         Exit Sub
 
-Excepcionador:
+ErrorHandler:
         Call ReportError("Rename_Caption")
 
     End Sub
