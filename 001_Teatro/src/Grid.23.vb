@@ -45,9 +45,9 @@ Partial Module Grid
             ' CBool accepts the text "True" or "False" as well as numeric text. Zero means hidden
             ' and any other number means visible.
             Visible = CBool(sr.ReadLine)
-            ChannelGrid.Cols(M).Visible = CBool(Visible)
+            ChannelGrid.Cols(M).Visible = Visible
             Width = CInt(sr.ReadLine)
-            ChannelGrid.Cols(M).Width = CInt(Width)
+            ChannelGrid.Cols(M).Width = Width
         Next
         ' When every column was listed, this consumes the separator line that follows the column
         ' list.
