@@ -13,14 +13,14 @@ Partial Module Grid
         ' and the remaining steps are skipped.
         On Error GoTo Fehler
 
-        Dim ColStyle As String = ChannelGrid.Cols(column).Name
+        Dim ColName As String = ChannelGrid.Cols(column).Name
         Dim StyleName As String = ""
 
         MainForm.ColorDialog1.AllowFullOpen = True
         MainForm.ColorDialog1.AnyColor = True
         MainForm.ColorDialog1.FullOpen = True
 
-        If ColStyle = "Soundlist" Then
+        If ColName = "Soundlist" Then
             ' Takes the starting colour from a list other than the selected channel's one.
             ' SetSoundlistSelection is applied to the selected list again after the change.
             If SelectedChannel = 1 Then
@@ -42,7 +42,7 @@ Partial Module Grid
         ' GlobalGridStyle only while the column's flag is False, and then the flag is set. Later
         ' picks therefore keep whatever the local style already holds. StyleName is the name later
         ' passed to SetCellStyle.
-        Select Case ColStyle
+        Select Case ColName
 
             Case "Key" : ColumnStyle_Key.BackColor = MainForm.ColorDialog1.Color : StyleName = "ColumnStyle_Key" : If LocalStyleUsed_Key = False Then ColumnStyle_Key.Font = GlobalGridStyle.Font : ColumnStyle_Key.ForeColor = GlobalGridStyle.ForeColor : ColumnStyle_Key.Border.Color = GlobalGridStyle.Border.Color : LocalStyleUsed_Key = True
             Case "Info" : ColumnStyle_Info.BackColor = MainForm.ColorDialog1.Color : StyleName = "ColumnStyle_Info" : If LocalStyleUsed_Info = False Then ColumnStyle_Info.Font = GlobalGridStyle.Font : ColumnStyle_Info.ForeColor = GlobalGridStyle.ForeColor : ColumnStyle_Info.Border.Color = GlobalGridStyle.Border.Color : LocalStyleUsed_Info = True
@@ -122,7 +122,7 @@ Partial Module Grid
         For i As Integer = 1 To 64
             ' The column is found again by its name, so it is the same column that was passed in
             ' as the argument.
-            ChannelGrid.SetCellStyle(i, ChannelGrid.Cols(ColStyle).Index, StyleName)
+            ChannelGrid.SetCellStyle(i, ChannelGrid.Cols(ColName).Index, StyleName)
             ' This must follow the line above for the same row. Otherwise the plain column style
             ' would replace the missing-sound style. A cell counts as missing when its text
             ' contains "(?)". A cell that holds Nothing is not a missing sound and keeps the column
