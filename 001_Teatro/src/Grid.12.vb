@@ -643,11 +643,10 @@ Partial Module Grid
             ' the Sound column stay as they are.
             If strStyleName = "ColumnStyle_Sound" Then
                 'gibts Sound auf Platte?
-                Dim SoundNameOhnePathUndExt As String = Convert.ToString(ChannelGrid(i, "Sound"))
                 ' A sound name containing "(?)" marks a sound not found on disk. This runs after
                 ' the Sound style was set on the line above, so the missing style replaces it and
                 ' the marker stays visible.
-                If SoundNameOhnePathUndExt.Contains("(?)") Then
+                If Convert.ToString(ChannelGrid(i, "Sound")).Contains("(?)") Then
                     ChannelGrid.SetCellStyle(i, ChannelGrid.Cols("Sound").Index, "ColumnStyle_SoundIsMissing")
                 End If
             End If
