@@ -178,17 +178,13 @@ ColumnOrderDone:
 		ChannelSelectionStyle.Font = ChannelNumberStopStyle.Font
 		rdr.ReadLine() 'REM skip 1 lines
 
-		Dim SelectionColor As Integer
 		' Only a back colour is stored for the selection style; it is a single line between two
 		' separators.
-		SelectionColor = rdr.ReadLine()
-		ChannelSelectionStyle.BackColor = Drawing.Color.FromArgb(SelectionColor)
+		ChannelSelectionStyle.BackColor = Drawing.Color.FromArgb(rdr.ReadLine())
 
 		rdr.ReadLine() 'REM skip 1 lines
-		Dim HighLightOpacity As Integer
 		' The whole ARGB integer is used, so its top byte sets the highlight colour's alpha.
-		HighLightOpacity = rdr.ReadLine()
-		ChannelGrid.Styles.Highlight.BackColor = Drawing.Color.FromArgb(HighLightOpacity)
+		ChannelGrid.Styles.Highlight.BackColor = Drawing.Color.FromArgb(rdr.ReadLine())
 
 		rdr.ReadLine() 'REM skip 1 lines
 
