@@ -173,7 +173,7 @@ Partial Module Grid
 #Region "Save / Print Tracksheet"
 
     Sub SaveTracksheet()
-        Dim LoadPath As String = ""
+        Dim SavePath As String = ""
         MainForm.SaveFileDialog1.InitialDirectory = PlaylistDirectory
         ' Cleared so the dialog does not propose the name from the last save.
         MainForm.SaveFileDialog1.FileName = ""
@@ -193,13 +193,13 @@ Partial Module Grid
         MainForm.SaveFileDialog1.FilterIndex = 1
 
         If MainForm.SaveFileDialog1.ShowDialog() = System.Windows.Forms.DialogResult.OK Then
-            LoadPath = MainForm.SaveFileDialog1.FileName
+            SavePath = MainForm.SaveFileDialog1.FileName
             ' Stops here if the dialog returns an empty name.
-            If LoadPath = "" Then Exit Sub
+            If SavePath = "" Then Exit Sub
 
             'to avoid any pathing problems or annoations with excel liststyles or external easy editing, we 
             '   first reset our grid to the standard template, export the tracksheet, and then reload the users template
-            PlaylistDirectory = ExtractPathname(LoadPath)
+            PlaylistDirectory = ExtractPathname(SavePath)
             ' The current layout is kept in temp.tvw while the tracksheet template is shown. The
             ' swap happens only when the option is on and the template file exists.
             If Preferences.chkLoadTracksheetTemplate.Checked = True AndAlso File.Exists(ReturnProperPath(UsersMyChannelLayoutsFolder) & "tracksheet.tvw") = True Then
@@ -209,7 +209,7 @@ Partial Module Grid
             End If
             ' Header cells are exported and hidden rows and columns are left out. The loaded
             ' playlist name is passed as the sheet name.
-            ChannelGrid.SaveExcel(LoadPath, LoadedPlaylistName, C1.Win.C1FlexGrid.FileFlags.IncludeFixedCells Or C1.Win.C1FlexGrid.FileFlags.VisibleOnly)
+            ChannelGrid.SaveExcel(SavePath, LoadedPlaylistName, C1.Win.C1FlexGrid.FileFlags.IncludeFixedCells Or C1.Win.C1FlexGrid.FileFlags.VisibleOnly)
             ' Reloading temp.tvw brings back the layout the user had before the export. The temp
             ' file is deleted afterwards so it is not picked up later.
             If Preferences.chkLoadTracksheetTemplate.Checked = True AndAlso File.Exists(ReturnProperPath(UsersMyChannelLayoutsFolder) & "temp.tvw") = True Then
@@ -230,10 +230,10 @@ Partial Module Grid
                     ' skipped.
                     Exit Sub
                 End If
-                If File.Exists(LoadPath) Then
+                If File.Exists(SavePath) Then
                     ' Both paths are wrapped in quotes so spaces survive. Style 1 opens the
                     ' program in a normal, focused window.
-                    Shell(Chr(34) & ExternalExcelAppPath & Chr(34) & " " & Chr(34) & LoadPath & Chr(34), 1)
+                    Shell(Chr(34) & ExternalExcelAppPath & Chr(34) & " " & Chr(34) & SavePath & Chr(34), 1)
                 End If
             End If
         End If
