@@ -324,10 +324,10 @@ Partial Module Grid
         Dim comboList As String = ""
 
         Try
-            For loopchannel = 1 To Preferences.OutputDeviceNamesGrid.Rows.Count - 1
+            For devicerow = 1 To Preferences.OutputDeviceNamesGrid.Rows.Count - 1
                 ' Column 0 holds the enabled checkbox, column 1 the device GUID and column 2 the
                 ' display name. Only checked rows are offered in the combo list.
-                If Preferences.OutputDeviceNamesGrid.GetCellCheck(loopchannel, 0) = C1.Win.C1FlexGrid.CheckEnum.Checked Then comboList = comboList + Preferences.OutputDeviceNamesGrid.Item(loopchannel, 2).ToString + "|"
+                If Preferences.OutputDeviceNamesGrid.GetCellCheck(devicerow, 0) = C1.Win.C1FlexGrid.CheckEnum.Checked Then comboList = comboList + Preferences.OutputDeviceNamesGrid.Item(devicerow, 2).ToString + "|"
             Next
             ChannelGrid.Cols("Output").ComboList = comboList.TrimEnd("|")
             For loopchannel As Int16 = 1 To 64
@@ -351,9 +351,9 @@ Partial Module Grid
         Dim comboList As String = ""
 
         Try
-            For loopchannel = 0 To Preferences.OutputDeviceNamesGrid.Rows.Count - 1
+            For devicerow = 0 To Preferences.OutputDeviceNamesGrid.Rows.Count - 1
                 ' Column 0 holds the enabled checkbox and column 2 the display name.
-                If Preferences.OutputDeviceNamesGrid.GetCellCheck(loopchannel, 0) = C1.Win.C1FlexGrid.CheckEnum.Checked Then comboList = comboList + Preferences.OutputDeviceNamesGrid.Item(loopchannel, 2).ToString + "|"
+                If Preferences.OutputDeviceNamesGrid.GetCellCheck(devicerow, 0) = C1.Win.C1FlexGrid.CheckEnum.Checked Then comboList = comboList + Preferences.OutputDeviceNamesGrid.Item(devicerow, 2).ToString + "|"
             Next
             ChannelGrid.Cols("Output").ComboList = comboList.TrimEnd("|")
             For loopchannel As Int16 = 1 To 64
