@@ -155,7 +155,7 @@ Partial Module Grid
             ' The normal style is restored first, so a missing-sound mark does not stay on the
             ' cell during editing.
             ChannelGrid.SetCellStyle(e.Row, ChannelGrid.Cols("Sound").Index, "ColumnStyle_Sound")
-            If CType(ChannelGrid.Cols("Sound"), RowCol).ComboList = "" Then
+            If ChannelGrid.Cols("Sound").ComboList = "" Then
                 ' An empty list means there is no sound to choose, so the edit is not opened.
                 e.Cancel = True
             End If
