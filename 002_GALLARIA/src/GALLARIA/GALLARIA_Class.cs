@@ -235,37 +235,37 @@ namespace GALLARIA
                             switch (barcode.ToUpper().Trim())
                             {
                                 case "I25":
-                                    d.EnableBarcodeType(100, true);
+                                    d.EnableBarcodeType(Constants.BARCODE_TYPE_Interleaved_2_of_5, true);
                                     break;
                                 case "R25":
-                                    d.EnableBarcodeType(101, true);
+                                    d.EnableBarcodeType(Constants.BARCODE_TYPE_Straight_2_of_5_Industrial, true);
                                     break;
                                 case "A25":
-                                    d.EnableBarcodeType(102, true);
+                                    d.EnableBarcodeType(Constants.BARCODE_TYPE_2_of_5_IATA, true);
                                     break;
                                 case "C39":
-                                    d.EnableBarcodeType(103, true);
+                                    d.EnableBarcodeType(Constants.BARCODE_TYPE_Code_39, true);
                                     break;
                                 case "IDM":
-                                    d.EnableBarcodeType(104, true);
+                                    d.EnableBarcodeType(Constants.BARCODE_TYPE_Data_Matrix, true);
                                     break;
                                 case "128":
-                                    d.EnableBarcodeType(105, true);
+                                    d.EnableBarcodeType(Constants.BARCODE_TYPE_Code_128, true);
                                     break;
                                 case "QRC":
-                                    d.EnableBarcodeType(106, true);
+                                    d.EnableBarcodeType(Constants.BARCODE_TYPE_QR_Code, true);
                                     break;
                                 case "AZT":
-                                    d.EnableBarcodeType(107, true);
+                                    d.EnableBarcodeType(Constants.BARCODE_TYPE_Aztec_Code, true);
                                     break;
                                 case "PDF":
-                                    d.EnableBarcodeType(108, true);
+                                    d.EnableBarcodeType(Constants.BARCODE_TYPE_PDF417, true);
                                     break;
                                 case "E13":
-                                    d.EnableBarcodeType(109, true);
+                                    d.EnableBarcodeType(Constants.BARCODE_TYPE_EAN_JAN_13, true);
                                     break;
                                 case "OCR":
-                                    d.EnableBarcodeType(110, true);
+                                    d.EnableBarcodeType(Constants.BARCODE_TYPE_OCR, true);
                                     break;
                                 default:
                                     break;
@@ -1005,37 +1005,37 @@ namespace GALLARIA
                             switch (barcode.ToUpper().Trim())
                             {
                                 case "I25":
-                                    device.EnableBarcodeType(100, true);
+                                    device.EnableBarcodeType(Constants.BARCODE_TYPE_Interleaved_2_of_5, true);
                                     break;
                                 case "R25":
-                                    device.EnableBarcodeType(101, true);
+                                    device.EnableBarcodeType(Constants.BARCODE_TYPE_Straight_2_of_5_Industrial, true);
                                     break;
                                 case "A25":
-                                    device.EnableBarcodeType(102, true);
+                                    device.EnableBarcodeType(Constants.BARCODE_TYPE_2_of_5_IATA, true);
                                     break;
                                 case "C39":
-                                    device.EnableBarcodeType(103, true);
+                                    device.EnableBarcodeType(Constants.BARCODE_TYPE_Code_39, true);
                                     break;
                                 case "IDM":
-                                    device.EnableBarcodeType(104, true);
+                                    device.EnableBarcodeType(Constants.BARCODE_TYPE_Data_Matrix, true);
                                     break;
                                 case "128":
-                                    device.EnableBarcodeType(105, true);
+                                    device.EnableBarcodeType(Constants.BARCODE_TYPE_Code_128, true);
                                     break;
                                 case "QRC":
-                                    device.EnableBarcodeType(106, true);
+                                    device.EnableBarcodeType(Constants.BARCODE_TYPE_QR_Code, true);
                                     break;
                                 case "AZT":
-                                    device.EnableBarcodeType(107, true);
+                                    device.EnableBarcodeType(Constants.BARCODE_TYPE_Aztec_Code, true);
                                     break;
                                 case "PDF":
-                                    device.EnableBarcodeType(108, true);
+                                    device.EnableBarcodeType(Constants.BARCODE_TYPE_PDF417, true);
                                     break;
                                 case "E13":
-                                    device.EnableBarcodeType(109, true);
+                                    device.EnableBarcodeType(Constants.BARCODE_TYPE_EAN_JAN_13, true);
                                     break;
                                 case "OCR":
-                                    device.EnableBarcodeType(110, true);
+                                    device.EnableBarcodeType(Constants.BARCODE_TYPE_OCR, true);
                                     break;
                                 default:
                                     break;
