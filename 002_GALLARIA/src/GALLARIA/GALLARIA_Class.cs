@@ -811,7 +811,7 @@ namespace GALLARIA
             IniFile.Write("Logging", "Level", LogLevel.ToString());
             IniFile.Write("Logging", "FileAppend", (Append ? "On" : "Off"));
             USB_HID.StartLog(LogFile, Append, (UInt16)LogLevel);
-            USB_HID.WriteLog(1, "Logging PKTUSB API started");
+            USB_HID.WriteLog(Constants.LOG_ALWAYS, "Logging PKTUSB API started");
             return (ErrorStatus.Succeeded);
         }
         /// <summary>
@@ -823,7 +823,7 @@ namespace GALLARIA
             // The stop message is written after the driver stops, so it may not reach the log
             // file.
             USB_HID.StopLog();
-            USB_HID.WriteLog(1, "Logging PKTUSB API stopped");
+            USB_HID.WriteLog(Constants.LOG_ALWAYS, "Logging PKTUSB API stopped");
             IniFile.DeleteSection("Logging");
             return (ErrorStatus.Succeeded);
         }
@@ -944,7 +944,7 @@ namespace GALLARIA
                 changedDevice.IsOpened = openStatus;
                 changedDevice.IsConnected = stat;
                 TriggerOnDeviceStatusChangedEvent(new OnDeviceStatusChanged(connectedDeviceList, changedDevice, changed, openStatusChanged));
-                USB_HID.WriteLog(8, "OnDeviceStatusChanged event triggered");
+                USB_HID.WriteLog(Constants.LOG_INFO, "OnDeviceStatusChanged event triggered");
             }
         }
 
