@@ -112,7 +112,7 @@ namespace AudioDjStudio
 
         public enumErrorCodes InitDriversType(int driverType) { return Result(0); }
 
-        public int InitSoundSystem(int playersCount, int outputDevice, int a, int b, int c)
+        public int InitSoundSystem(int playersCount, int outputDevice0, int outputDevice1, int outputDevice2, int outputDevice3)
         {
             players = Enumerable.Range(0, Math.Max(0, playersCount)).Select(i => new Player()).ToArray();
             LastError = 0;
