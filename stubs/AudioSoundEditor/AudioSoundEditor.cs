@@ -164,8 +164,7 @@ namespace AudioSoundEditor
                 }
             if (loadingMode == enumLoadingModes.LOAD_MODE_INSERT && samples != null)
             {
-                int at = Frame(insertPosInMs);
-                Commit(Splice(samples, at, 0, Convert(data, format.SampleRate, sampleRate, samples.Length)));
+                Commit(Splice(samples, Frame(insertPosInMs), 0, Convert(data, format.SampleRate, sampleRate, samples.Length)));
             }
             else
             {
