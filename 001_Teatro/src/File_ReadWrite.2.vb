@@ -266,7 +266,7 @@ UnknownPreasetFormat2:
 
         Dim FileStream As New FileStream(FileName, FileMode.Open, FileAccess.Read)
         Dim ProjectReader As New StreamReader(FileStream)
-        Dim PresetCount As Integer = 1, FileCount As Short = 0, CurrentRadioItem As Integer = 0
+        Dim PresetCount As Integer = 1, FileListChannel As Short = 0, FileIndex As Integer = 0
         Dim FileListLine As String = ""
 
 
@@ -326,7 +326,7 @@ UnknownPreasetFormat2:
                 Next
 
                 ' Read Channel File Lists
-                FileCount = 0
+                FileListChannel = 0
                 ' Reading also stops at end of stream if the "~" terminator is missing.
                 Do While (ProjectReader.EndOfStream = False)
                     FileListLine = ProjectReader.ReadLine()
@@ -336,12 +336,12 @@ UnknownPreasetFormat2:
                         'End of File Lists
                         Exit Do
                     ElseIf Left(FileListLine, 16) = "{ChannelFileList" Then
-                        FileCount = FileCount + 1
-                        CurrentRadioItem = 0
+                        FileListChannel = FileListChannel + 1
+                        FileIndex = 0
                     Else
                         'File Path
-                        Preset(presetIndex).ChannelFileList_FilePath(FileCount, CurrentRadioItem) = FileListLine
-                        CurrentRadioItem = CurrentRadioItem + 1
+                        Preset(presetIndex).ChannelFileList_FilePath(FileListChannel, FileIndex) = FileListLine
+                        FileIndex = FileIndex + 1
                     End If
                 Loop '--- End of File Lists.
             End With
@@ -371,7 +371,7 @@ Error_Handler:
 
         Dim FileStream As New FileStream(FileName, FileMode.Open, FileAccess.Read)
         Dim ProjectReader As New StreamReader(FileStream)
-        Dim PresetCount As Integer = 1, FileCount As Short = 0, CurrentRadioItem As Integer = 0
+        Dim PresetCount As Integer = 1, FileListChannel As Short = 0, FileIndex As Integer = 0
         Dim FileListLine As String = ""
 
 
@@ -453,7 +453,7 @@ Error_Handler:
                 Next
 
                 ' Read Channel File Lists
-                FileCount = 0
+                FileListChannel = 0
                 ' The file lists come after the PIO block, so the per-preset order is sounds, PIO,
                 ' then file lists.
                 Do While (ProjectReader.EndOfStream = False)
@@ -462,12 +462,12 @@ Error_Handler:
                         'End of File Lists
                         Exit Do
                     ElseIf Left(FileListLine, 16) = "{ChannelFileList" Then
-                        FileCount = FileCount + 1
-                        CurrentRadioItem = 0
+                        FileListChannel = FileListChannel + 1
+                        FileIndex = 0
                     Else
                         'File Path
-                        Preset(presetIndex).ChannelFileList_FilePath(FileCount, CurrentRadioItem) = FileListLine
-                        CurrentRadioItem = CurrentRadioItem + 1
+                        Preset(presetIndex).ChannelFileList_FilePath(FileListChannel, FileIndex) = FileListLine
+                        FileIndex = FileIndex + 1
                     End If
                 Loop '--- End of File Lists.
             End With
