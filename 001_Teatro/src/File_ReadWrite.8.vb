@@ -472,16 +472,16 @@ ErrHandler:
         ' Cancel or close leaves everything unchanged.
         If result <> System.Windows.Forms.DialogResult.OK Then Exit Sub
 
-        Dim Cache_string As String = SaveFileDialog.FileName
+        Dim FileName As String = SaveFileDialog.FileName
 
         ' An existing file is deleted before writing. If DeleteFile returns False, nothing is
         ' written and the remembered directory and file name stay as they were.
-        If DeleteFile(Cache_string, False) = False Then Exit Sub
+        If DeleteFile(FileName, False) = False Then Exit Sub
 
-        Save_ChannelGrid_Layout(Cache_string)
+        Save_ChannelGrid_Layout(FileName)
         ' The next dialog opens in the folder of the file just saved.
-        ChannelLayoutDirectory = ExtractPathname(Cache_string)
-        LoadedLayoutFile = Cache_string
+        ChannelLayoutDirectory = ExtractPathname(FileName)
+        LoadedLayoutFile = FileName
 
     End Sub
 
