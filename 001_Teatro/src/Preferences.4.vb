@@ -61,7 +61,7 @@ Partial Public Class Preferences
     End Sub
     Private Sub btnGPIOReset_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles btnGPIOReset.Click
 
-        Dim PIOSerial As Integer = 1
+        Dim devicenumber As Integer = 1
         Dim SelectionCheck As DialogResult
 
         If Main.UILanguage = "english" Then
@@ -74,26 +74,26 @@ Partial Public Class Preferences
 
         If SelectionCheck = DialogResult.Cancel Then Exit Sub
 
-        ' Tab text picks the device; text matching none of these keeps PIOSerial at 1.
+        ' Tab text picks the device; text matching none of these keeps devicenumber at 1.
         Select Case tabPIODevices.SelectedTab.Text
             Case "BMC 1"
-                PIOSerial = 1
+                devicenumber = 1
             Case "BMC 2"
-                PIOSerial = 2
+                devicenumber = 2
             Case "BMC 3"
-                PIOSerial = 3
+                devicenumber = 3
         End Select
 
         ' Only the store for the selected scope is reset, and the working set is then reloaded
         ' from that same store.
         If rbtnPIOGlobal.Checked Then
-            GPIO.ResetGPIORegistry(PIOSerial)
+            GPIO.ResetGPIORegistry(devicenumber)
             GPIO.SetPIOsFromRegistry()
         ElseIf rbtnPIOPlaylist.Checked Then
-            GPIO.ResetGPIOPlaylistBuffer(PIOSerial)
+            GPIO.ResetGPIOPlaylistBuffer(devicenumber)
             GPIO.SetPIOsFromPlaylistBuffer()
         ElseIf rbtnPIOPreset.Checked Then
-            GPIO.ResetGPIOPresetTempBuffer(PIOSerial)
+            GPIO.ResetGPIOPresetTempBuffer(devicenumber)
             GPIO.SetPIOsFromPresetTempBuffer()
         End If
 
