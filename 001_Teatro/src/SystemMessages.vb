@@ -80,7 +80,7 @@ Public Class SystemMessages
 		Me.Hide()
 	End Sub
 
-	Private Sub Button1_Click(sender As Object, e As EventArgs) Handles btnTR3Buffer.Click
+	Private Sub btnTR3Buffer_Click(sender As Object, e As EventArgs) Handles btnTR3Buffer.Click
 		Call RS232Remotes.ShowBufferContent()
 	End Sub
 
