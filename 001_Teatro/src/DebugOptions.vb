@@ -1,6 +1,6 @@
 Public Class DebugOptions
 
-    Private Sub ExpertSettings_Shown(sender As Object, e As EventArgs) Handles Me.Shown
+    Private Sub DebugOptions_Shown(sender As Object, e As EventArgs) Handles Me.Shown
 
     End Sub
 
