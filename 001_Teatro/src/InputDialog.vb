@@ -8,7 +8,7 @@ Public Class InputDialog
     End Property
 
     Private promptText, defaultText As String
-    Private frm As Form, txt As TextBox, btn1 As Button
+    Private frm As Form, txt As TextBox, btnOK As Button
     Public Function ShowDialog(ByVal Prompt As String, Optional ByVal Title As String = "", Optional ByVal DefaultResponse As String = "", Optional ByVal XPos As Integer = -1, Optional ByVal YPos As Integer = -1, Optional multiline As Boolean = False) As DialogResult
         promptText = Prompt
         defaultText = DefaultResponse
@@ -22,16 +22,16 @@ Public Class InputDialog
 
 
         ' Add Ok Button
-        btn1 = New Button With {.Text = "OK", .Size = New System.Drawing.Size(75, 25), .Location = New System.Drawing.Point(275, 10), .DialogResult = DialogResult.OK}
-        frm.Controls.Add(btn1)
-        frm.AcceptButton = btn1
+        btnOK = New Button With {.Text = "OK", .Size = New System.Drawing.Size(75, 25), .Location = New System.Drawing.Point(275, 10), .DialogResult = DialogResult.OK}
+        frm.Controls.Add(btnOK)
+        frm.AcceptButton = btnOK
 
 
-        Dim btn2 As New Button With {.Size = New System.Drawing.Size(75, 25), .Location = New System.Drawing.Point(275, 40)}
-        frm.Controls.Add(btn2)
+        Dim btnCancel As New Button With {.Size = New System.Drawing.Size(75, 25), .Location = New System.Drawing.Point(275, 40)}
+        frm.Controls.Add(btnCancel)
         ' Only "english" gets "Cancel"; every other UILanguage value gets "Abbruch".
-        If UILanguage = "english" Then btn2.Text = "Cancel" Else btn2.Text = "Abbruch"
-        AddHandler btn2.Click, AddressOf btn2_Click
+        If UILanguage = "english" Then btnCancel.Text = "Cancel" Else btnCancel.Text = "Abbruch"
+        AddHandler btnCancel.Click, AddressOf btnCancel_Click
 
         ' Add TextBox
         If multiline = True Then txt = New TextBox With {.Size = New System.Drawing.Size(330, 50), .Location = New System.Drawing.Point(20, 70), .Text = DefaultResponse, .Multiline = True, .WordWrap = True} Else txt = New TextBox With {.Size = New System.Drawing.Size(330, 22), .Location = New System.Drawing.Point(20, 100), .Text = DefaultResponse}
@@ -50,7 +50,7 @@ Public Class InputDialog
             frm.Dispose()
         End Try
     End Function
-    Private Sub btn2_Click(sender As Object, e As EventArgs)
+    Private Sub btnCancel_Click(sender As Object, e As EventArgs)
         ' Cancel clears the value, so callers get an empty string.
         _returnedValue = ""
         frm.DialogResult = DialogResult.Cancel
