@@ -16,9 +16,9 @@ Partial Public Class MainForm
     ''' </summary>
     Private Sub GeneralErrorHandler(sender As Object, e As ThreadExceptionEventArgs)
         If UILanguage = "english" Then
-            ErrorMessage = "Unexpected Application Error:" + vbNewLine + "An error logfile has been written to:" + vbNewLine + UsersMyErrorLogsFolder + vbNewLine + "Please contact TELLAVO Software with this information! Thank you!" + vbNewLine + vbNewLine + "Error:" + vbNewLine + e.Exception.Message.ToString + vbNewLine + vbNewLine + "Source: " + vbNewLine + e.Exception.StackTrace.ToString
+            ErrorMessage = "Unexpected Application Error:" + vbNewLine + "An error logfile has been written to:" + vbNewLine + UsersMyErrorLogsFolder + vbNewLine + "Please contact TELLAVO Software with this information! Thank you!" + vbNewLine + vbNewLine + "Error:" + vbNewLine + e.Exception.Message + vbNewLine + vbNewLine + "Source: " + vbNewLine + e.Exception.StackTrace.ToString
         Else
-            ErrorMessage = "Unerwarteter Anwendungsfehler:" + vbNewLine + "Eine Fehler Logdatei wurde erzeugt im Verzeichnis:" + vbNewLine + UsersMyErrorLogsFolder + vbNewLine + "Bitte kontaktieren Sie TELLAVO Software mit dieser Information! Danke!" + vbNewLine + vbNewLine + "Fehler:" + vbNewLine + e.Exception.Message.ToString + vbNewLine + vbNewLine + "Quelle: " + vbNewLine + e.Exception.StackTrace.ToString
+            ErrorMessage = "Unerwarteter Anwendungsfehler:" + vbNewLine + "Eine Fehler Logdatei wurde erzeugt im Verzeichnis:" + vbNewLine + UsersMyErrorLogsFolder + vbNewLine + "Bitte kontaktieren Sie TELLAVO Software mit dieser Information! Danke!" + vbNewLine + vbNewLine + "Fehler:" + vbNewLine + e.Exception.Message + vbNewLine + vbNewLine + "Quelle: " + vbNewLine + e.Exception.StackTrace.ToString
         End If
         CreateLogMessage(ErrorMessage)
         MessageBox.Show(ErrorMessage, "Error", MessageBoxButtons.OK, MessageBoxIcon.Error)
