@@ -323,10 +323,7 @@ ErrorHandler:
         Exit Sub
 
 ErrorHandler:
-        If PIOIsOpen1 Or PIOIsOpen2 Or PIOIsOpen3 Then
-            MainForm.GPITimer.Enabled = True
-            MainForm.GPOTimer.Enabled = True
-        End If
+        ResumePIOTimers()
         If UILanguage = "english" Then
             Select Case device
                 Case 1
@@ -351,10 +348,7 @@ ErrorHandler:
         Exit Sub
 
 NoSerial:
-        If PIOIsOpen1 Or PIOIsOpen2 Or PIOIsOpen3 Then
-            MainForm.GPITimer.Enabled = True
-            MainForm.GPOTimer.Enabled = True
-        End If
+        ResumePIOTimers()
         If UILanguage = "english" Then
             MessageBox.Show("No serial number applied for GPIO device " & device, "GPIO Setup Error", MessageBoxButtons.OK, MessageBoxIcon.Error)
         Else
@@ -363,14 +357,20 @@ NoSerial:
         Exit Sub
 
 ErrorHandler2:
-        If PIOIsOpen1 Or PIOIsOpen2 Or PIOIsOpen3 Then
-            MainForm.GPITimer.Enabled = True
-            MainForm.GPOTimer.Enabled = True
-        End If
+        ResumePIOTimers()
         If UILanguage = "english" Then
             MessageBox.Show("Error in 'GPIO.OpenPIO'", "GPIO Error", MessageBoxButtons.OK, MessageBoxIcon.Error)
         Else
             MessageBox.Show("Fehler in 'GPIO.OpenPIO'", "GPIO Fehler", MessageBoxButtons.OK, MessageBoxIcon.Error)
+        End If
+    End Sub
+
+    ' After a failed open the polling timers, stopped at the start of OpenPIO, run again if
+    ' another board is still open.
+    Private Sub ResumePIOTimers()
+        If PIOIsOpen1 Or PIOIsOpen2 Or PIOIsOpen3 Then
+            MainForm.GPITimer.Enabled = True
+            MainForm.GPOTimer.Enabled = True
         End If
     End Sub
 
