@@ -129,6 +129,30 @@ Public Class RemoteJobsTests
     End Sub
 
     <Fact>
+    Public Sub TR2OptionsScreenHighlightsARestartBelowAChannelWithAuto()
+        ProgramThread.Start()
+        ProgramThread.Run(Sub()
+                              Dim kept = {FENNEVIA.ADJS_SoundIsLoaded(1), FENNEVIA.ADJS_SoundIsLoaded(2), Buffer.Auto(1), Buffer.Restart(2)}
+                              Try
+                                  FENNEVIA.ADJS_SoundIsLoaded(1) = True
+                                  FENNEVIA.ADJS_SoundIsLoaded(2) = True
+                                  Buffer.Auto(1) = True
+                                  Buffer.Restart(2) = True
+                                  EA408Display.EA408SoundOptionsScreen()
+                                  Dim q = Queued()
+                                  Assert.Equal(RS232Remotes.ESC & "I", q(q.IndexOf(RS232Remotes.ESC & "O4,2") - 1))
+                              Finally
+                                  FENNEVIA.ADJS_SoundIsLoaded(1) = kept(0)
+                                  FENNEVIA.ADJS_SoundIsLoaded(2) = kept(1)
+                                  Buffer.Auto(1) = kept(2)
+                                  Buffer.Restart(2) = kept(3)
+                                  EA408Display.EA408ActiveScreen = 1
+                                  RS232Remotes.ResetComQueue()
+                              End Try
+                          End Sub)
+    End Sub
+
+    <Fact>
     Public Sub TRAndTD1WithoutTheirPortAreReportedAndSwitchedOff()
         ProgramThread.Start()
         ProgramThread.Run(Sub()

@@ -972,6 +972,7 @@ ErrorHandler:
                 FillComQueue("AUTO")
                 ' The group labels below are always drawn without the attribute.
                 If LastState = True Then FillComQueue(ESC & "N")
+                LastState = False
                 valueString = Preset_TempBuffer.PlayGroup(chan)
                 ' "-" is shown as "--" so the label keeps the width of a two-digit group: "PG--"
                 ' against "PG12".
