@@ -161,7 +161,7 @@ Public Class SystemJobsTests
                               Dim p = Prefs
                               p.cmbMidiInDevice.SelectedIndex = 0
                               Raise(p.chkMidiInEnabled, "OnClick", EventArgs.Empty)
-                              Assert.Equal("Midi-In Error: Midi-In Device could not be opened!" & vbNewLine & "Error: Unknown MIDI error", LastDialog())
+                              Assert.Equal("Midi-In Error: Midi-In Device could not be opened!" & vbNewLine & "Error: No MIDI device with this ID", LastDialog())
                               Assert.False(p.chkMidiInEnabled.Checked)
                           End Sub)
     End Sub

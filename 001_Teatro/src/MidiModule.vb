@@ -31,7 +31,7 @@ Module MIDIModule
 
         Public Declare Auto Function midiInGetNumDevs Lib "winmm.dll" Alias "midiInGetNumDevs" () As Integer
         Public Declare Auto Function midiInGetDevCaps Lib "winmm.dll" Alias "midiInGetDevCaps" (ByVal DeviceID As Integer, ByRef DevCaps As MIDIINCAPS, ByVal Size As Integer) As Integer
-        Public Declare Auto Function midiInOpen Lib "winmm.dll" Alias "midiInOpen" (ByRef DeviceHandle As Integer, ByVal DeviceID As Integer, ByVal CallbackPtr As System.Delegate, ByVal Instance As Integer, ByVal CallbackFlags As Integer) As Boolean
+        Public Declare Auto Function midiInOpen Lib "winmm.dll" Alias "midiInOpen" (ByRef DeviceHandle As Integer, ByVal DeviceID As Integer, ByVal CallbackPtr As System.Delegate, ByVal Instance As Integer, ByVal CallbackFlags As Integer) As Integer
         Public Declare Auto Function midiInClose Lib "winmm.dll" Alias "midiInClose" (ByVal DeviceHandle As Integer) As Integer
         Public Declare Auto Function midiInStart Lib "winmm.dll" Alias "midiInStart" (ByVal DeviceHandle As Integer) As Integer
         Public Declare Auto Function midiInStop Lib "winmm.dll" Alias "midiInStop" (ByVal DeviceHandle As Integer) As Integer
@@ -76,7 +76,7 @@ Module MIDIModule
         ''' </summary>
         Private CallbackProcedurePtr As CallbackPtr = AddressOf CallbackProcedure
 
-        Public Function Open(ByVal DeviceID As Integer) As Boolean
+        Public Function Open(ByVal DeviceID As Integer) As Integer
             MIDI_API.midiInGetDevCaps(DeviceID, Info, Marshal.SizeOf(Info))
             Return MIDI_API.midiInOpen(DeviceHandle, DeviceID, CallbackProcedurePtr, 0, CALLBACK_FUNCTION)
         End Function

@@ -112,7 +112,7 @@ static void *read_pipe(void *unused)
     return NULL;
 }
 
-/* Declared As Boolean: 0 (False) is success. */
+/* 0 is success, any other value the error code. */
 int32_t midiInOpen(int32_t *handle, int32_t id, void *callback, int32_t instance, int32_t flags)
 {
     const char *path = getenv("TEATRO_MIDI_IN");
