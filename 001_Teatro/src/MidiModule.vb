@@ -276,6 +276,10 @@ Module MIDIModule
         Public Reserved3b As Integer
         Public Reserved3c As Integer
         Public Reserved3d As Integer
+        Public Reserved3e As Integer
+        Public Reserved3f As Integer
+        Public Reserved3g As Integer
+        Public Reserved3h As Integer
     End Structure
 
 #End Region
