@@ -1,4 +1,5 @@
 using System.Collections.Generic;
+using System.IO;
 using System.Linq;
 using System.Threading;
 using GALLARIA;
@@ -8,7 +9,7 @@ using Xunit;
 namespace GALLARIA.Tests
 {
     // The jobs Teatro's PrehKey module runs: GALLARIA_Class in concentrator mode without filter,
-    // the keyboard opened by usage page 65530, its keys, and its loss.
+    // the keyboard opened by usage page 65530, its keys, and its loss; and a keytable read.
     public class DeviceTests
     {
         // Starts GALLARIA_Class as PrehKey.vb does. Its BackgroundWorker runs for the life of the
@@ -95,6 +96,20 @@ namespace GALLARIA.Tests
             OnDeviceStatusChanged changed = Assert.Single(events, e => e.ConnectedStatusChanged);
             Assert.Equal("lost", changed.ChangedDevice.DevicePath);
             Assert.False(changed.ChangedDevice.IsConnected);
+        }
+
+        [Fact]
+        public void KeytableReadIntoAFileThatIsNoMwxFileLeavesItAsItWas()
+        {
+            GALLARIA_Class api = Start();
+            USB_HID.AddDevice("table", 0x53A, 0xB0A, 65530);
+            USB_Device device = api.OpenDevice(65530);
+            string file = Path.Combine(Path.GetTempPath(), "gallaria-keytable.txt");
+            File.WriteAllText(file, "F1 = Play");
+
+            Assert.Equal(-15, device.KeytableRead(file));
+            Assert.Equal("F1 = Play", File.ReadAllText(file));
+            Remove("table", device);
         }
 
         [Fact]

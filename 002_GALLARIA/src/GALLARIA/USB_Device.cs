@@ -737,8 +737,8 @@ namespace GALLARIA
             try
             {
                 // The target file is created or emptied before the read starts, so a failed read
-                // leaves an empty file behind.
-                File.Create(FileName).Dispose();
+                // leaves an empty file behind. An existing file that is no .mwx file is left as it is.
+                if (!File.Exists(FileName) || Path.GetExtension(FileName).ToLower().Equals(".mwx")) File.Create(FileName).Dispose();
                 if (File.Exists(FileName))
                 {
                     if (Path.GetExtension(FileName).ToLower().Equals(".mwx"))
