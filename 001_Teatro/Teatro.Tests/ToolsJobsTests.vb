@@ -114,6 +114,35 @@ Public Class ToolsJobsTests
                           End Sub)
     End Sub
 
+    <Fact>
+    Public Sub AudioEditorClosesItsProgressWindowWhenAnEditFails()
+        ProgramThread.Start()
+        ProgramThread.Run(Sub()
+                              ' A progress window left open keeps its modal loop running: after 3 s it is closed here and counted.
+                              Dim leftOpen = 0
+                              Dim watch As New Timer With {.Interval = 3000}
+                              AddHandler watch.Tick, Sub()
+                                                         If Forms.AudioEditorProgress.Visible Then leftOpen += 1 : Forms.AudioEditorProgress.Close()
+                                                     End Sub
+                              LoadIntoChannel1(WriteWav(Folder & "\held.wav", 1000, rate:=44100))
+                              Dim editor = OpenEditor()
+                              Try
+                                  ' Another program holds the editor's work file, so the edit can't be written.
+                                  Using hold As New FileStream(editor.ASE.GetTempFilePathname(), FileMode.Open, FileAccess.Read, FileShare.None)
+                                      editor.ASE.DisplayWaveformAnalyzer.SetSelection(True, 200, 700)
+                                      watch.Start()
+                                      editor.mnuDeleteSelection.PerformClick()
+                                      Pump(1000)
+                                      watch.Stop()
+                                  End Using
+                                  Assert.Equal(0, leftOpen)
+                              Finally
+                                  watch.Dispose()
+                                  CloseEditor(editor)
+                              End Try
+                          End Sub)
+    End Sub
+
     ' ---- External wave editor -------------------------------------------------------------
 
     <Fact>

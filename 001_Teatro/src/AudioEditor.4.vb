@@ -437,6 +437,9 @@ Partial Public Class AudioEditor
                 stbStatus.Text = ASE_EditorTaskDeutsch
             End If
 
+        Else
+            ' A failed edit starts no redraw, so the progress dialog is closed here too.
+            AudioEditorProgress.Close()
         End If
 
     End Sub
