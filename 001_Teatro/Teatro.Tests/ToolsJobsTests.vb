@@ -115,7 +115,7 @@ Public Class ToolsJobsTests
     End Sub
 
     <Fact>
-    Public Sub AudioEditorClosesItsProgressWindowWhenAnEditFails()
+    Public Sub AudioEditorClosesItsProgressWindowWhenALoadOrAnEditFails()
         ProgramThread.Start()
         ProgramThread.Run(Sub()
                               ' A progress window left open keeps its modal loop running: after 3 s it is closed here and counted.
@@ -124,6 +124,15 @@ Public Class ToolsJobsTests
                               AddHandler watch.Tick, Sub()
                                                          If Forms.AudioEditorProgress.Visible Then leftOpen += 1 : Forms.AudioEditorProgress.Close()
                                                      End Sub
+                              ' A block size of 3 fits no 16-bit sample, so the samples can't be read.
+                              Dim damaged = WriteWav(Folder & "\damaged.wav", 1000, rate:=44100)
+                              Using f = System.IO.File.Open(damaged, FileMode.Open) : f.Position = 32 : f.WriteByte(3) : End Using
+                              LoadIntoChannel1(damaged)
+                              watch.Start()
+                              Teatro.MainMenus.Menu_OpenSoundInInternalAudioEditor(Nothing, Nothing)
+                              Pump(1000)
+                              watch.Stop()
+                              CloseEditor(Forms.AudioEditor)
                               LoadIntoChannel1(WriteWav(Folder & "\held.wav", 1000, rate:=44100))
                               Dim editor = OpenEditor()
                               Try

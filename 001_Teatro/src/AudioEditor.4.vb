@@ -212,7 +212,8 @@ Partial Public Class AudioEditor
         AudioEditorProgress.pbarProgress.Value = 0
         AudioEditorProgress.pbarProgress.Refresh()
         ' ShowDialog does not return until AudioEditorProgress is closed. Closing happens in the
-        ' analysis, edit or export done handlers, not here.
+        ' analysis, edit or export done handlers, or in the loading done handler after a failed
+        ' load, not here.
         AudioEditorProgress.ShowDialog()
 
     End Sub
@@ -242,10 +243,12 @@ Partial Public Class AudioEditor
         AudioEditorProgress.pbarProgress.Value = 100
         ' Holds the full bar for 250 ms before moving on.
         Wait(250)
-        ' Analysis runs only after a successful load. The temp file step below runs whether or not
-        ' loading succeeded.
+        ' Analysis runs only after a successful load; after a failed one nothing else closes the
+        ' progress dialog. The temp file step below runs whether or not loading succeeded.
         If e.bResult = True Then
             ASE.DisplayWaveformAnalyzer.AnalyzeFullSound()
+        Else
+            AudioEditorProgress.Close()
         End If
         If ASE_LoadingTempSoundfileRequired = True Then
             LoadTempSoundfileToPreviewChannel()
