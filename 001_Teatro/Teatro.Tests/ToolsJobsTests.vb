@@ -152,6 +152,26 @@ Public Class ToolsJobsTests
                           End Sub)
     End Sub
 
+    <Fact>
+    Public Sub RangeEditorKeepsTheRangeStartBeforeTheEndWhenAMarkerIsDraggedPastTheOther()
+        ProgramThread.Start()
+        ProgramThread.Run(Sub()
+                              LoadIntoChannel1(WriteWav(Folder & "\range.wav", 1000, rate:=44100))
+                              Teatro.MainMenus.Menu_RangeEditor(Nothing, Nothing)
+                              Dim editor = Forms.AudioEditor
+                              Try
+                                  Assert.True(PumpUntil(Function() editor.ASE.GetSoundDuration() > 0 AndAlso Not Forms.AudioEditorProgress.Visible, 10000))
+                                  ' The waveform reports a marker being dragged, as on a mouse drag.
+                                  Dim moving = CType(GetType(AudioSoundEditor.AudioSoundEditor).GetField("WaveAnalyzerLineMoving", BindingFlags.NonPublic Or BindingFlags.Instance).GetValue(editor.ASE), EventHandler(Of AudioSoundEditor.WaveAnalyzerLineMovingEventArgs))
+                                  Assert.Equal({0, 1000}, {Buffer.RangeStart(1), Buffer.RangeEnd(1)})
+                                  moving(editor.ASE, New AudioSoundEditor.WaveAnalyzerLineMovingEventArgs With {.nUniqueID = editor.UID_RangeStart, .nPosInMs = 1500})
+                                  Assert.Equal(900, Buffer.RangeStart(1))
+                              Finally
+                                  CloseEditor(editor)
+                              End Try
+                          End Sub)
+    End Sub
+
     ' ---- External wave editor -------------------------------------------------------------
 
     <Fact>

@@ -620,9 +620,9 @@ Partial Public Class AudioEditor
                 SetRangeStart(SelectedAudioEditorChannel, e.nPosInMs)
                 lblRangeStart.Text = ADJS_ConvertMSToTimeString(e.nPosInMs, True, True)
             Else
-                SetRangeStart(SelectedAudioEditorChannel, e.nPosInMs - 100)
-                lblRangeStart.Text = ADJS_ConvertMSToTimeString(e.nPosInMs - 100, True, True)
-                ASE.DisplayWaveformAnalyzer.GraphicItemHorzPositionSet(UID_RangeStart, e.nPosInMs - 100, 0)
+                SetRangeStart(SelectedAudioEditorChannel, Preset_TempBuffer.RangeEnd(SelectedAudioEditorChannel) - 100)
+                lblRangeStart.Text = ADJS_ConvertMSToTimeString(Preset_TempBuffer.RangeEnd(SelectedAudioEditorChannel) - 100, True, True)
+                ASE.DisplayWaveformAnalyzer.GraphicItemHorzPositionSet(UID_RangeStart, Preset_TempBuffer.RangeEnd(SelectedAudioEditorChannel) - 100, 0)
             End If
 
         ElseIf nUniqueID = UID_RangeEnd Then
