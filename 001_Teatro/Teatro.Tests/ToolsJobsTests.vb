@@ -166,6 +166,8 @@ Public Class ToolsJobsTests
                                   Assert.Equal({0, 1000}, {Buffer.RangeStart(1), Buffer.RangeEnd(1)})
                                   moving(editor.ASE, New AudioSoundEditor.WaveAnalyzerLineMovingEventArgs With {.nUniqueID = editor.UID_RangeStart, .nPosInMs = 1500})
                                   Assert.Equal(900, Buffer.RangeStart(1))
+                                  moving(editor.ASE, New AudioSoundEditor.WaveAnalyzerLineMovingEventArgs With {.nUniqueID = editor.UID_RangeEnd, .nPosInMs = 300})
+                                  Assert.Equal(1000, Buffer.RangeEnd(1))
                               Finally
                                   CloseEditor(editor)
                               End Try

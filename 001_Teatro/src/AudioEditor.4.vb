@@ -631,9 +631,9 @@ Partial Public Class AudioEditor
                 SetRangeEnd(SelectedAudioEditorChannel, e.nPosInMs)
                 lblRangeEnd.Text = ADJS_ConvertMSToTimeString(e.nPosInMs, True, True)
             Else
-                SetRangeEnd(SelectedAudioEditorChannel, e.nPosInMs + 100)
-                lblRangeEnd.Text = ADJS_ConvertMSToTimeString(e.nPosInMs + 100, True, True)
-                ASE.DisplayWaveformAnalyzer.GraphicItemHorzPositionSet(UID_RangeEnd, e.nPosInMs + 100, 0)
+                SetRangeEnd(SelectedAudioEditorChannel, Preset_TempBuffer.RangeStart(SelectedAudioEditorChannel) + 100)
+                lblRangeEnd.Text = ADJS_ConvertMSToTimeString(Preset_TempBuffer.RangeStart(SelectedAudioEditorChannel) + 100, True, True)
+                ASE.DisplayWaveformAnalyzer.GraphicItemHorzPositionSet(UID_RangeEnd, Preset_TempBuffer.RangeStart(SelectedAudioEditorChannel) + 100, 0)
             End If
 
         ElseIf nUniqueID = UID_CueInPoint Then
