@@ -362,6 +362,23 @@ Public Class AudioJobsTests
     End Sub
 
     <Fact>
+    Public Sub CueListPointMenuActsOnTheCueRowLastClickedNotOnTheHeader()
+        OnChannels(Sub()
+                       Dim cues = Forms.CueList, grid = Forms.CueList.SfCueListGrid
+                       Dim click = Sub(row As Integer)
+                                       Dim cell = grid.RangeInfoToRectangle(Syncfusion.Windows.Forms.Grid.GridRangeInfo.Cell(row, 1))
+                                       Raise(grid, "OnMouseDown", New MouseEventArgs(MouseButtons.Right, 1, cell.X + 2, cell.Y + 2, 0))
+                                   End Sub
+                       cues.Show()
+                       Main.SelectChannel(13)
+                       click(0)
+                       cues.mnuRemoveCuePoint.PerformClick()
+                       cues.Hide()
+                       Assert.Equal({"Active", "Min:Sec:Msec"}, {grid(0, 1).Text, grid(0, 2).Text})
+                   End Sub, 13)
+    End Sub
+
+    <Fact>
     Public Sub CueButtonFindsTheCueInPointAfterSilenceAndPlayStartsThere()
         OnChannels(Sub()
                        Audio.LoadSound(15, Wav("cue in", 2000, 600))

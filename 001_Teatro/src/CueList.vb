@@ -578,7 +578,8 @@ CatchError:
             SfCueListGrid(Cuelist_Index, TimecodeColumn).Font.Size = 10
         Next
 
-        ' Menu actions work on the row last clicked, which is row 1 until the first click.
+        ' Menu actions work on the cue row last clicked, which is row 1 until the first click. A
+        ' click on the header row or outside the rows leaves it, as it leaves the marked row.
         SfGridCuelist_Selected_Row = 1
         SfGridCuelist_Previous_Row_Selection = 1
         SfCuelistGrid_Mark_Channel(1)
@@ -909,7 +910,7 @@ InputError:
         Dim point As New Point(e.X, e.Y)
         Dim rowIndex, colIndex As Integer
         SfCueListGrid.PointToRowCol(point, rowIndex, colIndex)
-        SfGridCuelist_Selected_Row = rowIndex
+        If rowIndex > 0 Then SfGridCuelist_Selected_Row = rowIndex
         SfCuelistGrid_Mark_Channel(rowIndex)
     End Sub
 
