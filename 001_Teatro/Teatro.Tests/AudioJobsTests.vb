@@ -362,7 +362,7 @@ Public Class AudioJobsTests
     End Sub
 
     <Fact>
-    Public Sub CueListPointMenuActsOnTheCueRowLastClickedNotOnTheHeader()
+    Public Sub CueListPointMenuActsOnTheCueRowLastClickedAndPastingReplacesItsCuePoint()
         OnChannels(Sub()
                        Dim cues = Forms.CueList, grid = Forms.CueList.SfCueListGrid
                        Dim click = Sub(row As Integer)
@@ -373,7 +373,15 @@ Public Class AudioJobsTests
                        Main.SelectChannel(13)
                        click(0)
                        cues.mnuRemoveCuePoint.PerformClick()
+                       Audio.LoadSound(13, Wav("cue paste", 2000))
+                       Buffer.ChannelCueList_Active(13, 1) = True
+                       cues.Add_CuePointToChannel(13, 1, 300)
+                       click(2)
+                       cues.mnuCopyCuePoint.PerformClick()
+                       click(1)
+                       cues.mnuPasteCuePoint.PerformClick()
                        cues.Hide()
+                       Assert.Equal(0, Form.ADJS.CuePointsGetCount(13))
                        Assert.Equal({"Active", "Min:Sec:Msec"}, {grid(0, 1).Text, grid(0, 2).Text})
                    End Sub, 13)
     End Sub

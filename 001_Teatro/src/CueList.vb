@@ -310,8 +310,9 @@ Public Class CueList
         Preset_TempBuffer.ChannelCueList_Parameter2(targetchannel, cuelistindex) = Preset_TempBuffer.ChannelCueList_Parameter2(0, 0)
         Preset_TempBuffer.ChannelCueList_Parameter3(targetchannel, cuelistindex) = Preset_TempBuffer.ChannelCueList_Parameter3(0, 0)
         Preset_TempBuffer.ChannelCueList_AutoCue(targetchannel, cuelistindex) = Preset_TempBuffer.ChannelCueList_AutoCue(0, 0)
-        ' Only an active entry is registered as a cue point. The grid row is refreshed from the
-        ' buffer afterwards.
+        ' The row's old cue point is removed, and only an active entry is registered as a cue point.
+        ' The grid row is refreshed from the buffer afterwards.
+        Remove_CuePointFromChannel(targetchannel, cuelistindex)
         If Preset_TempBuffer.ChannelCueList_Active(targetchannel, cuelistindex) Then Add_CuePointToChannel(targetchannel, cuelistindex, Preset_TempBuffer.ChannelCueList_Time(targetchannel, cuelistindex))
         PopulateCueListRowWithAllSettings(targetchannel, cuelistindex)
     End Sub
