@@ -104,7 +104,7 @@ Public Class AudioJobsTests
     End Sub
 
     <Fact>
-    Public Sub SoundDoneAtTheEndOfAShortSoundLoadsAndStartsTheNextEntryWithJumpAndAuto()
+    Public Sub SoundDoneAtTheEndOfAShortSoundLoadsAndStartsTheNextEntryWithJumpAndAutoAndSetsItsAutoCues()
         OnChannels(Sub()
                        Dim first = Wav("short", 200), second = Wav("next", 3000)
                        Buffer.ChannelFileList_FilePath(3, 0) = first
@@ -112,9 +112,11 @@ Public Class AudioJobsTests
                        Audio.LoadSound(3, first)
                        Audio.SetJump(3, True)
                        Audio.SetAuto(3, True)
+                       Buffer.ChannelCueList_AutoCue(3, 1) = "End of Sound"
                        Audio.PlayButtonPressed(3)
                        Assert.True(PumpUntil(Function() Buffer.LoadedSoundFile(3) = second))
                        Assert.Equal(1, Buffer.PathlistIndex(3))
+                       Assert.Equal(2900, Buffer.ChannelCueList_Time(3, 1))
                        Assert.Equal(enumPlayerStatus.playerstatusPlaying, Status(3))
                    End Sub, 3)
     End Sub

@@ -397,9 +397,9 @@ Public Class CueList
             Exit Sub
         End If
 
-        ' The option is read from the grid row, so the grid must be showing this channel's list
-        ' when this runs.
-        Dim selected_content As String = SfCueListGrid(cuelistindex, AutoCueColumn).Text
+        ' The option and the active state are read from the channel's list, and the grid row is
+        ' written only while the grid shows this channel.
+        Dim selected_content As String = Preset_TempBuffer.ChannelCueList_AutoCue(channel, cuelistindex)
         Dim linked_value As Integer
         Dim Result_MS As Integer
         Dim Result As String
@@ -459,12 +459,12 @@ Public Class CueList
             Result_MS = 0
         End If
         Result = ADJS_ConvertMSToTimeString(Result_MS, False, True)
-        SfCueListGrid(cuelistindex, TimecodeColumn).Text = Result
+        If channel = SelectedChannel Then SfCueListGrid(cuelistindex, TimecodeColumn).Text = Result
         ' The time is stored from the converted text, so the stored milliseconds always match what
         ' the cell shows.
         Preset_TempBuffer.ChannelCueList_Time(channel, cuelistindex) = ConvertTimeStringToMilliseconds(Result)
         ' The time is always stored, but the cue point is moved only while the entry is active.
-        If SfCueListGrid(cuelistindex, ActiveColumn).CellValue Then Update_Existing_CuePoint(channel, cuelistindex, ConvertTimeStringToMilliseconds(Result))
+        If Preset_TempBuffer.ChannelCueList_Active(channel, cuelistindex) Then Update_Existing_CuePoint(channel, cuelistindex, ConvertTimeStringToMilliseconds(Result))
 
         Exit Sub
 CatchError:
