@@ -364,7 +364,7 @@ Public Class AudioJobsTests
     End Sub
 
     <Fact>
-    Public Sub CueListPointMenuActsOnTheCueRowLastClickedAndPastingReplacesItsCuePoint()
+    Public Sub CueListMenuActsOnTheCueRowLastClickedAndPastingReplacesTheCuePoints()
         OnChannels(Sub()
                        Dim cues = Forms.CueList, grid = Forms.CueList.SfCueListGrid
                        Dim click = Sub(row As Integer)
@@ -382,8 +382,13 @@ Public Class AudioJobsTests
                        cues.mnuCopyCuePoint.PerformClick()
                        click(1)
                        cues.mnuPasteCuePoint.PerformClick()
+                       Dim pointsLeft = Form.ADJS.CuePointsGetCount(13)
+                       For row = 1 To 4
+                           cues.Add_CuePointToChannel(13, row, 100 * row)
+                       Next
+                       cues.mnuCueListPaste.PerformClick()
                        cues.Hide()
-                       Assert.Equal(0, Form.ADJS.CuePointsGetCount(13))
+                       Assert.Equal({0, 0}, {pointsLeft, Form.ADJS.CuePointsGetCount(13)})
                        Assert.Equal({"Active", "Min:Sec:Msec"}, {grid(0, 1).Text, grid(0, 2).Text})
                    End Sub, 13)
     End Sub

@@ -965,7 +965,8 @@ Finish:
 
     Public Sub ADJS_RemoveOldCuePoints(channel As Short)
         Dim NumberOfOldCuePoints As Integer = MainForm.ADJS.CuePointsGetCount(channel)
-        For n = 0 To NumberOfOldCuePoints - 1
+        ' From the last to the first, so a removal never shifts a cue point still to be removed.
+        For n = NumberOfOldCuePoints - 1 To 0 Step -1
             Dim cuelistindex As String = MainForm.ADJS.CuePointsGetName(channel, n)
             ADJS_ErrorCode = MainForm.ADJS.CuePointsRemove(channel, cuelistindex)
             ADJS_ReportAudioErrors(ADJS_ErrorCode, "ADJS_Remove_OldCuePoint", channel)
