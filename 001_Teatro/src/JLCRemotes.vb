@@ -1,10 +1,15 @@
 Module JLCRemotes
 
     ''' <summary>
-    ''' Raised by COMPort2_DataReceived once bytes 1 and 2 of JLC_ReceiveBuffer hold a new key
-    ''' message.
+    ''' Raised by COMPort2_DataReceived once JLC_KeyMessages holds a new key message.
     ''' </summary>
     Public COMPort2_BytesReceived As Boolean = False
+
+    ''' <summary>
+    ''' Bytes 1 and 2 of each key message not yet dispatched, in the order received, so a press and
+    ''' its release that arrive within one Com2Timer tick are both dispatched.
+    ''' </summary>
+    Public JLC_KeyMessages As New Queue(Of Byte())
 
 
     Public JLC_Remote_Model As Byte = 1
@@ -161,11 +166,13 @@ ErrorHandler:
                     Select Case JLC_ReceiveBuffer(0)
                         ' A leading 128 starts a three-byte key message. With ReadTimeout at -1
                         ' the next two ReadByte calls block this handler until both bytes arrive.
-                        ' For example, 128,0,5 stores update 0 and key 5, which the dispatcher
+                        ' For example, 128,0,5 queues update 0 and key 5, which the dispatcher
                         ' turns into a press of screen button 6.
                         Case 128
-                            JLC_ReceiveBuffer(1) = port.ReadByte
-                            JLC_ReceiveBuffer(2) = port.ReadByte
+                            Dim message As Byte() = {CByte(port.ReadByte), CByte(port.ReadByte)}
+                            SyncLock JLC_KeyMessages
+                                JLC_KeyMessages.Enqueue(message)
+                            End SyncLock
                             COMPort2_BytesReceived = True
                         ' Any other leading byte discards everything queued at that moment to
                         ' resynchronise, so a key message queued behind it is lost as well.

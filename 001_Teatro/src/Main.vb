@@ -1283,7 +1283,16 @@ Module Main
 
                     Case 1 'Rackshot
 
-                        Rackshot_KeyDispatcher()
+                        ' Each key message received since the last tick is dispatched, in order.
+                        Do
+                            SyncLock JLC_KeyMessages
+                                If JLC_KeyMessages.Count = 0 Then Exit Do
+                                Dim message As Byte() = JLC_KeyMessages.Dequeue()
+                                JLC_ReceiveBuffer(1) = message(0)
+                                JLC_ReceiveBuffer(2) = message(1)
+                            End SyncLock
+                            Rackshot_KeyDispatcher()
+                        Loop
 
                 End Select
 
