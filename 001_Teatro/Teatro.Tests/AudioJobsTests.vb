@@ -364,7 +364,7 @@ Public Class AudioJobsTests
     End Sub
 
     <Fact>
-    Public Sub CueListMenuActsOnTheCueRowLastClickedAndPastingReplacesTheCuePoints()
+    Public Sub CueListMenuActsOnTheCueRowLastClickedAndLeavesNoStaleCuePoints()
         OnChannels(Sub()
                        Dim cues = Forms.CueList, grid = Forms.CueList.SfCueListGrid
                        Dim click = Sub(row As Integer)
@@ -382,6 +382,7 @@ Public Class AudioJobsTests
                        cues.mnuCopyCuePoint.PerformClick()
                        click(1)
                        cues.mnuPasteCuePoint.PerformClick()
+                       cues.mnuGetSoundEndTC.PerformClick()
                        Dim pointsLeft = Form.ADJS.CuePointsGetCount(13)
                        For row = 1 To 4
                            cues.Add_CuePointToChannel(13, row, 100 * row)

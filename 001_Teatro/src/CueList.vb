@@ -385,7 +385,7 @@ Public Class CueList
         Result = ADJS_ConvertMSToTimeString(Result_MS, False, True)
         SfCueListGrid(row, TimecodeColumn).Text = Result
         Preset_TempBuffer.ChannelCueList_Time(SelectedChannel, row) = ConvertTimeStringToMilliseconds(Result)
-        Update_Existing_CuePoint(SelectedChannel, row, ConvertTimeStringToMilliseconds(Result))
+        If Preset_TempBuffer.ChannelCueList_Active(SelectedChannel, row) Then Update_Existing_CuePoint(SelectedChannel, row, ConvertTimeStringToMilliseconds(Result))
     End Sub
 
 
@@ -487,7 +487,7 @@ CatchError:
     Private Sub ClearSoundEndTCInTimeField(row As Integer)
         SfCueListGrid(row, TimecodeColumn).Text = "00:00:000"
         Preset_TempBuffer.ChannelCueList_Time(SelectedChannel, row) = 0
-        Update_Existing_CuePoint(SelectedChannel, row, 0)
+        If Preset_TempBuffer.ChannelCueList_Active(SelectedChannel, row) Then Update_Existing_CuePoint(SelectedChannel, row, 0)
     End Sub
 
     ' === Cuelist Popup Menu Handler ===
@@ -535,8 +535,7 @@ CatchError:
                 MessageBox.Show("Das Zeitfeld kann nicht gelöscht werden," & vbCrLf & "wenn Auto Cue aktiv ist!", "Fehler", MessageBoxButtons.OK, MessageBoxIcon.Error)
             End If
         Else
-            ' Sets the time to 0 and moves the registered cue point there, whether or not the
-            ' entry is active.
+            ' Sets the time to 0 and, while the entry is active, moves its cue point there.
             ClearSoundEndTCInTimeField(CShort(SfGridCuelist_Selected_Row))
         End If
     End Sub
@@ -981,10 +980,10 @@ InputError:
                     End If
                 End If
                 ' This runs even when stepwidth is 0, so turning the wheel without Ctrl rewrites
-                ' the same time and re-registers the cue point unchanged.
+                ' the same time and re-registers an active entry's cue point unchanged.
                 Preset_TempBuffer.ChannelCueList_Time(SelectedChannel, Cueline_row) = Cuelist_cellvalue
                 SfCueListGrid(rowIndex, TimecodeColumn).Text = ConvertMillisecondsToTimeString(Cuelist_cellvalue, False)
-                Update_Existing_CuePoint(SelectedChannel, Cueline_row, Preset_TempBuffer.ChannelCueList_Time(SelectedChannel, Cueline_row))
+                If Preset_TempBuffer.ChannelCueList_Active(SelectedChannel, Cueline_row) Then Update_Existing_CuePoint(SelectedChannel, Cueline_row, Preset_TempBuffer.ChannelCueList_Time(SelectedChannel, Cueline_row))
                 SfCueListGrid_Update_Marker_In_Range_Editor(rowIndex)
 
             Case Else
