@@ -562,6 +562,10 @@ Public Class ToolsJobsTests
                                   Assert.Equal("File Error: The file " & missing & " does not exist!", LastDialog())
                                   archive.mnuIgnoreMissingFiles.Checked = True
                                   archive.CreateZipFile(Folder & "\skipped.zip")
+                                  Directory.CreateDirectory(Folder & "\blocked\kept.wav")
+                                  archive.BackupToFolder(Folder & "\blocked\")
+                                  Assert.Equal("File Error: Error while copying the file " & wav & " to the folder!", LastDialog())
+                                  Assert.False(archive.ArchiveRestoreInProgress)
                                   archive.ListArchive(Folder & "\skipped.zip")
                                   Assert.Equal({"kept.wav"}, archive.lstFilelist.Items.Cast(Of String)())
                               Finally

@@ -756,14 +756,32 @@ CloseZip:
 
             ' Files are copied flat into one folder by file name, overwriting existing ones. Two
             ' sources with the same file name therefore leave only the one copied last.
-            My.Computer.FileSystem.CopyFile(f, foldername & ExtractFilename(f, True), True)
+            Try
+                My.Computer.FileSystem.CopyFile(f, foldername & ExtractFilename(f, True), True)
+            Catch
+                If UILanguage = "english" Then
+                    MessageBox.Show("Error while copying the file " & f & " to the folder!", "File Error", MessageBoxButtons.OK, MessageBoxIcon.Error)
+                Else
+                    MessageBox.Show("Fehler beim kopieren der Datei " & f & " in den Ordner!", "Datei Fehler", MessageBoxButtons.OK, MessageBoxIcon.Error)
+                End If
+                GoTo CloseProgress
+            End Try
         Next
         ArchiveProgress.pbar1.Value = 100
 
         ' Add playlist file if there is one
         If lblPlaylistName.Text <> "" Then
             playlistcount = 1
-            My.Computer.FileSystem.CopyFile(lblPlaylistName.Text, foldername & ExtractFilename(lblPlaylistName.Text, True), True)
+            Try
+                My.Computer.FileSystem.CopyFile(lblPlaylistName.Text, foldername & ExtractFilename(lblPlaylistName.Text, True), True)
+            Catch
+                If UILanguage = "english" Then
+                    MessageBox.Show("Error while copying the file " & lblPlaylistName.Text & " to the folder!", "File Error", MessageBoxButtons.OK, MessageBoxIcon.Error)
+                Else
+                    MessageBox.Show("Fehler beim kopieren der Datei " & lblPlaylistName.Text & " in den Ordner!", "Datei Fehler", MessageBoxButtons.OK, MessageBoxIcon.Error)
+                End If
+                GoTo CloseProgress
+            End Try
         Else
             playlistcount = 0
         End If
