@@ -568,6 +568,9 @@ Public Class ToolsJobsTests
                                   Assert.False(archive.ArchiveRestoreInProgress)
                                   archive.ListArchive(Folder & "\skipped.zip")
                                   Assert.Equal({"kept.wav"}, archive.lstFilelist.Items.Cast(Of String)())
+                                  archive.RestoreToFolder(Folder & "\blocked\")
+                                  Assert.Equal("File Error: Error while restoring the file kept.wav from ZIP Archive!", LastDialog())
+                                  Assert.False(archive.ArchiveRestoreInProgress)
                               Finally
                                   archive.Close()
                               End Try

@@ -853,7 +853,16 @@ CloseProgress:
 
             ' The folder name is joined to the entry name with no separator added, so foldername
             ' must already end with one.
-            z.Entries.Extract(ze.FileName, foldername & ze.FileName)
+            Try
+                z.Entries.Extract(ze.FileName, foldername & ze.FileName)
+            Catch
+                If UILanguage = "english" Then
+                    MessageBox.Show("Error while restoring the file " & ze.FileName & " from ZIP Archive!", "File Error", MessageBoxButtons.OK, MessageBoxIcon.Error)
+                Else
+                    MessageBox.Show("Fehler beim wiederherstellen der Datei " & ze.FileName & " aus dem ZIP Archiv!", "Datei Fehler", MessageBoxButtons.OK, MessageBoxIcon.Error)
+                End If
+                Exit For
+            End Try
         Next
         z.Close()
         ArchiveRestoreInProgress = False
