@@ -383,10 +383,12 @@ L1:
         End If
         VisualStyler_CommonDialogs(True)
 L1:
-        ' Also reached after an error, which ends the BeginUpdate started above.
+        ' Also reached after an error, which ends the BeginUpdate started above and then reports
+        ' the error.
         MainForm.SfGridLogging.Cols.Hidden(NumberColumn) = False
         Message.Hide()
         MainForm.SfGridLogging.EndUpdate()
+        ReportError("Logging:Save_Logging_File")
     End Sub
 #End Region
 
