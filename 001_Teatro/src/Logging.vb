@@ -510,7 +510,7 @@ L1:
             printDialog.PrinterSettings.FromPage = 1
             result = printDialog.ShowDialog()
             If (result = DialogResult.Cancel) Then
-                Return
+                Exit Try
             End If
             printDocument.Print()
         Catch ex As Exception
