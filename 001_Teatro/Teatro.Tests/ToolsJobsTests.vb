@@ -535,6 +535,11 @@ Public Class ToolsJobsTests
                                   Assert.Equal({"First", "Second", "First"}, {log(1, 2).Text, log(2, 2).Text, log(3, 2).Text})
                                   Teatro.Logging.Check_If_Log_Is_Empty()
                                   Assert.Single(Directory.GetFiles(backups, "Log Backup (*).xls"))
+                                  Dim titles = Function() Enumerable.Range(1, 4).Select(Function(r) log(r, 2).Text).ToArray()
+                                  Teatro.Logging.Select_Log_Row_Header(3, 0)
+                                  Teatro.Logging.Insert_Row()
+                                  Teatro.Logging.Fill_Log(1)
+                                  Assert.Equal({"First", "Second", "", "First"}, titles())
                               Finally
                                   Teatro.Audio.PanicStop(1, 64)
                                   Teatro.Logging.Clear_Log()

@@ -400,6 +400,9 @@ L1:
     Public Sub Insert_Row()
         If Log_current_row_selection > 0 Then
             MainForm.SfGridLogging.Rows.InsertRange(Log_current_row_selection, 1)
+            For i = 1 To 64
+                If Log_Slot(i) >= Log_current_row_selection Then Log_Slot(i) += 1
+            Next
         End If
         ' The highlighted header has moved down one row, so the previous selection is pointed at
         ' its new index before the header is highlighted again.
