@@ -318,6 +318,9 @@ L1:
                 For row = MainForm.SfGridLogging.RowCount To 1 Step -1
                     If MainForm.SfGridLogging(row, LengthColumn).Text = "" Then
                         MainForm.SfGridLogging.Rows.RemoveRange(row, row)
+                        For i = 1 To 64
+                            If Log_Slot(i) > row Then Log_Slot(i) -= 1
+                        Next
                     End If
                 Next
             End With
@@ -418,6 +421,12 @@ L1:
     Public Sub Remove_Row()
         If Log_current_row_selection > 0 Then
             MainForm.SfGridLogging.Rows.RemoveRange(Log_current_row_selection, Log_current_row_selection)
+            ' Channels below follow their rows up; a channel whose row is removed starts a new one,
+            ' as after Clear_Log.
+            For i = 1 To 64
+                If Log_Slot(i) = Log_current_row_selection Then Log_Slot(i) = 0
+                If Log_Slot(i) > Log_current_row_selection Then Log_Slot(i) -= 1
+            Next
         End If
         ' The removed row is gone, so the row that now holds the selected index is cleared and
         ' highlighted again.
@@ -472,6 +481,9 @@ L1:
             For row = .SfGridLogging.RowCount To 1 Step -1
                 If .SfGridLogging(row, LengthColumn).Text = "" Then
                     .SfGridLogging.Rows.RemoveRange(row, row)
+                    For i = 1 To 64
+                        If Log_Slot(i) > row Then Log_Slot(i) -= 1
+                    Next
                 End If
             Next
             For i = 1 To .SfGridLogging.RowCount
