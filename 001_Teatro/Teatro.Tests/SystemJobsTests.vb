@@ -376,6 +376,22 @@ Public Class SystemJobsTests
     End Sub
 
     <Fact>
+    Public Sub UserTouchscreenResolutionWithAnEmptyWidthKeepsTheSize()
+        ProgramThread.Start()
+        ProgramThread.Run(Sub()
+                              Dim kept = {Prefs.rbtnTouchscreenResolution800, Prefs.rbtnTouchscreenResolution1024, Prefs.rbtnTouchscreenResolutionUser}.FirstOrDefault(Function(b) b.Checked)
+                              Dim size = Forms.Touchscreen.Size
+                              Try
+                                  Prefs.txtTouchscreenWidth.Text = ""
+                                  Raise(Prefs.rbtnTouchscreenResolutionUser, "OnClick", EventArgs.Empty)
+                                  Assert.Equal(size, Forms.Touchscreen.Size)
+                              Finally
+                                  If kept IsNot Nothing Then kept.Checked = True
+                              End Try
+                          End Sub)
+    End Sub
+
+    <Fact>
     Public Sub T3PlayButtonOnTheSecondPagePlaysTheChannelOfThatPage()
         ProgramThread.Start()
         ProgramThread.Run(Sub()

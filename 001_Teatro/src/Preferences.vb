@@ -97,10 +97,12 @@ Partial Public Class Preferences
 
 	Private Sub rbtnTouchscreenResolutionUser_Click(ByVal sender As Object, ByVal e As EventArgs) Handles rbtnTouchscreenResolutionUser.Click
 		If Not rbtnTouchscreenResolutionUser.Checked Then Exit Sub
-		' Empty or non-numeric text makes Convert.ToInt32 throw here, because this handler has no
-		' error trap.
+		' Empty or non-numeric text exits silently, and a width set before it stays applied.
+		On Error GoTo ErrorHandler
 		Touchscreen.Width = Convert.ToInt32(txtTouchscreenWidth.Text)
 		Touchscreen.Height = Convert.ToInt32(txtTouchscreenHeight.Text)
+		Exit Sub
+ErrorHandler:
 	End Sub
 
 	Private Sub btnTouchscreenChangeFont_Click(ByVal sender As Object, ByVal e As EventArgs)
