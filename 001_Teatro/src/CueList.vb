@@ -174,8 +174,12 @@ Public Class CueList
         ADJS_Remove_CuePoint(channel, CueListIndex.ToString)
     End Sub
 
+    ''' <summary>
+    ''' Moves the entry's cue point to msec while the entry is active. An unchecked entry gets no
+    ''' cue point, so its event does not fire.
+    ''' </summary>
     Public Sub Update_Existing_CuePoint(channel As Short, CueListIndex As Integer, msec As Integer)
-        ADJS_Update_CuePoint(channel, CueListIndex.ToString, msec)
+        If Preset_TempBuffer.ChannelCueList_Active(channel, CueListIndex) Then ADJS_Update_CuePoint(channel, CueListIndex.ToString, msec)
     End Sub
 
     Public Sub Trigger_CueList_Events(channel As Short, CueListIndex As Integer, msec As Integer)
@@ -385,7 +389,7 @@ Public Class CueList
         Result = ADJS_ConvertMSToTimeString(Result_MS, False, True)
         SfCueListGrid(row, TimecodeColumn).Text = Result
         Preset_TempBuffer.ChannelCueList_Time(SelectedChannel, row) = ConvertTimeStringToMilliseconds(Result)
-        If Preset_TempBuffer.ChannelCueList_Active(SelectedChannel, row) Then Update_Existing_CuePoint(SelectedChannel, row, ConvertTimeStringToMilliseconds(Result))
+        Update_Existing_CuePoint(SelectedChannel, row, ConvertTimeStringToMilliseconds(Result))
     End Sub
 
 
@@ -464,7 +468,7 @@ Public Class CueList
         ' the cell shows.
         Preset_TempBuffer.ChannelCueList_Time(channel, cuelistindex) = ConvertTimeStringToMilliseconds(Result)
         ' The time is always stored, but the cue point is moved only while the entry is active.
-        If Preset_TempBuffer.ChannelCueList_Active(channel, cuelistindex) Then Update_Existing_CuePoint(channel, cuelistindex, ConvertTimeStringToMilliseconds(Result))
+        Update_Existing_CuePoint(channel, cuelistindex, ConvertTimeStringToMilliseconds(Result))
 
         Exit Sub
 CatchError:
@@ -487,7 +491,7 @@ CatchError:
     Private Sub ClearSoundEndTCInTimeField(row As Integer)
         SfCueListGrid(row, TimecodeColumn).Text = "00:00:000"
         Preset_TempBuffer.ChannelCueList_Time(SelectedChannel, row) = 0
-        If Preset_TempBuffer.ChannelCueList_Active(SelectedChannel, row) Then Update_Existing_CuePoint(SelectedChannel, row, 0)
+        Update_Existing_CuePoint(SelectedChannel, row, 0)
     End Sub
 
     ' === Cuelist Popup Menu Handler ===
@@ -983,7 +987,7 @@ InputError:
                 ' the same time and re-registers an active entry's cue point unchanged.
                 Preset_TempBuffer.ChannelCueList_Time(SelectedChannel, Cueline_row) = Cuelist_cellvalue
                 SfCueListGrid(rowIndex, TimecodeColumn).Text = ConvertMillisecondsToTimeString(Cuelist_cellvalue, False)
-                If Preset_TempBuffer.ChannelCueList_Active(SelectedChannel, Cueline_row) Then Update_Existing_CuePoint(SelectedChannel, Cueline_row, Preset_TempBuffer.ChannelCueList_Time(SelectedChannel, Cueline_row))
+                Update_Existing_CuePoint(SelectedChannel, Cueline_row, Preset_TempBuffer.ChannelCueList_Time(SelectedChannel, Cueline_row))
                 SfCueListGrid_Update_Marker_In_Range_Editor(rowIndex)
 
             Case Else
