@@ -317,10 +317,7 @@ L1:
                 ' after export.
                 For row = MainForm.SfGridLogging.RowCount To 1 Step -1
                     If MainForm.SfGridLogging(row, LengthColumn).Text = "" Then
-                        MainForm.SfGridLogging.Rows.RemoveRange(row, row)
-                        For i = 1 To 64
-                            If Log_Slot(i) > row Then Log_Slot(i) -= 1
-                        Next
+                        Remove_Log_Row(row)
                     End If
                 Next
             End With
@@ -418,15 +415,21 @@ L1:
 
 #Region "Remove Log Row"
 
+    ''' <summary>
+    ''' Deletes one grid row. Channels below follow their rows up; a channel whose row is deleted
+    ''' starts a new one, as after Clear_Log.
+    ''' </summary>
+    Private Sub Remove_Log_Row(ByVal row As Integer)
+        MainForm.SfGridLogging.Rows.RemoveRange(row, row)
+        For i = 1 To 64
+            If Log_Slot(i) = row Then Log_Slot(i) = 0
+            If Log_Slot(i) > row Then Log_Slot(i) -= 1
+        Next
+    End Sub
+
     Public Sub Remove_Row()
         If Log_current_row_selection > 0 Then
-            MainForm.SfGridLogging.Rows.RemoveRange(Log_current_row_selection, Log_current_row_selection)
-            ' Channels below follow their rows up; a channel whose row is removed starts a new one,
-            ' as after Clear_Log.
-            For i = 1 To 64
-                If Log_Slot(i) = Log_current_row_selection Then Log_Slot(i) = 0
-                If Log_Slot(i) > Log_current_row_selection Then Log_Slot(i) -= 1
-            Next
+            Remove_Log_Row(Log_current_row_selection)
         End If
         ' The removed row is gone, so the row that now holds the selected index is cleared and
         ' highlighted again.
@@ -480,10 +483,7 @@ L1:
             ' yet.
             For row = .SfGridLogging.RowCount To 1 Step -1
                 If .SfGridLogging(row, LengthColumn).Text = "" Then
-                    .SfGridLogging.Rows.RemoveRange(row, row)
-                    For i = 1 To 64
-                        If Log_Slot(i) > row Then Log_Slot(i) -= 1
-                    Next
+                    Remove_Log_Row(row)
                 End If
             Next
             For i = 1 To .SfGridLogging.RowCount
